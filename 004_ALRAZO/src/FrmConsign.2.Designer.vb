@@ -1,0 +1,54 @@
+Partial Public Class FrmConsign
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlCustomer As Panel
+    Friend WithEvents i_cbWhere As ComboBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents BtnPnt As Button
+    Friend WithEvents BtnTxtClear5 As Button
+    Friend WithEvents BtnTxtClear4 As Button
+    Friend WithEvents BtnProduct As Button
+    Friend WithEvents BtnCustom As Button
+    Friend WithEvents BtnMinus As Button
+    Friend WithEvents BtnPlus As Button
+    Friend WithEvents txtCcode As TextBox
+    Friend WithEvents BtnChoSel02 As Button
+    Friend WithEvents BtnChoSel01 As Button
+    Friend WithEvents CmbProdSel As ComboBox
+    Friend WithEvents txtPName As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents CmbCusSel As ComboBox
+    Friend WithEvents txtCName As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents txtQty As TextBox
+    Friend WithEvents txtPNorm As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents TxtPrice As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents TxtBoxQnt As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents BtnPnt2List As Button
+    Friend WithEvents BtnSend As Button
+    Friend WithEvents BtnDel As Button
+    Friend WithEvents BtnSave As Button
+    Friend WithEvents BtnCls As Button
+    Friend WithEvents Label13 As Label
+    Friend WithEvents TxtFee As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txtPCode As TextBox
+    Friend WithEvents TxtBigo As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents DGConsign As DataGrid
+    Friend WithEvents txtStorage As TextBox
+    Friend WithEvents cbStorage As ComboBox
+    Friend WithEvents PnlSelect As System.Windows.Forms.Panel
+    Friend WithEvents PicSelect As System.Windows.Forms.PictureBox
+    Friend WithEvents PnlSave As System.Windows.Forms.Panel
+    Friend WithEvents PicSave As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents PnlDel As System.Windows.Forms.Panel
+    Friend WithEvents PicDel As System.Windows.Forms.PictureBox
+    Friend WithEvents BtnKeyPad As System.Windows.Forms.Button
+    Friend WithEvents InputPanel1 As Microsoft.WindowsCE.Forms.InputPanel
+End Class
