@@ -10,7 +10,6 @@ Partial Public Class FrmCard
         CARD_COMPANY
     End Enum
 
-    Delegate Sub SetTextCallback(ByVal [text] As String)
 
     Private Sub Insert_vanindata(ByVal oCdoe As Long, ByVal fcode As String, ByVal cashcard As String, ByVal sno As String, ByVal danno As String, ByVal cardgu As String, ByVal cardno As String, ByVal yearmon As String, ByVal price As Double, ByVal allot As String, ByVal agreeno As String, ByVal agreedate As String, ByVal dealdate As String, ByVal dealtime As String, ByVal vat As Double)
         Dim responsedata As String

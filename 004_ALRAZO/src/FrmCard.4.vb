@@ -6,18 +6,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class FrmCard
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' All text arguments are passed as byte arrays. The reply is written into RecvMsg, which the
-    ''' callers size at 3072 bytes.
-    ''' </summary>
-    <DllImport("EVC_SIGN_ADSL.dll")> _
-    Public Shared Function RequestApproval2(ByVal WorkingDir() As Byte, ByVal P_Addr() As Byte, ByVal P_Port As Integer, ByVal Media As Integer, ByVal RequestMsg() As Byte, ByVal RequestLen As Integer, ByVal RecvMsg() As Byte, ByVal ReadTimeOut As Integer, ByVal ConnectOption As Integer) As Integer
-    End Function
-
-    <DllImport("EVCKSNetSignBMPX.dll")> _
-    Public Shared Function KSNET_SIGN_MAKE2(ByVal bmp_filepath() As Byte, ByVal bmpchange() As Byte) As Integer
-    End Function
-
 
 
 

@@ -1,6 +1,7 @@
 Imports System.Windows.Forms
 Imports System.Data.SqlServerCe
 Imports Bluebird.BIP.Printer
+Imports ALRAZO.modSTMCardReader
 
 
 Partial Public Class FrmCard

@@ -115,6 +115,25 @@ Partial Public Class FrmConsign
             SaveLocalFileD()
         End If
     End Sub
+
+    ' With the preview option on, the preview asks before Print_Start sends and prints.
+    Private Sub BtnPnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPnt.Click
+        If DGConsign.VisibleRowCount = 0 Then
+            MyMsgBox("출력할 데이터가 없습니다.", "")
+            Exit Sub
+        End If
+        If OPT_PrtVewUse = "True" Then Print_Preview1300_Box() Else Print_Start()
+    End Sub
+
+    ' 내역서: prints the lines as a statement, without sending them (see Print_Start).
+    Private Sub BtnPnt2List_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPnt2List.Click
+        g_bListPrinting = True
+        Try
+            BtnPnt_Click(sender, e)
+        Finally
+            g_bListPrinting = False
+        End Try
+    End Sub
     Private Sub ClearLoclaFile()
         Dim sLocalFile As String
 
@@ -645,7 +664,7 @@ Partial Public Class FrmConsign
         InputPanel1.Enabled = False
     End Sub
 
-    Private Sub TxtFee_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TxtFee_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtFee.GotFocus
 
         If Me.TxtFee.ReadOnly Then Exit Sub
 
@@ -656,13 +675,13 @@ Partial Public Class FrmConsign
         g_iNumPadInFocus = 0
     End Sub
 
-    Private Sub TxtFee_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQty.KeyDown
+    Private Sub TxtFee_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtFee.KeyDown
         If e.KeyCode = Keys.Enter Then
             BtnSave_Click(sender, e)
         End If
     End Sub
 
-    Private Sub TxtFee_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtQty.LostFocus
+    Private Sub TxtFee_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtFee.LostFocus
         InputPanel1.Enabled = False
     End Sub
 

@@ -163,7 +163,7 @@ Partial Public Class FrmInput
             ' Barcode and font settings are applied once here. The sections below only change
             ' size, alignment and bold.
             PrinterControl.PrinterOpen()
-            With PrinterControl
+            With New PrinterControl
                 .PrinterSetBarCodeHeight(50)
                 .PrinterSetBarCodeWidth(2211)
                 .PrinterSetBarcodeText(2222)

@@ -356,7 +356,7 @@ ccc:
             ' e.g. price 1000 at 5% becomes 950 with TxtDC 0.
             If OPT_PC_iDCType = 0 Then        '원화
                 If SelectDCGubun_Opt = 0 Then
-                    TxtDC.Text = Val(Decimal.Round(DiscountAmount, 0)).ToString
+                    TxtDC.Text = Val(Decimal.Round(CDec(DiscountAmount), 0)).ToString
                 Else
                     TxtDC.Text = DiscountRate
                 End If
@@ -543,6 +543,24 @@ aa:
         If g_iNumPadInFocus = 1 Then Exit Sub
         NumObjectGotFocus("수량(낱개) 입력", txtQty, enmNumPadType.INPUT_TYPE_QTY)
         g_iNumPadInFocus = 0
+    End Sub
+
+    Private Sub TxtBoxQnt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtBoxQnt.GotFocus
+        If g_iNumPadInFocus = 1 Then Exit Sub
+        NumObjectGotFocus("수량(박스) 입력", TxtBoxQnt, enmNumPadType.INPUT_TYPE_QTY)
+        g_iNumPadInFocus = 0
+    End Sub
+
+    ' A read-only price or discount (no price-edit right) never opens the pad.
+    Private Sub TxtPrice_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPrice.GotFocus, TxtDC.GotFocus
+        Dim txt As TextBox = CType(sender, TextBox)
+        If txt.ReadOnly OrElse g_iNumPadInFocus = 1 Then Exit Sub
+        NumObjectGotFocus(IIf(txt Is TxtPrice, "단가 입력", "할인 입력"), txt)
+        g_iNumPadInFocus = 0
+    End Sub
+
+    Private Sub TxtPrice_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPrice.LostFocus
+        InputPanel1.Enabled = False
     End Sub
 
     Private Sub BtnPlus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPlus.Click

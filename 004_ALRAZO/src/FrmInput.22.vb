@@ -17,7 +17,7 @@ Partial Public Class FrmInput
         Public Money As String
     End Structure
 
-    Private Sub txtQty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtQty.TextChanged
+    Private Sub txtQty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtQty.TextChanged, TxtBoxQnt.TextChanged
 
         ' A special price blocks the automatic discount unless OPT_SPCusDC allows it.
         If m_bIsSpecialPrice = True Then
@@ -405,7 +405,7 @@ Partial Public Class FrmInput
         End If
     End Sub
 
-    Private Sub TxtTotal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtTotal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTotal.GotFocus
 
         ' m_bGetFocused is shared by both total boxes and blocks a nested call while a message box
         ' is open.
@@ -426,7 +426,7 @@ Partial Public Class FrmInput
     End Sub
 
 
-    Private Sub TxtTotQty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtTotQty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTotQty.GotFocus
         If m_bGetFocused Then Exit Sub
         m_bGetFocused = True
 
@@ -448,6 +448,34 @@ Partial Public Class FrmInput
                 Me.DGTrade(i, 0) = "√"
             End If
         Next
+    End Sub
+
+    ' "B" stretches the grid up over the product entry rows (its bottom stays), "S" puts it back.
+    Private Sub BtnBig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnBig.Click
+        Dim nBottom As Integer = DGTrade.Bottom
+        If BtnBig.Text = "B" Then
+            BtnBig.Tag = DGTrade.Top
+            DGTrade.Top = txtPName.Top
+            BtnBig.Text = "S"
+        Else
+            DGTrade.Top = CInt(BtnBig.Tag)
+            BtnBig.Text = "B"
+        End If
+        DGTrade.Height = nBottom - DGTrade.Top
+        BtnBig.Top = DGTrade.Top
+        BtnChk.Top = DGTrade.Top
+    End Sub
+
+    ' 입금 (sale page) / 출금 (buy page) for the chosen customer; the unsent slip's total is passed
+    ' as the current sale.
+    Private Sub btnPrice_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrice.Click
+        If txtCcode.Text = "" Then
+            MyMsgBox("먼저 거래처를 검색해 주십시요", "")
+            Exit Sub
+        End If
+        Dim payForm As New FrmInputPayIn
+        payForm.DataLoad(txtCcode.Text, txtCName.Text, Replace(TxtTotal.Text, ",", ""), IIf(g_eBSG = enmBuySellGubun.BSG_매입, 2, 1))
+        payForm.ShowDialog()
     End Sub
 
     Private Sub DGTrade_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGTrade.Click

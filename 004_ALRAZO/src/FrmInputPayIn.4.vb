@@ -316,7 +316,7 @@ Partial Public Class FrmInputPayIn
     ''' Sends one payment to the server, refreshes the screen balances and remembers the chosen
     ''' payment type.
     ''' </summary>
-    Private Sub BtnipSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BtnipSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnipSave.Click
         Dim sBuff As String = ""
         Dim ReadVal As String
         Dim lngIP As Double

@@ -18,7 +18,7 @@ Partial Public Class FrmInputPayIn
         End Select
     End Function
 
-    Private Sub BtnPoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnPoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPoint.Click
         '포인트 사용 금액
         g_dRecepMoney = Val(txtInPrice.Text)
 
@@ -190,7 +190,7 @@ Partial Public Class FrmInputPayIn
         DGReceive.TableStyles.Add(ts1)
     End Sub
 
-    Private Sub FrmInputPayIn_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FrmInputPayIn_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         FormInit(Me)
 

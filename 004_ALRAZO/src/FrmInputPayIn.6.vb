@@ -193,7 +193,7 @@ Partial Public Class FrmInputPayIn
 
 
 
-    Private Sub txtInprice_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtInprice_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInPrice.GotFocus
 
         ' Does nothing while g_iNumPadInFocus is 1, so the pad does not reopen. The flag is always
         ' reset to 0 on exit.
@@ -211,7 +211,7 @@ Partial Public Class FrmInputPayIn
 
     End Sub
 
-    Private Sub TxtIpDC_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtIpDC_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtIpDC.GotFocus
 
         If g_iNumPadInFocus = 1 Then
             Exit Sub
@@ -224,7 +224,7 @@ Partial Public Class FrmInputPayIn
 
     End Sub
 
-    Private Sub TxtIpDCP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtIpDCP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtIpDCP.GotFocus
 
         If g_iNumPadInFocus = 1 Then
             Exit Sub
@@ -237,7 +237,7 @@ Partial Public Class FrmInputPayIn
 
     End Sub
 
-    Private Sub CmbCashType2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmbCashType2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbCashType2.SelectedIndexChanged
         ' Index 0 is cash, 1 card, 2 account and 3 bill. The type combo is narrowed to 52 (scaled
         ' by g_dMulty) whenever a side control shares its row.
         If CmbCashType2.SelectedIndex = 0 Then '현금
@@ -274,7 +274,7 @@ Partial Public Class FrmInputPayIn
 
     End Sub
 
-    Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
 
         ' Toggles the on-screen keyboard.
         If InputPanel1.Enabled = True Then
@@ -285,7 +285,11 @@ Partial Public Class FrmInputPayIn
 
     End Sub
 
-    Private Sub BtnIpDCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub BtnIpDCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnIpDCP.Click
         Dim dcp As Double
 
         Dim org_price As Double
@@ -316,7 +320,7 @@ Partial Public Class FrmInputPayIn
         mCardR.sCoff = pCardR(8)
     End Sub
 
-    Private Sub btnBill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBill.Click
         Dim fibi As FrmInputBillInfo = New FrmInputBillInfo
         ' The dialog opens only while the caption is still "어음 등록". Once a bill number replaces
         ' it, further clicks do nothing. An empty number keeps the caption so the user can retry.

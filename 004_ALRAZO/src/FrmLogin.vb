@@ -174,7 +174,7 @@ Public Class FrmLogin
 
             SQLStr = ""
             SQLStr = SQLStr + " DELETE FROM options "
-            If SQLEXECUTE(SQLStr) = False Then
+            If SQLExcuteLocal(SQLStr) = False Then
                 Exit Sub
             End If
 
@@ -196,7 +196,7 @@ Public Class FrmLogin
                     SQLStr = SQLStr + " '" + Replace(RowList(0).ToString, "'", "''") + "', "
                     SQLStr = SQLStr + " '" + Replace(RowList(1).ToString, "'", "''") + "' "
                     SQLStr = SQLStr + ")"
-                    If SQLEXECUTE(SQLStr) = False Then
+                    If SQLExcuteLocal(SQLStr) = False Then
                         MyMsgBox("저장에 실패했습니다", "")
                         Exit Sub
                     End If
@@ -245,7 +245,7 @@ Public Class FrmLogin
         sendStr = sendStr + "pdakey = '" + Replace(key, "'", "''") + "' "
         sendStr = sendStr + "WHERE code = '" + Replace(code, "'", "''") + "'"
 
-        sendStr2 = GetSQLResult(sendStr)
+        sendStr2 = SendDataToServer(sendStr)
 
         If sendStr2 = "s" Then
             Userkey_Update = True
@@ -268,8 +268,8 @@ Public Class FrmLogin
                 MyMsgBox("아이디를 입력해 주십시요", "")
                 Exit Sub
             End If
-            SockIp = System.Net.IPAddress.Parse(GetInjungServerIP())
-            If SockIp Is Nothing Then
+            g_SockIp = System.Net.IPAddress.Parse(GetInjungServerIP())
+            If g_SockIp Is Nothing Then
                 MsgBox("인증서버 IP 체크 오류, 인터넷 연결을 확인 후 재시도 하세요.")
                 Exit Sub
             End If
@@ -291,7 +291,7 @@ Public Class FrmLogin
             sendStr = sendStr + " SELECT count(*) as cnt FROM member "
             sendStr = sendStr + " WHERE Mid ='" + Replace(Me.txtID.Text, "'", "''") + "' AND Mpassword = '" + Replace(Me.txtPass.Text, "'", "''") + "' "
 
-            If GetSQLResult(sendStr).Substring(0, 1) = "s" Then
+            If SendDataToServer(sendStr).Substring(0, 1) = "s" Then
                 g_sLogginID = ProgramGu + Me.txtID.Text
                 SetOptionValue("Login", Me.txtID.Text)
                 SetOptionValue("ProgramGu", Option_i)
@@ -319,8 +319,8 @@ Public Class FrmLogin
                     MyMsgBox("회원아이디를 입력해 주십시요", "")
                     Exit Sub
                 End If
-                SockIp = System.Net.IPAddress.Parse(GetInjungServerIP())
-                If SockIp Is Nothing Then
+                g_SockIp = System.Net.IPAddress.Parse(GetInjungServerIP())
+                If g_SockIp Is Nothing Then
                     MsgBox("인증서버 IP 체크 오류, 인터넷 연결을 확인 후 재시도 하세요.")
                     Exit Sub
                 End If
@@ -337,17 +337,17 @@ Public Class FrmLogin
                 ProgressBarLogin.Value += 1
 
                 If Microsoft.VisualBasic.Left(g_sLogginID, 6) = "jegocs" Then
-                    If Val(ModDBFuncSVR.GetRecordSVR("dbversion", "ver", "dbid =  'main' ")) < 64 Then
+                    If Val(ModDBFuncSVR.GetSQLScalaSvr("dbversion", "ver", "dbid =  'main' ")) < 64 Then
                         MyMsgBox("천년경영C/S PC용 버젼이 최신버젼이 아닙니다. PC용 프로그램을 업그레이드 후 이용 바랍니다", "")
                         Exit Sub
                     End If
                 ElseIf Microsoft.VisualBasic.Left(g_sLogginID, 6) = "makecs" Then
-                    If Val(ModDBFuncSVR.GetRecordSVR("dbversion", "ver", "dbid =  'main' ")) < 60 Then
+                    If Val(ModDBFuncSVR.GetSQLScalaSvr("dbversion", "ver", "dbid =  'main' ")) < 60 Then
                         MyMsgBox("제조경영C/S PC용 버젼이 최신버젼이 아닙니다. PC용 프로그램을 업그레이드 후 이용 바랍니다", "")
                         Exit Sub
                     End If
                 ElseIf Microsoft.VisualBasic.Left(g_sLogginID, 6) = "makepr" Then
-                    If Val(ModDBFuncSVR.GetRecordSVR("dbversion", "ver", "dbid =  'main' ")) < 5 Then
+                    If Val(ModDBFuncSVR.GetSQLScalaSvr("dbversion", "ver", "dbid =  'main' ")) < 5 Then
                         MyMsgBox("제조경영ProC/S PC용 버젼이 최신버젼이 아닙니다. PC용 프로그램을 업그레이드 후 이용 바랍니다", "")
                         Exit Sub
                     End If
@@ -372,7 +372,7 @@ Public Class FrmLogin
                 sendstr += " AND l.pdause = 1 "
 
 
-                sendstr = GetSQLResult(sendstr)
+                sendstr = SendDataToServer(sendstr)
                 ProgressBarLogin.Value += 1
 
                 If sendstr.Substring(0, 1) = "e" Then
@@ -452,16 +452,16 @@ Public Class FrmLogin
             sendstr = ""
             sendstr += g_sLogginID + vbTab + vbTab + "999" + vbTab + "1" + vbCr
 
-            rcvstr = GetSQLResult(sendstr)
+            rcvstr = SendDataToServer(sendstr)
             If Microsoft.VisualBasic.Left(rcvstr, 1) = "s" Then
-                SockIp = System.Net.IPAddress.Parse(Replace(Replace(rcvstr.Substring(1), vbTab, ""), vbCr, ""))
+                g_SockIp = System.Net.IPAddress.Parse(Replace(Replace(rcvstr.Substring(1), vbTab, ""), vbCr, ""))
                 EndDay_Check = True
             Else
                 EndDay_Check = False
             End If
 
         Catch ex As Exception
-            SockIp = Nothing
+            g_SockIp = Nothing
             EndDay_Check = False
         End Try
 
@@ -479,7 +479,7 @@ Public Class FrmLogin
         Try
 
             If g_sUsercode <> "00" Then
-                menuid_buypricehide = Val(ModDBFuncSVR.GetRecordSVR("app_menu", "menuid", "menuname =  'BUYPRICEHIDE' "))
+                menuid_buypricehide = Val(ModDBFuncSVR.GetSQLScalaSvr("app_menu", "menuid", "menuname =  'BUYPRICEHIDE' "))
                 If ModDBFuncSVR.GetSQLCountSVR("priv_menu", "menuid = " & menuid_buypricehide & " AND ucode = '" & Replace(g_sUsercode, "'", "''") & "' ") = 1 Then
                     OPT_BUYPRICEHIDE = True
                 Else
@@ -491,7 +491,7 @@ Public Class FrmLogin
             ProgressBarLogin.Value += 1
 
             If g_sUsercode <> "00" Then
-                menuid_TradeDEL = Val(ModDBFuncSVR.GetRecordSVR("app_menu", "menuid", "menuname =  'PDA_TRADEDEL' "))
+                menuid_TradeDEL = Val(ModDBFuncSVR.GetSQLScalaSvr("app_menu", "menuid", "menuname =  'PDA_TRADEDEL' "))
                 If ModDBFuncSVR.GetSQLCountSVR("priv_menu", "menuid = " & menuid_TradeDEL & " AND ucode = '" & Replace(g_sUsercode, "'", "''") & "' ") = 1 Then
                     OPT_TRADEDEL = True
                 Else
@@ -503,7 +503,7 @@ Public Class FrmLogin
             ProgressBarLogin.Value += 1
 
             If g_sUsercode <> "00" Then
-                menuid_FRMSLIP_INVNMOVE = Val(ModDBFuncSVR.GetRecordSVR("app_menu", "menuid", "menuname =  'FRMSLIP_INVNMOVE' "))
+                menuid_FRMSLIP_INVNMOVE = Val(ModDBFuncSVR.GetSQLScalaSvr("app_menu", "menuid", "menuname =  'FRMSLIP_INVNMOVE' "))
                 If ModDBFuncSVR.GetSQLCountSVR("priv_menu", "menuid = " & menuid_FRMSLIP_INVNMOVE & " AND ucode = '" & Replace(g_sUsercode, "'", "''") & "' ") = 1 Then
                     OPT_FRMSLIP_INVNMOVE = True
                 Else
@@ -515,7 +515,7 @@ Public Class FrmLogin
             ProgressBarLogin.Value += 1
 
             If g_sUsercode <> "00" Then
-                menuid_FRMSLIP_INVNMOVE_plan = Val(ModDBFuncSVR.GetRecordSVR("app_menu", "menuid", "menuname =  'FRMSLIP_INVNMOVE_PLAN' "))
+                menuid_FRMSLIP_INVNMOVE_plan = Val(ModDBFuncSVR.GetSQLScalaSvr("app_menu", "menuid", "menuname =  'FRMSLIP_INVNMOVE_PLAN' "))
                 If ModDBFuncSVR.GetSQLCountSVR("priv_menu", "menuid = " & menuid_FRMSLIP_INVNMOVE_plan & " AND ucode = '" & Replace(g_sUsercode, "'", "''") & "' ") = 1 Then
                     OPT_FRMSLIP_INVNMOVE_PLAN = True
                 Else
@@ -527,7 +527,7 @@ Public Class FrmLogin
             ProgressBarLogin.Value += 1
 
             If g_sUsercode <> "00" Then
-                menuid_Custcharge = Val(ModDBFuncSVR.GetRecordSVR("app_menu", "menuid", "menuname =  'CUSTCHARGE' "))
+                menuid_Custcharge = Val(ModDBFuncSVR.GetSQLScalaSvr("app_menu", "menuid", "menuname =  'CUSTCHARGE' "))
                 If ModDBFuncSVR.GetSQLCountSVR("priv_menu", "menuid = " & menuid_Custcharge & " AND ucode = '" & Replace(g_sUsercode, "'", "''") & "' ") = 1 Then
                     OPT_CUSTCHARGE = True
                 Else
@@ -554,7 +554,7 @@ Public Class FrmLogin
         ' PDA 프로그램 최신버젼 확인
         SQLstr = g_sLogginID + vbTab + vbTab + "008" + vbTab + "5" + vbCr
 
-        rcvStr = GetSQLResult(SQLstr)
+        rcvStr = SendDataToServer(SQLstr)
         sDBVER = Val(Replace(rcvStr, vbCr, ""))
         If sDBVER <> g_sDBUpGradeVer Then
             MyMsgBox("PDA 프로그램이 업그레이드 되었습니다. '메뉴>>최신버젼 재설치' 메뉴를 이용하여 최신버젼을 설치하세요.", "")
@@ -641,7 +641,7 @@ Public Class FrmLogin
     Private Sub BtnConn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnConn2.Click
         Try
             Cursor.Current = Cursors.WaitCursor
-            PdaConnection("http://www.erpvendor.example/download/pdaconn.txt")
+            PdaConnection("http://www.erpvendor.example/download/pdaconn.txt", "http://www.erpvendor.example/download/pdaconn.txt")
 
             Cursor.Current = Cursors.Default
             If g_bInternet = True Then

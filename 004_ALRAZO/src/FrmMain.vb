@@ -89,7 +89,7 @@ Public Class FrmMain
         FrmCard.g_sCardNum = arrMSR2(0).ToString
         FrmCard.g_sTermAll = arrMSR2(1).ToString
         ' Only the first four characters are kept, e.g. g_sTermAll "2512101" gives g_sTerm "2512".
-        FrmCard.g_sTerm = Left(FrmCard.g_sTermAll, 4)
+        FrmCard.g_sTerm = Microsoft.VisualBasic.Left(FrmCard.g_sTermAll, 4)
         FrmCard.SetText(FrmCard.g_sCardNum)
 
     End Sub

@@ -19,6 +19,7 @@ Partial Public Class FrmMove
 		Me.PnlSilsaMain.Location = New System.Drawing.Point(g_iOSX, g_iOSY)
 		Call FormInit(Me)
 		Call Load_Storage_Store()
+		m_bStoreLoading = False
 		Me.CmbProdSel.Items.Clear() '상품검색 항목
 		Me.CmbProdSel.Items.Add("전체")
 		Me.CmbProdSel.Items.Add("상품명")

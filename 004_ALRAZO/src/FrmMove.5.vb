@@ -49,7 +49,7 @@ Partial Public Class FrmMove
             If TBL_NAME = "invn_move" Then
                 pdealdate = Format(Today(), "yyyy-MM-dd")
             Else
-                pdealdate = Left(DataFormatChange(DTPstore.Value.ToShortDateString()), 10)
+                pdealdate = Microsoft.VisualBasic.Left(DataFormatChange(DTPstore.Value.ToShortDateString()), 10)
             End If
 
             pdealcode = txtStoreProCode.Text
@@ -207,7 +207,7 @@ Partial Public Class FrmMove
                 If TBL_NAME = "invn_move" Then
                     strsql = strsql & Format(Now(), "yyyy-MM-dd")
                 Else
-                    strsql = strsql & Left(DataFormatChange(DTPstore.Value.ToShortDateString()), 10)
+                    strsql = strsql & Microsoft.VisualBasic.Left(DataFormatChange(DTPstore.Value.ToShortDateString()), 10)
                 End If
                 strsql = strsql & vbCr
 
@@ -355,7 +355,7 @@ Optional ByVal ibuysale As Integer = 1) As Double
     ''' <summary>
     ''' The timer is one-shot: it hides both panels and turns itself off.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick, PicSave.Click
         Try
             PnlSelect.Visible = False
             PnlSave.Visible = False
@@ -375,6 +375,56 @@ Optional ByVal ibuysale As Integer = 1) As Double
         Else
             InputPanel1.Enabled = True
         End If
+    End Sub
+
+    ' 재고이동 (MenuItem4) works on invn_move dated today, 재고이동계획 (MenuItem5) on invn_move_plan
+    ' dated by the picker; the grid is emptied until the next 조회.
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click, MenuItem5.Click
+        TBL_NAME = IIf(sender Is MenuItem4, "invn_move", "invn_move_plan")
+        Me.Text = CType(sender, MenuItem).Text
+        DTPstore.Enabled = (TBL_NAME = "invn_move_plan")
+        m_RowCount = 0
+        Initial_Gride_Main()
+    End Sub
+
+    ' 그리드저장: the column widths that CreateStyleMove reads back (FrmMove.txt, columns 01 to 11).
+    Private Sub menuSaveGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuSaveGrid.Click
+        Dim wd(COL_M처리자) As String
+        For i As Integer = 0 To COL_M처리자
+            wd(i) = "W" & Format(i + 1, "00") & "=" & DGStore.TableStyles(0).GridColumnStyles(i).Width
+        Next
+        SetColWD("FrmMove.txt", wd)
+    End Sub
+
+    ' True until FrmMove_Load has filled the office and store lists, and while they are filled again.
+    Private m_bStoreLoading As Boolean = True
+
+    ' A chosen office is kept (Load_Storage_Store reads it back) and its stores are loaded again.
+    Private Sub CmbCulOffice_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbCulOffice.SelectedIndexChanged, CmbIpOffice.SelectedIndexChanged
+        If m_bStoreLoading Then Exit Sub
+        SetRegeditValue("FrmMove_" & CType(sender, Control).Name, CType(sender, ComboBox).SelectedValue)
+        m_bStoreLoading = True
+        Load_Storage_Store()
+        m_bStoreLoading = False
+        If CmbCulStore.SelectedIndex < 0 AndAlso CmbCulStore.Items.Count > 0 Then CmbCulStore.SelectedIndex = 0
+        If CmbIpStore.SelectedIndex < 0 AndAlso CmbIpStore.Items.Count > 0 Then CmbIpStore.SelectedIndex = 0
+    End Sub
+
+    Private Sub CmbCulStore_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbCulStore.SelectedIndexChanged, CmbIpStore.SelectedIndexChanged
+        If Not m_bStoreLoading Then SetRegeditValue("FrmMove_" & CType(sender, Control).Name, CType(sender, ComboBox).SelectedValue)
+    End Sub
+
+    ' Load_Product reads the search field from this key (shared with FrmInput).
+    Private Sub CmbProdSel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbProdSel.SelectedIndexChanged
+        SetRegeditValue("FrmInput_CmbProdSel", CmbProdSel.SelectedIndex)
+    End Sub
+
+    Private Sub txtStorePro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStorePro.KeyDown
+        If e.KeyCode = Keys.Enter Then btnStoreProSel_Click(sender, e)
+    End Sub
+
+    Private Sub txtStoreNum_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStoreNum.KeyDown, TxtBoxQnt.KeyDown
+        If e.KeyCode = Keys.Enter Then btnStoreSave_Click(sender, e)
     End Sub
 
     Private Sub btnStoreMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStoreMinus.Click
@@ -456,6 +506,14 @@ Optional ByVal ibuysale As Integer = 1) As Double
             DGStore.Focus()
         End If
 
+        g_iNumPadInFocus = 0
+    End Sub
+
+    Private Sub TxtBoxQnt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtBoxQnt.GotFocus
+        If g_iNumPadInFocus = 1 Then Exit Sub
+        If GotNumberTextBox("수량(박스) 입력", False, TxtBoxQnt, enmNumPadType.INPUT_TYPE_QTY) <> FrmNum.ResultActions.ActionNone Then
+            DGStore.Focus()
+        End If
         g_iNumPadInFocus = 0
     End Sub
 

@@ -7,6 +7,10 @@ Partial Public Class FrmOption
         pnlBuySell.Visible = False
     End Sub
 
+    Private Sub BtnOptClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOptClose.Click
+        PnlOptionCard.Visible = False
+    End Sub
+
     Private Sub btnOptionClose3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOptionClose3.Click
         pnlEtcOpt.Visible = False
     End Sub
@@ -294,6 +298,130 @@ Partial Public Class FrmOption
             ' outer Catch.
             CmbOffice.SelectedIndex = Val(GetOptionValue("GongOffice", "0"))
 
+        Catch ex As Exception
+            MyMsgBox(ex.Message, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills a list whose saved option is the chosen position. A missing or out-of-range value
+    ''' selects the default position.
+    ''' </summary>
+    Private Sub FillOptCombo(ByVal cmb As ComboBox, ByVal sKey As String, ByVal sDefault As String, ByVal ParamArray sItems() As String)
+        If sItems.Length > 0 Then
+            cmb.Items.Clear()
+            cmb.Items.AddRange(sItems)
+        End If
+        Dim n As Integer = CInt(Val(GetOptionValue(sKey, sDefault)))
+        cmb.SelectedIndex = IIf(n >= 0 AndAlso n < cmb.Items.Count, n, Math.Min(CInt(Val(sDefault)), cmb.Items.Count - 1))
+    End Sub
+
+    ' Shows the buy/sell panel with the values BtnOptSave_Buy_Click keeps (same keys and defaults as
+    ' their readers).
+    Private Sub btnBuySellOpt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBuySellOpt.Click
+        Try
+            pnlBuySell.Location = New Point(g_iOSX, g_iOSY)
+            pnlBuySell.Visible = True
+
+            ' BasicNum 11 is the -1 default quantity (FrmInput, FrmConsign).
+            FillOptCombo(cmbBasicNum, "BasicNum", "1", "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "-1")
+            FillOptCombo(CmbDCKind, "DCKind", "0", "합계 기준", "단가 기준")
+            FillOptCombo(CmbDCGubun, "DCGubun", "0", "금액(원)", "율(%)")
+            FillOptCombo(CmbCusSelKind, "CusSelKind", "0", "포함 검색", "앞부분 일치", "뒷부분 일치", "전체 일치")
+            FillOptCombo(CmbProSelKind, "ProSelKind", "0", "포함 검색", "앞부분 일치", "뒷부분 일치", "전체 일치")
+            FillOptCombo(CmbBunru, "CmbBunru", "0", "오름차순", "내림차순")
+            FillOptCombo(CmbReturnSelKind, "ReturnSelKind", "0", "제한 없음", "비매출 반품 확인", "비매출 반품 금지")
+            FillOptCombo(CmbProLine, "SortProd", "1")
+
+            ' MyStore is 1 + the position in this office's store list (GetUserStoreIndex); 0 is none.
+            CmbStore.Items.Clear()
+            CmbStore.Items.Add("0 선택안함")
+            Dim sStores As String = GetSQLReaderSvr("SELECT s.code, s.name FROM storehouse as s INNER JOIN office_store as r on (s.code = r.scode AND r.ocode = " & g_nOcode & ")")
+            If sStores.Length > 1 AndAlso Not sStores.StartsWith("e") Then
+                For Each sRow As String In GetReaderLines(sStores)
+                    CmbStore.Items.Add(Replace(sRow, vbTab, " "))
+                Next
+            End If
+            FillOptCombo(CmbStore, "MyStore", "0")
+
+            chkStartSave.Checked = CBool(GetOptionValue("SelectStartSave", "False"))
+            chkCheckProd.Checked = CBool(GetOptionValue("CheckProduct", "False"))
+            ChkStartNum.Checked = CBool(GetOptionValue("OPT_ChkStartNum", "False"))
+            ChkStockMsg.Checked = CBool(GetOptionValue("SelectStockMsg", "False"))
+            ChkSpriceMsg.Checked = CBool(GetOptionValue("ChkSpriceMsg", "False"))
+            ChkMultyPrice.Checked = CBool(GetOptionValue("UseMultyPrice", "False"))
+            ChkChargeCus.Checked = CBool(GetOptionValue("ChargeCustomer", "False"))
+            ' Box use first: its CheckStateChanged enables or clears box auto-calc.
+            ChkBoxUse.Checked = CBool(GetOptionValue("SelectBoxUse", "False"))
+            ChkBoxAutoCalc.Checked = ChkBoxUse.Checked AndAlso CBool(GetOptionValue("SelectBoxAutoCalc", "False"))
+            ChkJuBuy.Checked = CBool(GetOptionValue("SelectJuBuy", "False"))
+            ChkAddQnt.Checked = CBool(GetOptionValue("SelectAddQnt", "False"))
+            ChkProBunru.Checked = CBool(GetOptionValue("SelectProBunru", "False"))
+            ChkCusPro.Checked = CBool(GetOptionValue("ChkCusPro", "False"))
+            ChkCusDC.Checked = CBool(GetOptionValue("ChkCusDC", "False"))
+            ChkSPCusDC.Checked = CBool(GetOptionValue("ChkSPCusDC", "False"))
+            ChkCusFix.Checked = CBool(GetOptionValue("ChkCusFix", "False"))
+            CheckBox1.Checked = CBool(GetOptionValue("SaleJegoView", "False"))
+            ChkInputCard.Checked = CBool(GetOptionValue("ChkInputCard", "False"))
+            ' Input price first: its CheckStateChanged enables or clears the current-sale box.
+            ChkInputPrice.Checked = CBool(GetOptionValue("ChkInputPrice", "True"))
+            ChkCurrentSalePrice.Checked = ChkInputPrice.Checked AndAlso CBool(GetOptionValue("ChkCurrentSalePrice", "False"))
+            ChkUseProdSetFind.Checked = CBool(GetOptionValue("ChkUseProdSetFind", "False"))
+            ChkBoxhidden.Checked = CBool(GetOptionValue("ChkBoxhidden", "False"))
+            ChkJego.Checked = CBool(GetOptionValue("SelectInJego", "False"))
+            ChkSPPrice.Checked = CBool(GetOptionValue("SelectSPPrice", "False"))
+            ChkNoSprice.Checked = CBool(GetOptionValue("ChkNoSprice", "False"))
+            chkSysBigo1.Checked = CBool(GetOptionValue("chkSysBigo1", "True"))
+            chkSysBigo2.Checked = CBool(GetOptionValue("chkSysBigo2", "True"))
+            chkUsrBigo1.Checked = CBool(GetOptionValue("chkUsrBigo1", "False"))
+            chkUsrBigo2.Checked = CBool(GetOptionValue("chkUsrBigo2", "False"))
+            chkUsrBigo3.Checked = CBool(GetOptionValue("chkUsrBigo3", "False"))
+            txtUsrBigo1.Text = GetOptionValue("txtUsrBigo1", "")
+            txtUsrBigo2.Text = GetOptionValue("txtUsrBigo2", "")
+            txtUsrBigo3.Text = GetOptionValue("txtUsrBigo3", "")
+            chkBoxSumView.Checked = CBool(GetOptionValue("chkBoxSumView", "False"))
+        Catch ex As Exception
+            MyMsgBox(ex.Message, "")
+        End Try
+    End Sub
+
+    ' Shows the other-options panel with the values BtnOptSave_Etc_Click keeps (the interval list is
+    ' set in Load).
+    Private Sub btnEtcOpt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEtcOpt.Click
+        Try
+            pnlEtcOpt.Location = New Point(g_iOSX, g_iOSY)
+            pnlEtcOpt.Visible = True
+            ChkKeyBoard.Checked = CBool(GetOptionValue("KeyBoardView", "False"))
+            ChkKeyNum.Checked = CBool(GetOptionValue("KeyNumView", "False"))
+            ChkEnterSave.Checked = CBool(GetOptionValue("KeyNumEnterSave", "False"))
+            chkCDMACnn.Checked = CBool(GetOptionValue("chkCDMACnn", "False"))
+            ' Set without its CheckStateChanged, which would ask again and connect at once.
+            RemoveHandler chkCDMACnnOmnia.CheckStateChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
+            chkCDMACnnOmnia.Checked = CBool(GetOptionValue("chkCDMACnnOmnia", "False"))
+            AddHandler chkCDMACnnOmnia.CheckStateChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
+            chkCDMACnn.Enabled = Not chkCDMACnnOmnia.Checked
+            ChkConPriceView.Checked = CBool(GetOptionValue("ChkConPriceView", "False"))
+            chkSkipSendResult.Checked = CBool(GetOptionValue("chkAutoReTrnas", "False"))
+        Catch ex As Exception
+            MyMsgBox(ex.Message, "")
+        End Try
+    End Sub
+
+    ' Shows the card panel with the values BtnOptSave_Click keeps; the terminal and business numbers
+    ' are the ones 인증 확인 (btnCert) kept. Setting CmbCardKind shows the VAN or PG part.
+    Private Sub BtnOptCard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOptCard.Click
+        Try
+            PnlOptionCard.Location = New Point(g_iOSX, g_iOSY)
+            PnlOptionCard.Visible = True
+            ' EquitMent as FrmCard opens the reader: 1 BlueBird, 2 AT970, 3 M3 MSR, 4 STM.
+            FillOptCombo(CmbPrtKind, "EquitMent", "0", "선택안함", "BlueBird", "AT970", "M3 MC-8800p", "STM-7700")
+            FillOptCombo(CmbPrtNO_Customer, "CardPrtPice_Customer", "1", "0", "1", "2", "3")
+            FillOptCombo(CmbPrtNO_Store, "CardPrtPice_Store", "1", "0", "1", "2", "3")
+            FillOptCombo(CmbPrtNO_CardCompany, "CardPrtPice_CardCompany", "0", "0", "1", "2", "3")
+            TxtCardMemo.Text = GetOptionValue("CardPrtMemo", "")
+            TxtDanNO.Text = GetOptionValue("DanNO", "")
+            TxtOfficeCompNo.Text = GetOptionValue("OfficeCompNo", "")
+            FillOptCombo(CmbCardKind, "CardKind", "0", "선택안함", "VAN", "PG")
         Catch ex As Exception
             MyMsgBox(ex.Message, "")
         End Try

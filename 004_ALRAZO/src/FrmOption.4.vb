@@ -53,7 +53,7 @@ Partial Public Class FrmOption
             ' gives "12 " and Val gives 12. With no space or no selection, Left returns "" and the
             ' code saved is 0.
             spacePos = InStr(CStr(CmbOffice.SelectedItem), " ")
-            officeCode = CInt(Val(Left(CStr(CmbOffice.SelectedItem), spacePos)))
+            officeCode = CInt(Val(Microsoft.VisualBasic.Left(CStr(CmbOffice.SelectedItem), spacePos)))
             SetOptionValue("GongOffice", CmbOffice.SelectedIndex)
             SetOptionValue("GongOfficeCode", officeCode)
 
@@ -127,7 +127,7 @@ Partial Public Class FrmOption
             ' This uses the same leading-number parse as the office code. A selection with no
             ' space gives 0.
             spacePos = InStr(CStr(CmbStore.SelectedItem), " ")
-            storeCode = CInt(Val(Left(CStr(CmbStore.SelectedItem), spacePos)))
+            storeCode = CInt(Val(Microsoft.VisualBasic.Left(CStr(CmbStore.SelectedItem), spacePos)))
             SetOptionValue("MyStoreCode", storeCode)
 
 
@@ -194,6 +194,43 @@ Partial Public Class FrmOption
             MyMsgBox(ex.Message, "")
         End Try
     End Sub
+    ' Card panel. The terminal number is kept only by 인증 확인 (btnCert); the PG ids only for PG.
+    Private Sub BtnOptSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOptSave.Click
+        Try
+            Cursor.Current = Cursors.WaitCursor
+            SetOptionValue("CardKind", CmbCardKind.SelectedIndex)
+            SetOptionValue("EquitMent", CmbPrtKind.SelectedIndex)
+            SetOptionValue("CardPrtPice_Customer", CmbPrtNO_Customer.SelectedIndex)
+            SetOptionValue("CardPrtPice_Store", CmbPrtNO_Store.SelectedIndex)
+            SetOptionValue("CardPrtPice_CardCompany", CmbPrtNO_CardCompany.SelectedIndex)
+            SetOptionValue("CardPrtMemo", TxtCardMemo.Text)
+            If CmbCardKind.SelectedIndex = 2 Then
+                SetOptionValue("PGstoreName", txtStoreName.Text)
+                SetOptionValue("PGemployeeName", txtEmployeeName.Text)
+            End If
+            modMain.Option_Check()
+            Cursor.Current = Cursors.Default
+            MesaageSave()
+
+            PnlOptionCard.Visible = False
+        Catch ex As Exception
+            MyMsgBox(ex.Message, "")
+        End Try
+    End Sub
+
+    ' 저장 알림 as on FrmMove: PnlSave shows until Timer1 hides it.
+    Private Sub MesaageSave()
+        PnlSave.Location = New Point(Int(50 * g_dMulty), Int(114 * g_dMulty))
+        PnlSave.Visible = True
+        Timer1.Interval = g_nTimerTime
+        Timer1.Enabled = True
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        PnlSave.Visible = False
+        Timer1.Enabled = False
+    End Sub
+
     Private Sub BtnOptSave_Etc2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         BtnOptSave_Etc_Click(sender, e)
     End Sub

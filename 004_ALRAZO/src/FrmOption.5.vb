@@ -5,9 +5,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class FrmOption
     Inherits System.Windows.Forms.Form
 
-    <DllImport("EVC_SIGN_ADSL.dll", EntryPoint:="RequestApproval2")> _
-    Public Shared Function RequestApproval2(ByVal WorkingDir() As Byte, ByVal P_Addr() As Byte, ByVal P_Port As Integer, ByVal Media As Integer, ByVal RequestMsg() As Byte, ByVal RequestLen As Integer, ByVal RecvMsg() As Byte, ByVal ReadTimeOut As Integer, ByVal ConnectOption As Integer) As Integer
-    End Function
 
    
     Private Function CheckVANData() As Boolean

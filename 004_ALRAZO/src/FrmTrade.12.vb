@@ -154,7 +154,7 @@ Partial Public Class FrmTrade
                 gLineStyle = 0
             End If
 
-            With PrinterControl
+            With New PrinterControl
 
                 .PrinterOpen()
 

@@ -3,6 +3,8 @@ Imports Bluebird.BIP.Printer
 
 Partial Public Class FrmTrade
     Inherits System.Windows.Forms.Form
+    Private Const TAB As String = vbTab
+    Private Shadows Const ENTER As String = vbCr
 
     Private Sub Blue_Print1300_Big()
 

@@ -342,4 +342,75 @@ Partial Public Class FrmTrade
     Private Sub chkOrderClsCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrderClsCode.Click
         Refresh_Trader(txtCCode.Text)
     End Sub
+
+    Private Sub BtnCls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCls.Click, MenuItem3.Click
+        Me.Close()
+    End Sub
+
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+        InputPanel1.Enabled = Not InputPanel1.Enabled
+    End Sub
+
+    Private Sub BtnTxtClear2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTxtClear2.Click
+        txtCName.Text = ""
+        txtCCode.Text = ""
+        txtCName.Focus()
+    End Sub
+
+    ' 매입/매출 switch: the rows found for the other side go; 사업장출고 (MenuItem8) copies 매입 rows.
+    Private Sub CmbGubun_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbGubun.SelectedIndexChanged
+        m_RowCount = 0
+        If DGTradeSearch.DataSource IsNot Nothing Then CType(DGTradeSearch.DataSource, DataTable).Clear()
+        MenuItem8.Enabled = (CmbGubun.SelectedIndex = 0)
+    End Sub
+
+    ' Rows 0 to m_RowCount - 2 are lines; the last row is the total.
+    Private Sub BtnChk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnChk.Click
+        For i As Integer = 0 To m_RowCount - 2
+            DGTradeSearch(i, COL_선택) = IIf(DGTradeSearch(i, COL_선택).ToString = "√", "", "√")
+        Next
+    End Sub
+
+    Private Sub DGTradeSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DGTradeSearch.Click
+        If m_RowCount < 2 Then Exit Sub
+        Dim nRow As Integer = DGTradeSearch.CurrentCell.RowNumber
+        If DGTradeSearch.CurrentCell.ColumnNumber <> COL_선택 OrElse nRow < 0 OrElse nRow > m_RowCount - 2 Then Exit Sub
+        DGTradeSearch(nRow, COL_선택) = IIf(DGTradeSearch(nRow, COL_선택).ToString = "√", "", "√")
+    End Sub
+
+    ' 영수증: the checked lines, in the layout of the chosen printer (FrmOption's printer list).
+    Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
+        Dim bChecked As Boolean = False
+        For i As Integer = 0 To m_RowCount - 2
+            If DGTradeSearch(i, COL_선택).ToString = "√" Then bChecked = True
+        Next
+        If Not bChecked Then
+            MyMsgBox("출력할 내역을 선택 하세요.", "")
+            Exit Sub
+        End If
+        Cursor.Current = Cursors.WaitCursor
+        Select Case CInt(Val(GetOptionValue("Printer", 0)))
+            Case 0 : Blue_print()
+            Case 1, 10 : Blue_Print1300_Big()
+            Case 2 : Blue_Print1300_Box()
+            Case 3 : Blue_Print1300_Box_2Line()
+            Case 4, 5 : Prt_AT970()
+            Case 6, 13 : Prt_STM7100()
+            Case 7, 14 : Prt_STM7100_Out()
+            Case 8 : Prt_Woosim()
+            Case 9 : Prt_Woosim_Out()
+            Case 11 : Prt_MC8800p()
+            Case 12 : Prt_MC8800p_Out()
+            Case 15 : Prt_STM7700()
+            Case 16 : Prt_STM7700_Big()
+            Case 17 : Prt_STM7700_Box()
+            Case 18 : Prt_STM7700_2Line()
+        End Select
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        PnlSelect.Visible = False
+        Timer1.Enabled = False
+    End Sub
 End Class

@@ -231,7 +231,7 @@ Module modTransServer
             ReturnInt = 0
 
             Dim serverEP As IPEndPoint
-            serverEP = New IPEndPoint(IPAddress.Parse("192.168.55.100"), PORT_NUM2)
+            serverEP = New IPEndPoint(IPAddress.Parse(GetOptionValue("BcodeServerIP", "192.168.55.100")), PORT_NUM2)
             tClient = New TcpClient()
 
             tClient.Connect(serverEP)

@@ -45,6 +45,14 @@ namespace PrinterDLL_Net
             RIGHT = 2,
         }
 
+        /// <summary>Values for the TextOptions fields.</summary>
+        public enum PRNT_FONT { A_SPACE_13x24 = 0 }
+        public enum PRNT_EMPHASIZE { EMPHASIZE_ON = 1 }
+        public enum PRNT_DOUBLE_HEIGHT { DOUBLE_HEIGHT_OFF = 0, DOUBLE_HEIGHT_ON = 1 }
+        public enum PRNT_DOUBLE_WIDTH { DOUBLE_WIDTH_ON = 1 }
+        public enum PRNT_JUSTIFICATION { LEFT = 0 }
+        public enum PRNT_LINE_FEED { NO_MORE = 0 }
+
         [StructLayout(LayoutKind.Sequential)]
         public struct TextOptions
         {
@@ -128,7 +136,7 @@ namespace PrinterDLL_Net
         [DllImport("PrinterDll.dll", EntryPoint = "PrnDef_LineFeed", SetLastError = true)]
         internal static extern bool _PrnDef_LineFeed(int LFeed);
 
-        [DllImport("PrinterDll.dll", EntryPoint = "PrnDef_GetMSRData", SetLastError = true)]
+        [DllImport("PrinterDll.dll", EntryPoint = "PrnDef_GetMSRData", SetLastError = true, CharSet = CharSet.Unicode)]
         internal static extern bool _PrnDef_GetMSRData(string MsrData1, string MsrData2, string MsrData3, string MsrJIS4);
 
         [DllImport("PrinterDll.dll", EntryPoint = "PrnDef_BarcodeSend", SetLastError = true)]
