@@ -11,8 +11,8 @@ stubs/TransServer/start.sh
 # The barcode relay's address is a local option (BcodeServerIP): point it at this machine.
 if [ -f $APP/DBS/dbMain.sdf ]; then
   rm -f $APP/Options/Options.txt
-  sqlite3 $APP/DBS/dbMain.sdf "DELETE FROM options WHERE code='BcodeServerIP'; INSERT INTO options (code, detail) VALUES ('BcodeServerIP', '127.0.0.1');"
+  sqlite3 $APP/DBS/dbMain.sdf "DELETE FROM options WHERE code='BcodeServerIP'; INSERT INTO options (code, detail) VALUES ('BcodeServerIP', '${STUB_HOST:-127.0.0.1}');"
 else
-  mkdir -p $APP/Options && echo 'BcodeServerIP|127.0.0.1' > $APP/Options/Options.txt
+  mkdir -p $APP/Options && echo "BcodeServerIP|${STUB_HOST:-127.0.0.1}" > $APP/Options/Options.txt
 fi
 cd $APP && exec mono ALRAZO.exe

@@ -2,9 +2,9 @@
 ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
 export LANG=ko_KR.EUC-KR LC_ALL=ko_KR.EUC-KR MONO_IOMAP=all
 export LD_LIBRARY_PATH="$ROOT/stubs/native/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
-export http_proxy="http://127.0.0.1:${STUB_HTTP_PORT:-8080}" no_proxy=
+export http_proxy="http://${STUB_HOST:-127.0.0.1}:${STUB_HTTP_PORT:-8080}" no_proxy=
 # Xvfb when there is no display
 if [ -z "$DISPLAY" ]; then
-  export DISPLAY=:97
-  [ -e /tmp/.X11-unix/X97 ] || { setsid Xvfb :97 -screen 0 800x600x24 >/dev/null 2>&1 & sleep 1; }
+  export DISPLAY=${STUB_DISPLAY:-:97}
+  [ -e /tmp/.X11-unix/X${DISPLAY#:} ] || { setsid Xvfb $DISPLAY -screen 0 800x600x24 >/dev/null 2>&1 & sleep 1; }
 fi

@@ -4,15 +4,15 @@
 #   start.sh           start what is not running yet
 #   start.sh --fresh   also drop and recreate database erp from schema.sql
 #   start.sh stop      stop both
-# Env: STUB_DB_DIR (/tmp/alrazo-db), STUB_DB_PORT (3307), STUB_HTTP_PORT (8080), STUB_RELAY_PORT (25031).
+# Env: STUB_HOST (127.0.0.1: the loopback address the server binds), STUB_DB_DIR (/tmp/alrazo-db), STUB_DB_PORT (3307), STUB_HTTP_PORT (8080), STUB_RELAY_PORT (25031).
 set -e
 HERE="$(cd "$(dirname "$0")" && pwd)"
 DIR="${STUB_DB_DIR:-/tmp/alrazo-db}"
-export STUB_DB_PORT="${STUB_DB_PORT:-3307}" STUB_HTTP_PORT="${STUB_HTTP_PORT:-8080}" STUB_RELAY_PORT="${STUB_RELAY_PORT:-25031}"
+export STUB_HOST="${STUB_HOST:-127.0.0.1}" STUB_DB_PORT="${STUB_DB_PORT:-3307}" STUB_HTTP_PORT="${STUB_HTTP_PORT:-8080}" STUB_RELAY_PORT="${STUB_RELAY_PORT:-25031}"
 SOCK="$DIR/mysqld.sock"
 SQL="mariadb --socket=$SOCK -uroot"
 
-answers() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+answers() { (exec 3<>"/dev/tcp/$STUB_HOST/$1") 2>/dev/null; }
 wait_for() { for _ in $(seq 1 "$2"); do "$1" && return 0; sleep 0.5; done; echo "start.sh: $3 did not come up" >&2; return 1; }
 db_up() { mariadb-admin --socket="$SOCK" -uroot ping >/dev/null 2>&1; }
 srv_up() { answers 50004 && answers "$STUB_HTTP_PORT" && answers "$STUB_RELAY_PORT"; }
