@@ -24,8 +24,10 @@ EXPORT intptr_t CreateMutexW(void *attributes, int initialOwner, const char *nam
     int fd;
     last_error = 0;
     if (!name) return 1; /* an unnamed mutex is never shared */
-    snprintf(path, sizeof path, "/tmp/coredll-mutex-%s", name);
-    for (p = path + 19; *p; p++)
+    const char *dir = getenv("TMPDIR") ? getenv("TMPDIR") : "/tmp";
+    int n = snprintf(path, sizeof path, "%s/coredll-mutex-", dir);
+    snprintf(path + n, sizeof path - n, "%s", name);
+    for (p = path + n; *p; p++)
         if (*p == '/') *p = '_';
     if ((fd = open(path, O_RDWR | O_CREAT | O_CLOEXEC, 0666)) < 0) return 0;
     last_error = flock(fd, LOCK_EX | LOCK_NB) ? ERROR_ALREADY_EXISTS : 0;
