@@ -849,7 +849,7 @@ Public Class FrmSilsa
     Private Sub btnStoreSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStoreSave.Click
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-        If Me.DGProductStore(Me.DGProductStore.CurrentRowIndex, COL_상품관리번호).ToString() = "2" Then
+        If Me.DGProductStore.CurrentRowIndex >= 0 AndAlso Me.DGProductStore(Me.DGProductStore.CurrentRowIndex, COL_상품관리번호).ToString() = "2" Then
             Me.Save_Silsa_Set()
         Else
             Me.Save_Silsa()
@@ -967,7 +967,7 @@ Public Class FrmSilsa
                 Me.DGStore.Focus()
 
             Case FrmNum.ResultActions.ActionSave
-                If Me.DGProductStore(Me.DGProductStore.CurrentRowIndex, COL_상품관리번호).ToString() = "2" Then
+                If Me.DGProductStore.CurrentRowIndex >= 0 AndAlso Me.DGProductStore(Me.DGProductStore.CurrentRowIndex, COL_상품관리번호).ToString() = "2" Then
                     Me.Save_Silsa_Set()
                 Else
                     Me.Save_Silsa()
