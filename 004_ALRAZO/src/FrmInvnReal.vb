@@ -634,7 +634,7 @@ Public Class FrmInvnReal
             iLastLength = ModWoosim.WoosimPrt.SaveSpool("창  고: " & CmbStore.Text & Chr(10), 0, True)
             iLastLength = ModWoosim.WoosimPrt.SaveSpool("분  류: " & CmbBunru.Text & Chr(10), 0, True)
             iLastLength = ModWoosim.WoosimPrt.SaveSpool("================================" & Chr(10), 0, True)
-            iLastLength = ModWoosim.WoosimPrt.SaveSpool("     정 보" & Chr(10), 2, False)
+            iLastLength = ModWoosim.WoosimPrt.SaveSpool("     내 역" & Chr(10), 2, False)
             iLastLength = ModWoosim.WoosimPrt.SaveSpool("================================" & Chr(10), 0, True)
 
             iLastLength = ModWoosim.WoosimPrt.SaveSpool("상품명                    현재고" & Chr(10), 0, True)

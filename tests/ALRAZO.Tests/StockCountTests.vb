@@ -15,6 +15,8 @@ Public Class StockCountTests
                    "INSERT INTO product_d (pcode, ocode, buyprice, saleprice) VALUES ('P1', 1, 800, 1000), ('P2', 1, 1500, 2000);" &
                    "INSERT INTO invn_real VALUES (1, 2, 'P1', 30), (1, 2, 'P2', 40), (1, 3, 'P1', 7), (1, 3, 'P2', 0);" &
                    "INSERT INTO customer (code, compname, part, ocode, con_sale) VALUES ('C1', '가나상회', '1', 1, 1), ('C2', '다라상회', '1', 1, 0)")
+        OPT_SHOW_INVN_REAL = True
+        OPT_FRMRPT_INVNCHK = True
         SetOptionValue("MyStore", 2)
         SetOptionValue("SilsaQtyType", If(qtyAdd, 1, 0))
         Option_Check()
@@ -41,7 +43,7 @@ Public Class StockCountTests
         CType(c("btnStoreSave"), Button).PerformClick()
     End Sub
 
-    ''' <summary>The grid's rows as "name|count|stock|pcode".</summary>
+    ''' <summary>The grid's rows, the given columns of each joined by "|".</summary>
     Friend Shared Function GridRows(ByVal dg As DataGrid, ParamArray cols() As Integer) As String()
         Return CType(dg.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", cols.Select(Function(c) CStr(r(c))))).ToArray()
     End Function
