@@ -96,7 +96,6 @@ Partial Public Class FrmTrade
                 sSeo = scsTmp(2)
                 sGu = scsTmp(3)
                 sGuBar = scsTmp(4)
-                iQty = Val(scsTmp(7))
                 ' With offsetting on, the balance is sale minus buy. Example: sale 100,000 and buy
                 ' 30,000 give 70,000. Otherwise index 0 uses curn_baln_buy and any other index
                 ' uses curn_baln_sale.

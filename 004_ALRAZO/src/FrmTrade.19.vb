@@ -116,7 +116,7 @@ Partial Public Class FrmTrade
 		rCCodeDate = fm.DateTimePicker.Value.ToString("yyyy-MM-dd")
 		rNote = fm.DateTimePicker.Value.ToString("yyMMdd")
 
-		If Format(rCCodeDate, "yyyymm") <= GetOptValSvr("BoltUpDate", "000000") Then
+		If fm.DateTimePicker.Value.ToString("yyyyMM") <= GetOptValSvr("BoltUpDate", "000000") Then
 			System.Windows.Forms.MessageBox.Show("마감된 월이기 때문에 전표를 변경,등록 및 삭제할 수 없습니다." & vbCrLf & "처리를 위해선 [마감해제]를 해야 합니다.")
 			Exit Sub
 		End If
@@ -345,6 +345,28 @@ Partial Public Class FrmTrade
 
     Private Sub BtnCls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCls.Click, MenuItem3.Click
         Me.Close()
+    End Sub
+
+    ' 기초관리 / 등록관리 / 처리내역: this screen closes and the chosen one opens, as FrmInput's menus do.
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+        Close()
+        Cursor.Current = Cursors.WaitCursor
+        Dim infoForm As New FrmInfo
+        infoForm.Show()
+    End Sub
+
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+        Close()
+        Cursor.Current = Cursors.WaitCursor
+        Dim inputForm As New FrmInput
+        inputForm.Show()
+    End Sub
+
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+        Close()
+        Cursor.Current = Cursors.WaitCursor
+        Dim tradeInfoForm As New FrmTradeInfo
+        tradeInfoForm.Show()
     End Sub
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click

@@ -55,7 +55,10 @@ Partial Public Class FrmTrade
             MyMsgBox("통신 상태가 좋지 못합니다.", "")
             Return 0
         End If
-        If sRtn = "s" Then Return 0
+        If sRtn = "s" Then
+            MyMsgBox("검색된 내역이 없습니다.", "")
+            Return 0
+        End If
         MakeDbGrid(DG1, dt, sRtn.Substring(1))
 
         ' 합계 행: 수량과 금액 열의 합
@@ -69,6 +72,12 @@ Partial Public Class FrmTrade
             drSum(nCol) = dSum.ToString
         Next
         dt.Rows.Add(drSum)
+
+        ' 조회 알림(PnlSelect): Timer1 이 g_nTimerTime 뒤에 내린다.
+        PnlSelect.Location = New Point(Int(50 * g_dMulty), Int(114 * g_dMulty))
+        PnlSelect.Visible = True
+        Timer1.Interval = g_nTimerTime
+        Timer1.Enabled = True
         Return dt.Rows.Count
     End Function
 
