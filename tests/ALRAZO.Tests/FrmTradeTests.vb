@@ -160,10 +160,9 @@ Public Class FrmTradeTests
         For Each day As Date In {closed, Now.Date}
             Dim d As Date = day
             Ui.OnModal = Function(m As Form)
-                             Dim dlg = TryCast(m, FrmCopyData_Date)
-                             If dlg Is Nothing OrElse dlg.DialogResult = DialogResult.OK Then Return dlg IsNot Nothing
-                             dlg.DateTimePicker.Value = d
-                             dlg.DialogResult = DialogResult.OK
+                             If TypeOf m IsNot FrmCopyData_Date Then Return False
+                             CType(m, FrmCopyData_Date).DateTimePicker.Value = d
+                             m.DialogResult = DialogResult.OK
                              Return True
                          End Function
             Ui.Run(Sub() f.MenuItem8.PerformClick())
