@@ -22,7 +22,7 @@ Module ModDBFuncSVR
                     GetSQLScalaSvr = sResult.Substring(1).Split(ControlChars.Cr)(0)
                     Exit Function
                 End If
-                GetSQLScalaSvr = sResult.Substring(1, pos)
+                GetSQLScalaSvr = sResult.Substring(1, pos - 1)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message + vbCrLf + sSQL, "GetSQLScalaSvr Error!")

@@ -52,6 +52,26 @@ Public Class LocalDbTests
     End Sub
 
     <Fact>
+    Public Sub SavedOptionsReachTheirOptOnOptionCheck()
+        FreshDb()
+        SetOptionValue("CmbPda", 2)
+        SetOptionValue("SelectBoxUse", True)
+        SetOptionValue("PrintTitle", "거래명세표")
+        SetOptionValue("SilsaQtyType", 1)
+        Option_Check()
+        Assert.Equal(2, OPT_iPDAKind)
+        Assert.Equal("True", OPT_BoxUse)
+        Assert.Equal("거래명세표", OPT_PrtTitle)
+        Assert.True(OPT_isSilsaQtyAdd)
+        FreshDb()
+        Option_Check()
+        Assert.Equal(0, OPT_iPDAKind)
+        Assert.Equal("False", OPT_BoxUse)
+        Assert.Equal("영 수 증", OPT_PrtTitle)
+        Assert.False(OPT_isSilsaQtyAdd)
+    End Sub
+
+    <Fact>
     Public Sub OptionWithoutDatabaseGivesItsDefault()
         If Directory.Exists(APP_Path & "/DBS") Then Directory.Delete(APP_Path & "/DBS", True)
         SetOptionValue("CmbOS", 1)

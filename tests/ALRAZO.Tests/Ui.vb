@@ -40,7 +40,9 @@ Public NotInheritable Class Ui
                                   AddHandler timer.Tick, AddressOf AnswerModals
                                   timer.Start()
                                   ready.Set()
-                                  Application.Run()
+                                  Do  ' the program's Application.Exit ends a message loop: start the next one
+                                      Application.Run()
+                                  Loop
                               End Sub)
         uiThread.IsBackground = True
         uiThread.SetApartmentState(ApartmentState.STA)
