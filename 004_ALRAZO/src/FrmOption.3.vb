@@ -395,10 +395,10 @@ Partial Public Class FrmOption
             ChkKeyNum.Checked = CBool(GetOptionValue("KeyNumView", "False"))
             ChkEnterSave.Checked = CBool(GetOptionValue("KeyNumEnterSave", "False"))
             chkCDMACnn.Checked = CBool(GetOptionValue("chkCDMACnn", "False"))
-            ' Set without its CheckStateChanged, which would ask again and connect at once.
-            RemoveHandler chkCDMACnnOmnia.CheckStateChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
+            ' Set without its CheckedChanged, which would ask again and connect at once.
+            RemoveHandler chkCDMACnnOmnia.CheckedChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
             chkCDMACnnOmnia.Checked = CBool(GetOptionValue("chkCDMACnnOmnia", "False"))
-            AddHandler chkCDMACnnOmnia.CheckStateChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
+            AddHandler chkCDMACnnOmnia.CheckedChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
             chkCDMACnn.Enabled = Not chkCDMACnnOmnia.Checked
             ChkConPriceView.Checked = CBool(GetOptionValue("ChkConPriceView", "False"))
             chkSkipSendResult.Checked = CBool(GetOptionValue("chkAutoReTrnas", "False"))
@@ -421,6 +421,8 @@ Partial Public Class FrmOption
             TxtCardMemo.Text = GetOptionValue("CardPrtMemo", "")
             TxtDanNO.Text = GetOptionValue("DanNO", "")
             TxtOfficeCompNo.Text = GetOptionValue("OfficeCompNo", "")
+            ' 인증한 사업자번호가 없으면 로그인 사업장의 사업자번호
+            If TxtOfficeCompNo.Text = "" Then TxtOfficeCompNo.Text = GetOfficeCompSN()
             FillOptCombo(CmbCardKind, "CardKind", "0", "선택안함", "VAN", "PG")
         Catch ex As Exception
             MyMsgBox(ex.Message, "")

@@ -378,7 +378,7 @@ Partial Public Class FrmOption
     ''' CDMA Omnia 옵션 체크 해제 Validation
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub chkCDMACnnOmnia_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkCDMACnnOmnia.CheckStateChanged
+    Private Sub chkCDMACnnOmnia_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkCDMACnnOmnia.CheckedChanged
         If chkCDMACnnOmnia.Checked Then
             If Not MyYesNoMsgBox("PDA기종이 옴니아인 경우만 적용되는 옵션입니다." & vbNewLine & "타기종인 경우 설정시 오류가 발생합니다." & vbNewLine & "정말 설정하시겠습니까?", "") Then
                 ' Unchecking here raises this handler again, which takes the Else branch and
