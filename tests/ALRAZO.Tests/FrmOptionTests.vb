@@ -192,7 +192,11 @@ Public Class FrmOptionTests
         Assert.True(Ui.MessageShown("정상 인증된 단말기입니다."))
         Assert.Equal("DPT0A12345 1234567890", GetOptionValue("DanNO", "") & " " & GetOptionValue("OfficeCompNo", ""))
         Assert.False(C("btnCert").Enabled)
+        Click(f.BtnOptSave)
+        Assert.Equal("DPT0A12345", OPT_DanNum)
         Ui.Run(Sub() f.Close())
+        LocalDbTests.FreshDb()
+        Option_Check()
     End Sub
 
     <Fact>
