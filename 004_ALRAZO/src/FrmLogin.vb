@@ -145,6 +145,7 @@ Public Class FrmLogin
         Dim retStr As String
         myStream = New System.IO.StreamReader(myHttp.GetResponse().GetResponseStream)
         myLine = myStream.ReadToEnd
+        myStream.Close()
         retStr = ""
 
         Try
