@@ -257,7 +257,8 @@ Partial Public Class FrmInput
         ' holds tab-separated fields in SELECT order.
         If sRet.Substring(0, 1) <> "e" Then
             sRet = sRet.Substring(1)
-            split = sRet.Split(ControlChars.Tab)
+            ' No row (no customer chosen yet) reads as limit 0: nothing to check.
+            split = (sRet & vbTab & vbTab).Split(ControlChars.Tab)
             limitBaln = Val(split(0)) 'limitbaln
 
             ' Sales check the sales balance and purchases the purchase balance; for orders the

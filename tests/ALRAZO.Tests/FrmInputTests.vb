@@ -1,0 +1,159 @@
+Imports System.IO
+
+''' <summary>등록관리 FrmInput: sales and purchase slips, their sending, printing and the screens it opens.</summary>
+Public Class FrmInputTests
+    Private Shared ReadOnly Slip As String = Format(Now, "yyMMdd") & "0001" & "01"
+
+    ' Store 1 of office 1; customers C1 가나상회 (VAT added, taxmode 2) and C2 다라마트 (no VAT); products
+    ' P1 사과 (10 a box, taxable) and P2 배 (tax free) with stock in store 1. svrOpts: server options rows.
+    Private Shared Sub Seed(Optional ByVal svrOpts As String = "")
+        Behind.Login()
+        Behind.Clear("office", "local_user", "storehouse", "office_store", "customer", "product_m", "product_d", "invn_real",
+                     "sale", "buy", "receive", "ordbook_m", "ordbook_d", "special_price", "event_price", "multy_price",
+                     "pclass", "pclsdc", "ordertime", "options", "sign_img")
+        Behind.Sql("DROP TRIGGER IF EXISTS lose_line;" &
+                   "INSERT INTO office (code, compname, ceoname, compsn) VALUES (1, '본사상사', '김대표', '123-45-67890');" &
+                   "INSERT INTO local_user (code, ocode, name) VALUES ('01', 1, '홍길동');" &
+                   "INSERT INTO storehouse (code, name) VALUES (1, '본창고');" &
+                   "INSERT INTO office_store VALUES (1, 1);" &
+                   "INSERT INTO customer (code, compname, ceoname, part, ocode, taxmode) VALUES ('C1', '가나상회', '이사장', '2', 1, 2), ('C2', '다라마트', '박사장', '2', 1, 0);" &
+                   "INSERT INTO product_m (code, name, norm, packqnt, taxmode, bcode, classcode) VALUES ('P1', '사과', '1kg', 10, 1, '880001', 'S1'), ('P2', '배', '5kg', 0, 0, '880002', 'S1');" &
+                   "INSERT INTO product_d (pcode, ocode, buyprice, saleprice) VALUES ('P1', 1, 700, 1000), ('P2', 1, 1500, 2000);" &
+                   "INSERT INTO invn_real VALUES (1, 1, 'P1', 100), (1, 1, 'P2', 50)" &
+                   If(svrOpts = "", "", ";INSERT INTO options VALUES " & svrOpts))
+        g_Product = New ProductData
+        g_Customer = New CustomerData
+        SetRegeditValue("FrmInput_cbDate", 0)
+        Option_Check()
+        GetSvrOptions()
+        Option_Value()
+        If File.Exists(APP_Path & "/FrmInput_Select.txt") Then File.Delete(APP_Path & "/FrmInput_Select.txt")
+    End Sub
+
+    ''' <summary>Opens 등록관리 as FrmMain does, on page (0 주문, 1 매입, 2 매출).</summary>
+    Private Shared Function Open(Optional ByVal page As Integer = 2) As FrmInput
+        SetOptionValue("inputopenpage", page)
+        Return Ui.Run(Function()
+                          Dim x As New FrmInput
+                          x.Show()
+                          Return x
+                      End Function)
+    End Function
+
+    ''' <summary>Picks the customer by name and adds each product (name, boxes, pieces) as a line.</summary>
+    Private Shared Sub Lines(ByVal f As FrmInput, ByVal cust As String, ByVal ParamArray prods() As String)
+        Ui.Run(Sub()
+                   f.txtCName.Text = cust
+                   f.BtnCustom.PerformClick()
+                   For i As Integer = 0 To prods.Length - 1 Step 3
+                       f.txtPName.Text = prods(i)
+                       f.BtnProduct.PerformClick()
+                       f.TxtBoxQnt.Text = prods(i + 1)
+                       f.txtQty.Text = prods(i + 2)
+                       f.BtnSave.PerformClick()
+                   Next
+               End Sub)
+    End Sub
+
+    Private Shared Function Grid(ByVal f As FrmInput) As DataTable
+        Return CType(f.DGTrade.DataSource, DataTable)
+    End Function
+
+    ' Column c of every line, joined by "|".
+    Private Shared Function Col(ByVal f As FrmInput, ByVal c As Integer) As String
+        Return Ui.Run(Function() String.Join("|", Grid(f).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(c)))))
+    End Function
+
+    <Fact>
+    Public Sub OpenSetsThePageAndReloadsTheUnsentSlip()
+        Seed()
+        Dim f = Open(1)
+        Ui.Run(Sub()
+                   Assert.Equal(enmBuySellGubun.BSG_매입, g_eBSG)
+                   Assert.Equal("1 본창고", CStr(f.cbStorage.SelectedItem))
+                   Assert.Equal("Trader", f.DGTrade.TableStyles(0).MappingName)
+                   Assert.Equal(Today, f.dtPDate.Value.Date)
+               End Sub)
+        Lines(f, "가나", "사과", "0", "2", "배", "0", "3")
+        Ui.Run(Sub() f.BtnCls.PerformClick())
+
+        ' opened on the 매출 page, it comes back on 매입 with the customer and both lines of the unsent slip
+        f = Open(2)
+        Assert.Equal("사과|배", Col(f, 2))
+        Ui.Run(Sub()
+                   Assert.Equal(1, f.i_cbWhere.SelectedIndex)
+                   Assert.Equal("C1", f.txtCcode.Text)
+                   Assert.Equal("6,040", f.TxtTotal.Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    ''' <summary>Rows of each FrmInputResult (전표등록확인) shown: "상품명=수량|..." and its PDA total.</summary>
+    Private Shared Function History() As List(Of String)
+        Dim seen As New List(Of String)
+        Ui.OnModal = Function(m)
+                         Dim r = TryCast(m, FrmInputResult)
+                         If r IsNot Nothing AndAlso r.Tag Is Nothing Then
+                             r.Tag = "seen"
+                             seen.Add(String.Join("|", CType(r.DGResult.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) x(1) & "=" & x(2))) & " " & r.LabTotal.Text)
+                         End If
+                         Return False
+                     End Function
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub SaleAndPurchaseGoToTheServerPrintAndComeBackInTheHistory()
+        Seed()
+        SetOptionValue("Printer", enmPrinterTYpe.PT_SIMUL_BLUE)   ' 주문개발양식01: 매출 대(Big) 양식, 매입 입고증
+        Dim seen = History()
+        Dim printed As New List(Of String)
+        Dim f = Open()
+        For Each page As Integer In {2, 1}
+            Ui.Run(Sub() f.i_cbWhere.SelectedIndex = page)
+            Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+            Dim pf = Behind.NewPrintFile()
+            Ui.Run(Sub() f.BtnPnt.PerformClick())
+            printed.Add(Behind.Printed(pf))
+            Assert.Equal(0, Grid(f).Rows.Count)
+        Next
+        Ui.Run(Sub() f.Close())
+
+        ' one new slip number per slip; 1 box of 10 + 2 = 12 pieces; 10% VAT on 사과 only (배 is tax free)
+        Dim T As String = vbTab
+        Assert.Equal({Slip & T & "P1" & T & "1" & T & "2" & T & "12" & T & "1000" & T & "12000" & T & "1200" & T & "13200",
+                      Slip & T & "P2" & T & "0" & T & "3" & T & "3" & T & "2000" & T & "6000" & T & "0" & T & "6000"},
+                     Behind.Rows("SELECT deallistno, pcode, boxqnt, piceqnt, qnt, price, amount, vat, total FROM sale ORDER BY code"))
+        Assert.Equal({Slip & T & "P1" & T & "12" & T & "700" & T & "9240", Slip & T & "P2" & T & "3" & T & "1500" & T & "4500"},
+                     Behind.Rows("SELECT deallistno, pcode, qnt, price, total FROM buy ORDER BY code"))
+        Assert.Equal({"19200" & T & "13740"}, Behind.Rows("SELECT curn_baln_sale, curn_baln_buy FROM customer WHERE code = 'C1'"))
+        ' the server's lines come back in 전표등록확인 (newest first), as many as the PDA sent
+        Assert.Equal({"배=3|사과=12|=15 PDA 2건 19,200", "배=3|사과=12|=15 PDA 2건 13,740"}, seen)
+        Assert.Contains("사과                12     1,000", printed(0))
+        Assert.Contains("판매합계( 2건):           19,200", printed(0))
+        Assert.Contains("입 고 증", printed(1))
+        Assert.Contains("입고합계( 2건):           13,740", printed(1))
+    End Sub
+
+    <Fact>
+    Public Sub MistakesTheScreenChecksGiveTheirMessages()
+        Seed()
+        Dim f = Open()
+        Ui.Run(Sub()
+                   f.BtnSend.PerformClick()
+                   f.BtnSave.PerformClick()
+                   f.BtnProduct.PerformClick()
+                   f.txtCName.Text = "가나"
+                   f.BtnCustom.PerformClick()
+                   f.BtnSave.PerformClick()
+                   f.txtPName.Text = "사과"
+                   f.BtnProduct.PerformClick()
+                   f.txtQty.Text = "0"
+                   f.BtnSave.PerformClick()
+                   f.BtnSend.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.Equal({"전송 데이타가 없습니다.", "먼저 거래처를 검색해 주십시요", "거래처를 먼저 선택해 주세요", "먼저 상품을 검색해 주십시요",
+                      "수량을 정확히 입력하세요.", "전송 데이타가 없습니다."}, Ui.Messages)
+    End Sub
+End Class
