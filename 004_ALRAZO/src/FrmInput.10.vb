@@ -280,7 +280,7 @@ Partial Public Class FrmInput
 
         ' Room left is limit minus current balance minus this slip, e.g. 1,000,000 - 700,000 -
         ' 400,000 = -100,000, which blocks input.
-        preBaln = limitBaln - curBaln - Val(TxtTotal.Text)
+        preBaln = limitBaln - curBaln - Val(Replace(TxtTotal.Text, ",", ""))
 
         ' A limit of 0 means no limit, so the check never blocks that customer.
         If preBaln < 0 And Val(limitBaln) <> 0 Then

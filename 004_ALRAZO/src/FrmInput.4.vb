@@ -178,8 +178,6 @@ Partial Public Class FrmInput
 
             dataset.Tables.Add(dt)
             DG1.DataSource = dt
-            ' As on the terminal's grid, no empty new row: an empty slip has no visible row.
-            dt.DefaultView.AllowNew = False
             DG_Degign(DG1)
 
             CreateStyleTrader(DG1)

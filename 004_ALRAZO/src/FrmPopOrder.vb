@@ -44,6 +44,8 @@ Public Class FrmPopOrder
             dt.Columns.Add(New DataColumn("주문일자", GetType(String)))
             dt.Columns.Add(New DataColumn("주문메모", GetType(String)))
             DG1.DataSource = dt
+            ' No empty new row, as on the terminal's grid: RowSelect reads every visible row.
+            dt.DefaultView.AllowNew = False
             Call DG_Degign(DG1)
             Call CreateStyleOrder(DG1)
             dt.Clear()
@@ -249,6 +251,7 @@ Public Class FrmPopOrder
                 Call MakeDbGrid(Me.DGOrderBook, dTable1, sRtString)  'DB Grid 만들기
 
                 DG1.DataSource = dTable1
+                dTable1.DefaultView.AllowNew = False
                 Call DG_Degign(DG1)        '디비그리드 디자인
                 Call CreateStyleOrder(DG1)     '그리드 스타일 생성
 

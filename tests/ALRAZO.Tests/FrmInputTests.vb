@@ -140,7 +140,7 @@ Public Class FrmInputTests
         Seed()
         Dim f = Open()
         Ui.Run(Sub()
-                   f.BtnSend.PerformClick()
+                   f.BtnSend.PerformClick()     ' nothing to send and no customer: no limit to check
                    f.BtnSave.PerformClick()
                    f.BtnProduct.PerformClick()
                    f.txtCName.Text = "가나"
@@ -150,10 +150,79 @@ Public Class FrmInputTests
                    f.BtnProduct.PerformClick()
                    f.txtQty.Text = "0"
                    f.BtnSave.PerformClick()
-                   f.BtnSend.PerformClick()
                    f.Close()
                End Sub)
-        Assert.Equal({"전송 데이타가 없습니다.", "먼저 거래처를 검색해 주십시요", "거래처를 먼저 선택해 주세요", "먼저 상품을 검색해 주십시요",
-                      "수량을 정확히 입력하세요.", "전송 데이타가 없습니다."}, Ui.Messages)
+        Assert.Equal({"먼저 거래처를 검색해 주십시요", "거래처를 먼저 선택해 주세요", "먼저 상품을 검색해 주십시요", "수량을 정확히 입력하세요."}, Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LimitsStopTheSlip()
+        Seed()
+        ' 한도: limit 20,000 with 5,000 owed leaves room for less than the 19,200 slip; limit 0 is no limit
+        Behind.Sql("UPDATE customer SET limitbaln = 20000, curn_baln_sale = 5000, curn_baln_buy = 30000")
+        Dim f = Open()
+        Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+        Ui.Run(Sub() f.BtnSend.PerformClick())
+        Assert.Equal({"가나상회의 한도(20000)가 초과되어 더 이상 자료를 입력할 수 없습니다."}, Ui.Messages)
+        Assert.Empty(Behind.Rows("SELECT code FROM sale"))
+        Behind.Sql("UPDATE customer SET limitbaln = 0")
+        Ui.Run(Sub() f.BtnSend.PerformClick())
+        Assert.Equal(2, Behind.Rows("SELECT code FROM sale").Length)
+
+        ' 수/발주 제한시간: these users cannot order a product of a class whose order window is now
+        g_sLogginID = "jegocs_salesuser01"
+        Behind.Sql("INSERT INTO pclass VALUES ('T1', '과일', 0, '01000000'), ('S1', '국산과일', 1, '01010000');" &
+                   "INSERT INTO ordertime VALUES ('T1', '00:00', '23:59')")
+        Ui.Run(Sub()
+                   f.i_cbWhere.SelectedIndex = 0
+                   f.txtCName.Text = "가나"
+                   f.BtnCustom.PerformClick()
+                   f.txtPName.Text = "사과"
+                   f.BtnProduct.PerformClick()
+                   f.BtnSave.PerformClick()
+                   Assert.Equal(0, Grid(f).Rows.Count)
+                   f.Close()
+               End Sub)
+        Assert.StartsWith("해당 상품은 수/발주 제한시간에 포함되어 등록 할 수 없습니다." & vbNewLine & vbNewLine & "제한시간 : 00:00 ~ 23:59", Ui.Messages.Last)
+    End Sub
+
+    <Fact>
+    Public Sub OrdersAreSentAndTurnedIntoASaleSlip()
+        Seed()
+        Dim due As Date = Today.AddDays(2)
+        Dim seen = History()
+        Dim f = Open(0)
+        Ui.Run(Sub() f.dtPDate.Value = due)
+        Lines(f, "가나", "사과", "0", "5", "배", "0", "2")
+        Ui.Run(Sub() f.BtnSend.PerformClick())
+        Dim T As String = vbTab
+        Dim ordno As String = Behind.Rows("SELECT MAX(ordno) FROM ordbook_m")(0)
+        Assert.Equal({"1" & T & "C1" & T & Format(Now, "yyyy-MM-dd") & T & Format(due, "yyyy-MM-dd") & T & "01"},
+                     Behind.Rows("SELECT part, ccode, orddate, deldate, regucode FROM ordbook_m"))
+        Assert.Equal({"P1" & T & "5" & T & "1000", "P2" & T & "2" & T & "2000"}, Behind.Rows("SELECT pcode, ordqnt, price FROM ordbook_d ORDER BY seq"))
+        Assert.Equal({"사과=5|배=2|=7 PDA 2건 9,000"}, seen)
+
+        ' 수주 on the sale page: the order due that day, chosen in FrmPopOrder, becomes the slip's lines
+        Ui.OnModal = Function(m)
+                         Dim p = TryCast(m, FrmPopOrder)
+                         If p Is Nothing Then Return False
+                         p.DTdate1.Value = due
+                         p.BtnSelect.PerformClick()
+                         p.DGOrderBook(0, 0) = "√"
+                         p.btnOK.PerformClick()
+                         Return True
+                     End Function
+        Ui.Run(Sub()
+                   f.i_cbWhere.SelectedIndex = 2
+                   f.txtCName.Text = "가나"
+                   f.BtnCustom.PerformClick()
+                   f.MenuItem8.PerformClick()
+               End Sub)
+        Assert.Equal("사과|배", Col(f, 2))
+        Assert.Equal("5|2", Col(f, 6))
+        Ui.Run(Sub()
+                   Assert.Equal("9,500", f.TxtTotal.Text)
+                   f.Close()
+               End Sub)
     End Sub
 End Class
