@@ -225,4 +225,139 @@ Public Class FrmInputTests
                    f.Close()
                End Sub)
     End Sub
+
+    ' The button of form f (at any depth) whose text is t.
+    Private Shared Function Btn(ByVal c As Control, ByVal t As String) As Button
+        For Each x As Control In c.Controls
+            If TypeOf x Is Button AndAlso x.Text = t Then Return CType(x, Button)
+            Dim b = Btn(x, t)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    ' Answers FrmChoSung with the initial cho.
+    Private Shared Sub ChooseInitial(ByVal cho As String)
+        Ui.OnModal = Function(m)
+                         If Not TypeOf m Is FrmChoSung Then Return False
+                         Btn(m, cho).PerformClick()
+                         Return True
+                     End Function
+    End Sub
+
+    <Fact>
+    Public Sub CustomerAndProductByInitialWithBoxesPlusMinusAndDelete()
+        Seed()
+        Dim f = Open()
+        ChooseInitial("ㄷ")
+        Ui.Run(Sub() f.BtnChoSel01.PerformClick())
+        ChooseInitial("ㅅ")
+        Ui.Run(Sub()
+                   Assert.Equal("C2", f.txtCcode.Text)
+                   Assert.Equal("다라마트", f.txtCName.Text)
+                   f.BtnChoSel02.PerformClick()
+                   Assert.Equal("P1", f.txtPCode.Text)
+                   f.BtnPlus.PerformClick()
+                   f.BtnPlus.PerformClick()
+                   f.BtnMinus.PerformClick()
+                   f.TxtBoxQnt.Text = "1"
+                   f.BtnSave.PerformClick()
+                   f.txtPName.Text = "배"
+                   f.BtnProduct.PerformClick()
+                   f.txtQty.Text = "3"
+                   f.BtnSave.PerformClick()
+                   ' 1 box of 10 and 2 pieces of 사과, 3 of 배; C2 pays no VAT
+                   Assert.Equal("18,000", f.TxtTotal.Text)
+                   Assert.Equal("15", f.TxtTotQty.Text)
+               End Sub)
+        Assert.Equal("1|0", Col(f, 4))
+        Assert.Equal("2|3", Col(f, 5))
+        Assert.Equal("12|3", Col(f, 6))
+
+        ' 삭제: the checked line goes, the other stays and the total follows
+        Ui.Run(Sub()
+                   f.BtnChk.PerformClick()
+                   f.DGTrade(1, 0) = ""
+                   f.BtnDel.PerformClick()
+                   Assert.True(f.PnlDel.Visible)
+                   Assert.Equal("6,000", f.TxtTotal.Text)
+               End Sub)
+        Assert.Equal("배", Col(f, 2))
+        Ui.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub PricesAndDiscountsFollowTheCustomerAndProduct()
+        Seed("('행사단가사용', '1')")
+        SetOptionValue("ChkCusDC", True)
+        SetOptionValue("UseMultyPrice", True)
+        Option_Check()
+        Dim d As String = Format(Now, "yyyy-MM-dd")
+        Behind.Sql("UPDATE customer SET saledc = 10 WHERE code = 'C1';" &
+                   "UPDATE customer SET multypriceno = 1 WHERE code = 'C2';" &
+                   "INSERT INTO special_price (pcode, ccode, part, amount) VALUES ('P2', 'C1', 1, 1800);" &
+                   "INSERT INTO event_price (ocode, pcode, ccode, sdate, edate, price) VALUES (1, 'P1', 'C2', '" & d & "', '" & d & "', 800);" &
+                   "INSERT INTO multy_price (pcode, ocode, part, pseq, price, pricetype) VALUES ('P2', 1, 1, 1, 90, 2);" &
+                   "INSERT INTO pclsdc VALUES ('C2', 'S1', 5)")
+        Dim f = Open()
+        Dim shown As New List(Of String)
+        For Each c In {"가나", "다라"}
+            For Each p In {"사과", "배"}
+                Ui.Run(Sub()
+                           If f.txtCName.Text <> c Then f.txtCName.Text = c : f.BtnCustom.PerformClick()
+                           f.txtPName.Text = p
+                           f.BtnProduct.PerformClick()
+                           f.txtQty.Text = "2"
+                           shown.Add(f.LabDan.Text & " " & f.TxtPrice.Text & " " & f.TxtDC.Text)
+                       End Sub)
+            Next
+        Next
+        Ui.Run(Sub() f.Close())
+        ' 가나상회: its 10% on 사과 (2 x 1,000 + VAT), 특별단가 on 배 with no discount;
+        ' 다라마트: 행사가 on 사과, 다중단가 (90% of 2,000) on 배 with its class's 5%
+        Assert.Equal({"기본 1000 220", "특별 1800 ", "행사 800 ", "다중 1800 180"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub FocusOnTheQuantityAndPriceBoxesOpensTheNumberPad()
+        Seed()
+        Dim f = Open()
+        Lines(f, "가나")
+        Dim focus As Reflection.MethodInfo = GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim keys As String = ""
+        Ui.OnModal = Function(m)
+                         Dim pad = TryCast(m, FrmNum)
+                         If pad Is Nothing Then Return False
+                         For Each k As Char In keys.TrimEnd("="c)
+                             Btn(pad, k).PerformClick()
+                         Next
+                         If keys.EndsWith("=") Then pad.BtnSave.PerformClick() Else pad.BtnApply.PerformClick()
+                         Return True
+                     End Function
+        Ui.Run(Sub()
+                   f.txtPName.Text = "사과"
+                   f.BtnProduct.PerformClick()
+                   keys = "1" : focus.Invoke(f.TxtBoxQnt, {EventArgs.Empty})
+                   keys = "950" : focus.Invoke(f.TxtPrice, {EventArgs.Empty})
+                   keys = "50" : focus.Invoke(f.TxtDC, {EventArgs.Empty})
+                   keys = "3=" : focus.Invoke(f.txtQty, {EventArgs.Empty})    ' the pad's 저장 saves the line
+               End Sub)
+        Assert.Equal("1|3|13|950|50", Col(f, 4) & "|" & Col(f, 5) & "|" & Col(f, 6) & "|" & Col(f, 7) & "|" & Col(f, 12))
+        ' without the price-edit right the price box opens no pad
+        OPT_TRADE_PRICE_EDIT = False
+        Try
+            Dim g = Open()
+            Ui.Run(Sub()
+                       keys = "5"
+                       focus.Invoke(g.TxtPrice, {EventArgs.Empty})
+                       Assert.Equal("", g.TxtPrice.Text)
+                       focus.Invoke(g.TxtTotQty, {EventArgs.Empty})
+                       g.Close()
+                   End Sub)
+        Finally
+            OPT_TRADE_PRICE_EDIT = True
+        End Try
+        Assert.Equal("합계수량:13", Ui.Messages.Last)   ' the unsent line came back with it
+        Ui.Run(Sub() f.Close())
+    End Sub
 End Class
