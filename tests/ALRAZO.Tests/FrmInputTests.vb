@@ -360,4 +360,88 @@ Public Class FrmInputTests
         Assert.Equal("합계수량:13", Ui.Messages.Last)   ' the unsent line came back with it
         Ui.Run(Sub() f.Close())
     End Sub
+
+    ' The printers that FrmMain opens for the AT970 and M3 terminals.
+    Private Shared Sub Printers()
+        Ui.Run(Sub()
+                   print = New PrinterDLL_Net.Printer()
+                   dllPrinter = New M3PosDllNet.M3PosPrinterNet
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EveryPrinterPrintsTheSlip()
+        Seed()
+        Printers()
+        Dim f = Open()
+        For Each kind As enmPrinterTYpe In [Enum].GetValues(GetType(enmPrinterTYpe))
+            SetOptionValue("Printer", kind)
+            Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+            Dim pf = Behind.NewPrintFile()
+            Ui.Run(Sub() f.BtnPnt.PerformClick())
+            Dim t = Behind.Printed(pf)
+            Assert.True(t.Contains("영 수 증") AndAlso t.Contains("사과") AndAlso t.Contains("배") AndAlso t.Contains("19,200"), kind.ToString & vbLf & t)
+        Next
+        Ui.Run(Sub() f.Close())
+        Assert.Equal(2 * 19, Behind.Rows("SELECT code FROM sale").Length)
+        Assert.All(Ui.Messages, Sub(m) Assert.StartsWith("출력 데이터 전송", m))   ' the WooSim routines tell the bytes sent
+    End Sub
+
+    <Fact>
+    Public Sub StatementPreviewAndSignature()
+        Seed("('PDA전자서명', '1')")
+        Dim f = Open()
+        Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+
+        ' 내역서: the lines as they stand, not sent
+        Dim pf = Behind.NewPrintFile()
+        Ui.Run(Sub() f.BtnPnt2List.PerformClick())
+        Assert.Contains("내 역 서", Behind.Printed(pf))
+        Assert.Contains("배/5kg              3      6,000", Behind.Printed(pf))
+        Assert.Empty(Behind.Rows("SELECT code FROM sale"))
+
+        ' 미리보기 for each Blue Bird form: 인쇄 in the preview sends and prints the slip
+        SetOptionValue("PrintPreviewUse", True)
+        Option_Check()
+        Dim previews As New List(Of String)
+        Ui.OnModal = Function(m)
+                         Dim p = TryCast(m, FrmInputPreview)
+                         If p Is Nothing Then Return False
+                         previews.Add(p.txtPreview.Text)
+                         p.btnPrints.PerformClick()
+                         Return True
+                     End Function
+        For kind As Integer = enmPrinterTYpe.PT_BLUEPINT To enmPrinterTYpe.PT_BLUEPINT1300_2LINE
+            SetOptionValue("Printer", kind)
+            If kind > 0 Then Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+            pf = Behind.NewPrintFile()
+            Ui.Run(Sub() f.BtnPnt.PerformClick())
+            Assert.Contains("19,200", previews.Last)
+            Assert.Contains("사과", Behind.Printed(pf))
+        Next
+        Assert.Equal(4, previews.Count)
+        Assert.Equal(8, Behind.Rows("SELECT code FROM sale").Length)
+
+        ' 전자서명: signed on FrmSignPad, uploaded, sent with the lines and printed
+        SetOptionValue("PrintPreviewUse", False)
+        SetOptionValue("PrintPDASign", True)
+        SetOptionValue("Printer", enmPrinterTYpe.PT_BLUEPINT)
+        Option_Check()
+        Ui.OnModal = Function(m)
+                         If Not TypeOf m Is FrmSignPad Then Return False
+                         Dim pad = m.Controls.Find("signature1", True)(0)
+                         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pad, {EventArgs.Empty})
+                         Btn(m, "확인").PerformClick()
+                         Return True
+                     End Function
+        Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+        pf = Behind.NewPrintFile()
+        Ui.Run(Sub()
+                   f.BtnPnt.PerformClick()
+                   f.Close()
+               End Sub)
+        Dim nid As String = Behind.Rows("SELECT MAX(nid) FROM sign_img WHERE ccode = 'C1'")(0)
+        Assert.Equal({nid, nid}, Behind.Rows("SELECT sign_nid FROM sale ORDER BY code DESC LIMIT 2"))
+        Assert.Contains("[BITMAP sign.bmp]", Behind.Printed(pf))
+    End Sub
 End Class
