@@ -108,6 +108,8 @@ Public Class FrmInputTests
         SetOptionValue("Printer", enmPrinterTYpe.PT_SIMUL_BLUE)   ' 주문개발양식01: 매출 대(Big) 양식, 매입 입고증
         Dim seen = History()
         Dim printed As New List(Of String)
+        Behind.Sql("INSERT INTO receive (dealdate, ocode, ccode, amount, dc) VALUES ('" & Format(Now, "yyyy-MM-dd") & "', 1, 'C1', 5000, 0);" &
+                   "INSERT INTO payment (dealdate, ocode, ccode, amount, dc) VALUES ('" & Format(Now, "yyyy-MM-dd") & "', 1, 'C1', 3000, 0)")
         Dim f = Open()
         For Each page As Integer In {2, 1}
             Ui.Run(Sub() f.i_cbWhere.SelectedIndex = page)
@@ -131,7 +133,10 @@ Public Class FrmInputTests
         Assert.Equal({"배=3|사과=12|=15 PDA 2건 19,200", "배=3|사과=12|=15 PDA 2건 13,740"}, seen)
         Assert.Contains("사과                12     1,000", printed(0))
         Assert.Contains("판매합계( 2건):           19,200", printed(0))
+        Assert.Contains("당일입금액:                5,000", printed(0))
+        Assert.Contains("현  미수액:               19,200", printed(0))
         Assert.Contains("입 고 증", printed(1))
+        Assert.Contains("당일출금액:                3,000", printed(1))
         Assert.Contains("입고합계( 2건):           13,740", printed(1))
     End Sub
 
@@ -249,12 +254,25 @@ Public Class FrmInputTests
     Public Sub CustomerAndProductByInitialWithBoxesPlusMinusAndDelete()
         Seed()
         Dim f = Open()
-        ChooseInitial("ㄷ")
+        ' no name: every customer is listed in FrmCustFind and the tapped row is taken
+        Ui.OnModal = Function(m)
+                         Dim c = TryCast(m, FrmCustFind)
+                         If c Is Nothing Then Return False
+                         Dim g As DataGrid = c.DGCustomer
+                         g.CurrentCell = New DataGridCell(1, 0)
+                         Dim r As Rectangle = g.GetCellBounds(1, 0)
+                         GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                             .Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
+                         Return True
+                     End Function
+        Ui.Run(Sub() f.BtnCustom.PerformClick())
+        Ui.Run(Sub() Assert.Equal("C2", f.txtCcode.Text))
+        ChooseInitial("ㄱ")
         Ui.Run(Sub() f.BtnChoSel01.PerformClick())
         ChooseInitial("ㅅ")
         Ui.Run(Sub()
-                   Assert.Equal("C2", f.txtCcode.Text)
-                   Assert.Equal("다라마트", f.txtCName.Text)
+                   Assert.Equal("C1", f.txtCcode.Text)
+                   Assert.Equal("가나상회", f.txtCName.Text)
                    f.BtnChoSel02.PerformClick()
                    Assert.Equal("P1", f.txtPCode.Text)
                    f.BtnPlus.PerformClick()
@@ -266,13 +284,28 @@ Public Class FrmInputTests
                    f.BtnProduct.PerformClick()
                    f.txtQty.Text = "3"
                    f.BtnSave.PerformClick()
-                   ' 1 box of 10 and 2 pieces of 사과, 3 of 배; C2 pays no VAT
-                   Assert.Equal("18,000", f.TxtTotal.Text)
+                   ' 1 box of 10 and 2 pieces of 사과 (13,200 with VAT), 3 of 배
+                   Assert.Equal("19,200", f.TxtTotal.Text)
                    Assert.Equal("15", f.TxtTotQty.Text)
                End Sub)
         Assert.Equal("1|0", Col(f, 4))
         Assert.Equal("2|3", Col(f, 5))
         Assert.Equal("12|3", Col(f, 6))
+
+        ' 수량 누적: 사과 again goes into its line
+        SetOptionValue("SelectAddQnt", True)
+        Option_Check()
+        Ui.Run(Sub()
+                   f.txtPName.Text = "사과"
+                   f.BtnProduct.PerformClick()
+                   f.TxtBoxQnt.Text = "1"
+                   f.txtQty.Text = "3"
+                   f.BtnSave.PerformClick()
+                   Assert.Equal("33,500", f.TxtTotal.Text)
+               End Sub)
+        Assert.Equal("2|0", Col(f, 4))
+        Assert.Equal("5|3", Col(f, 5))
+        Assert.Equal("25|3", Col(f, 6))
 
         ' 삭제: the checked line goes, the other stays and the total follows
         Ui.Run(Sub()
@@ -312,7 +345,17 @@ Public Class FrmInputTests
                        End Sub)
             Next
         Next
-        Ui.Run(Sub() f.Close())
+        Ui.Run(Sub()
+                   ' a new price takes the customer's rate again (DCChanged): 10% of 2 x 900 + VAT
+                   f.txtCName.Text = "가나"
+                   f.BtnCustom.PerformClick()
+                   f.txtPName.Text = "사과"
+                   f.BtnProduct.PerformClick()
+                   f.txtQty.Text = "2"
+                   f.TxtPrice.Text = "900"
+                   Assert.Equal("198", f.TxtDC.Text)
+                   f.Close()
+               End Sub)
         ' 가나상회: its 10% on 사과 (2 x 1,000 + VAT), 특별단가 on 배 with no discount;
         ' 다라마트: 행사가 on 사과, 다중단가 (90% of 2,000) on 배 with its class's 5%
         Assert.Equal({"기본 1000 220", "특별 1800 ", "행사 800 ", "다중 1800 180"}, shown)
@@ -443,5 +486,105 @@ Public Class FrmInputTests
         Dim nid As String = Behind.Rows("SELECT MAX(nid) FROM sign_img WHERE ccode = 'C1'")(0)
         Assert.Equal({nid, nid}, Behind.Rows("SELECT sign_nid FROM sale ORDER BY code DESC LIMIT 2"))
         Assert.Contains("[BITMAP sign.bmp]", Behind.Printed(pf))
+    End Sub
+
+    <Fact>
+    Public Sub SlipAmountsFollowVatBoxesAndDiscountKinds()
+        Seed()
+        SetOptionValue("SelectBoxAutoCalc", True)
+        Behind.Sql("INSERT INTO customer (code, compname, part, ocode, taxmode) VALUES ('C3', '마바상회', '2', 1, 1)")
+        Dim f = Open()
+        ' C3's prices hold the VAT (taxmode 1). DCKind/DCGubun: 0/0 TxtDC is the amount, 1/0 an amount
+        ' a piece, 0/1 a rate. 25 pieces of 사과 (10 a box) go in as 2 boxes and 5 pieces.
+        For Each line In {"0,0,사과,25,500", "1,0,배,4,100", "0,1,사과,10,10"}
+            Dim v = line.Split(","c)
+            SetOptionValue("DCKind", v(0))
+            SetOptionValue("DCGubun", v(1))
+            Option_Check()
+            Ui.Run(Sub()
+                       If f.txtCcode.Text = "" Then f.txtCName.Text = "마바" : f.BtnCustom.PerformClick()
+                       f.txtPName.Text = v(2)
+                       f.BtnProduct.PerformClick()
+                       f.txtQty.Text = v(3)
+                       f.TxtDC.Text = v(4)
+                       f.BtnSave.PerformClick()
+                   End Sub)
+        Next
+        Assert.Equal("2|0|1", Col(f, 4))
+        Assert.Equal("5|4|0", Col(f, 5))
+        Assert.Equal("25|4|10", Col(f, 6))
+        Assert.Equal("500|400|1000", Col(f, 12))
+        Assert.Equal("22727|8000|9091", Col(f, 18))
+        Assert.Equal("2273|0|909", Col(f, 19))
+        Assert.Equal("24500|7600|9000", Col(f, 17))
+        Ui.Run(Sub()
+                   Assert.Equal("41,100", f.TxtTotal.Text)
+                   f.BtnSend.PerformClick()
+                   f.Close()
+               End Sub)
+        Dim T As String = vbTab
+        Assert.Equal({"22727" & T & "2273" & T & "500" & T & "24500", "8000" & T & "0" & T & "400" & T & "7600", "9091" & T & "909" & T & "1000" & T & "9000"},
+                     Behind.Rows("SELECT amount, vat, dc, total FROM sale ORDER BY code"))
+    End Sub
+
+    <Fact>
+    Public Sub ALineTheServerLostIsSentAgain()
+        Seed()
+        ' the server files the first 배 line it gets under another customer, so the slip comes back short
+        Behind.Sql("CREATE TRIGGER lose_line BEFORE INSERT ON sale FOR EACH ROW SET NEW.ccode = " &
+                   "IF(NEW.pcode = 'P2' AND NOT EXISTS (SELECT 1 FROM sale WHERE ccode = 'LOST'), 'LOST', NEW.ccode)")
+        Dim seen = History()
+        Dim f = Open()
+        Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
+        Ui.Run(Sub() f.BtnSend.PerformClick())    ' 재전송? Yes
+        Behind.Sql("DROP TRIGGER lose_line")
+        Assert.Equal("서버와 PDA상의 건수가 다릅니다." & vbNewLine & vbNewLine & "서버건수:1" & vbNewLine & "PDA건수:2", Ui.Messages(0))
+        Assert.StartsWith("전송 데이터에 누락분이 발생 하였습니다.", Ui.Messages(1))
+        Assert.Equal({"사과=12|=12 PDA 2건 19,200", "배=3|=3 PDA 1건 6,000"}, seen)
+        Assert.Equal({Slip & vbTab & "P1", Slip & vbTab & "P2"}, Behind.Rows("SELECT deallistno, pcode FROM sale WHERE ccode = 'C1' ORDER BY code"))
+        Assert.Equal(0, Grid(f).Rows.Count)
+        Ui.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub MenusOpenTheirScreens()
+        Seed("('위탁관리', '1384')")
+        Dim f = Open()
+        Dim opened As New List(Of String)
+        Ui.OnModal = Function(m)
+                         opened.Add(m.GetType.Name)
+                         Return False
+                     End Function
+        Ui.Run(Sub()
+                   ' 그리드저장: the widths come back on the next opening
+                   f.DGTrade.TableStyles(0).GridColumnStyles(2).Width = 90
+                   f.MenuItem7.PerformClick()
+                   f.MenuItem4.PerformClick()
+                   Assert.True(f.InputPanel1.Enabled)
+                   f.MenuItem4.PerformClick()
+                   Assert.False(f.InputPanel1.Enabled)
+                   g_bInternet = False
+                   f.MenuItem6.PerformClick()
+                   Assert.True(g_bInternet)
+                   f.MenuItem9.PerformClick()
+                   f.MenuItem10.PerformClick()
+                   f.MenuItem11.PerformClick()
+                   f.MenuItem5.PerformClick()
+                   Assert.True(f.IsDisposed)
+               End Sub)
+        Assert.Equal({"FrmConsign", "FrmConSilsa", "FrmConTrade"}, opened)
+        f = Open()
+        Ui.Run(Sub()
+                   Assert.Equal(90, f.DGTrade.TableStyles(0).GridColumnStyles(2).Width)
+                   f.MenuItem2.PerformClick()
+                   Assert.True(f.IsDisposed)
+                   Dim info = Application.OpenForms.OfType(Of FrmInfo).Single
+                   info.MenuItem3.PerformClick()
+                   Dim trade = Application.OpenForms.OfType(Of FrmTradeInfo).Single
+                   trade.MenuItem3.PerformClick()
+                   f = Application.OpenForms.OfType(Of FrmInput).Single
+                   f.MenuItem3.PerformClick()
+                   Application.OpenForms.OfType(Of FrmTradeInfo).Single.Close()
+               End Sub)
     End Sub
 End Class
