@@ -9,7 +9,7 @@ Public Class FrmInputTests
     Private Shared Sub Seed(Optional ByVal svrOpts As String = "")
         Behind.Login()
         Behind.Clear("office", "local_user", "storehouse", "office_store", "customer", "product_m", "product_d", "invn_real",
-                     "sale", "buy", "receive", "ordbook_m", "ordbook_d", "special_price", "event_price", "multy_price",
+                     "sale", "buy", "receive", "payment", "ordbook_m", "ordbook_d", "special_price", "event_price", "multy_price",
                      "pclass", "pclsdc", "ordertime", "options", "sign_img")
         Behind.Sql("DROP TRIGGER IF EXISTS lose_line;" &
                    "INSERT INTO office (code, compname, ceoname, compsn) VALUES (1, '본사상사', '김대표', '123-45-67890');" &
@@ -201,7 +201,6 @@ Public Class FrmInputTests
         Lines(f, "가나", "사과", "0", "5", "배", "0", "2")
         Ui.Run(Sub() f.BtnSend.PerformClick())
         Dim T As String = vbTab
-        Dim ordno As String = Behind.Rows("SELECT MAX(ordno) FROM ordbook_m")(0)
         Assert.Equal({"1" & T & "C1" & T & Format(Now, "yyyy-MM-dd") & T & Format(due, "yyyy-MM-dd") & T & "01"},
                      Behind.Rows("SELECT part, ccode, orddate, deldate, regucode FROM ordbook_m"))
         Assert.Equal({"P1" & T & "5" & T & "1000", "P2" & T & "2" & T & "2000"}, Behind.Rows("SELECT pcode, ordqnt, price FROM ordbook_d ORDER BY seq"))
@@ -386,7 +385,7 @@ Public Class FrmInputTests
                    keys = "3=" : focus.Invoke(f.txtQty, {EventArgs.Empty})    ' the pad's 저장 saves the line
                End Sub)
         Assert.Equal("1|3|13|950|50", Col(f, 4) & "|" & Col(f, 5) & "|" & Col(f, 6) & "|" & Col(f, 7) & "|" & Col(f, 12))
-        ' without the price-edit right the price box opens no pad
+        ' without the price-edit right the price box opens no pad; the total quantity box shows the total
         OPT_TRADE_PRICE_EDIT = False
         Try
             Dim g = Open()
@@ -540,6 +539,7 @@ Public Class FrmInputTests
         Behind.Sql("DROP TRIGGER lose_line")
         Assert.Equal("서버와 PDA상의 건수가 다릅니다." & vbNewLine & vbNewLine & "서버건수:1" & vbNewLine & "PDA건수:2", Ui.Messages(0))
         Assert.StartsWith("전송 데이터에 누락분이 발생 하였습니다.", Ui.Messages(1))
+        Assert.Equal(2, Ui.Messages.Count)
         Assert.Equal({"사과=12|=12 PDA 2건 19,200", "배=3|=3 PDA 1건 6,000"}, seen)
         Assert.Equal({Slip & vbTab & "P1", Slip & vbTab & "P2"}, Behind.Rows("SELECT deallistno, pcode FROM sale WHERE ccode = 'C1' ORDER BY code"))
         Assert.Equal(0, Grid(f).Rows.Count)
