@@ -59,9 +59,9 @@ Public Class FrmInputTests
         Return CType(f.DGTrade.DataSource, DataTable)
     End Function
 
-    ' Column c of every line, joined by "|".
-    Private Shared Function Col(ByVal f As FrmInput, ByVal c As Integer) As String
-        Return Ui.Run(Function() String.Join("|", Grid(f).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(c)))))
+    ' The lines' cells in columns cs: cells joined by "/", lines by "|".
+    Private Shared Function Col(ByVal f As FrmInput, ByVal ParamArray cs() As Integer) As String
+        Return Ui.Run(Function() String.Join("|", Grid(f).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", cs.Select(Function(c) CStr(r(c)))))))
     End Function
 
     <Fact>
@@ -207,23 +207,19 @@ Public Class FrmInputTests
         Assert.Equal({"사과=5|배=2|=7 PDA 2건 9,000"}, seen)
 
         ' 수주 on the sale page: the order due that day, chosen in FrmPopOrder, becomes the slip's lines
-        Ui.OnModal = Function(m)
-                         Dim p = TryCast(m, FrmPopOrder)
-                         If p Is Nothing Then Return False
-                         p.DTdate1.Value = due
-                         p.BtnSelect.PerformClick()
-                         p.DGOrderBook(0, 0) = "√"
-                         p.btnOK.PerformClick()
-                         Return True
-                     End Function
+        Answer(Of FrmPopOrder)(Sub(p)
+                                   p.DTdate1.Value = due
+                                   p.BtnSelect.PerformClick()
+                                   p.DGOrderBook(0, 0) = "√"
+                                   p.btnOK.PerformClick()
+                               End Sub)
         Ui.Run(Sub()
                    f.i_cbWhere.SelectedIndex = 2
                    f.txtCName.Text = "가나"
                    f.BtnCustom.PerformClick()
                    f.MenuItem8.PerformClick()
                End Sub)
-        Assert.Equal("사과|배", Col(f, 2))
-        Assert.Equal("5|2", Col(f, 6))
+        Assert.Equal("사과/5|배/2", Col(f, 2, 6))
         Ui.Run(Sub()
                    Assert.Equal("9,500", f.TxtTotal.Text)
                    f.Close()
@@ -240,13 +236,23 @@ Public Class FrmInputTests
         Return Nothing
     End Function
 
-    ' Answers FrmChoSung with the initial cho.
-    Private Shared Sub ChooseInitial(ByVal cho As String)
+    ' Answers each dialog of type T once with act; any other dialog, or one act left open, is cancelled.
+    Private Shared Sub Answer(Of T As Form)(ByVal act As Action(Of T))
         Ui.OnModal = Function(m)
-                         If Not TypeOf m Is FrmChoSung Then Return False
-                         Btn(m, cho).PerformClick()
+                         If Not TypeOf m Is T OrElse m.Tag IsNot Nothing Then Return False
+                         m.Tag = "answered"
+                         act(CType(m, T))
                          Return True
                      End Function
+    End Sub
+
+    ' Raises a control's event as its input would (OnClick, OnGotFocus, OnMouseUp, ...).
+    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    Private Shared Sub ChooseInitial(ByVal cho As String)
+        Answer(Of FrmChoSung)(Sub(c) Btn(c, cho).PerformClick())
     End Sub
 
     <Fact>
@@ -254,16 +260,11 @@ Public Class FrmInputTests
         Seed()
         Dim f = Open()
         ' no name: every customer is listed in FrmCustFind and the tapped row is taken
-        Ui.OnModal = Function(m)
-                         Dim c = TryCast(m, FrmCustFind)
-                         If c Is Nothing Then Return False
-                         Dim g As DataGrid = c.DGCustomer
-                         g.CurrentCell = New DataGridCell(1, 0)
-                         Dim r As Rectangle = g.GetCellBounds(1, 0)
-                         GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                             .Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
-                         Return True
-                     End Function
+        Answer(Of FrmCustFind)(Sub(c)
+                                   c.DGCustomer.CurrentCell = New DataGridCell(1, 0)
+                                   Dim r As Rectangle = c.DGCustomer.GetCellBounds(1, 0)
+                                   Raise(c.DGCustomer, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0))
+                               End Sub)
         Ui.Run(Sub() f.BtnCustom.PerformClick())
         Ui.Run(Sub() Assert.Equal("C2", f.txtCcode.Text))
         ChooseInitial("ㄱ")
@@ -287,9 +288,7 @@ Public Class FrmInputTests
                    Assert.Equal("19,200", f.TxtTotal.Text)
                    Assert.Equal("15", f.TxtTotQty.Text)
                End Sub)
-        Assert.Equal("1|0", Col(f, 4))
-        Assert.Equal("2|3", Col(f, 5))
-        Assert.Equal("12|3", Col(f, 6))
+        Assert.Equal("1/2/12|0/3/3", Col(f, 4, 5, 6))
 
         ' 수량 누적: 사과 again goes into its line
         SetOptionValue("SelectAddQnt", True)
@@ -302,9 +301,7 @@ Public Class FrmInputTests
                    f.BtnSave.PerformClick()
                    Assert.Equal("33,500", f.TxtTotal.Text)
                End Sub)
-        Assert.Equal("2|0", Col(f, 4))
-        Assert.Equal("5|3", Col(f, 5))
-        Assert.Equal("25|3", Col(f, 6))
+        Assert.Equal("2/5/25|0/3/3", Col(f, 4, 5, 6))
 
         ' 삭제: the checked line goes, the other stays and the total follows
         Ui.Run(Sub()
@@ -365,35 +362,31 @@ Public Class FrmInputTests
         Seed()
         Dim f = Open()
         Lines(f, "가나")
-        Dim focus As Reflection.MethodInfo = GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim keys As String = ""
-        Ui.OnModal = Function(m)
-                         Dim pad = TryCast(m, FrmNum)
-                         If pad Is Nothing Then Return False
-                         For Each k As Char In keys.TrimEnd("="c)
-                             Btn(pad, k).PerformClick()
-                         Next
-                         If keys.EndsWith("=") Then pad.BtnSave.PerformClick() Else pad.BtnApply.PerformClick()
-                         Return True
-                     End Function
+        Answer(Of FrmNum)(Sub(pad)
+                              For Each k As Char In keys.TrimEnd("="c)
+                                  Btn(pad, k).PerformClick()
+                              Next
+                              If keys.EndsWith("=") Then pad.BtnSave.PerformClick() Else pad.BtnApply.PerformClick()
+                          End Sub)
         Ui.Run(Sub()
                    f.txtPName.Text = "사과"
                    f.BtnProduct.PerformClick()
-                   keys = "1" : focus.Invoke(f.TxtBoxQnt, {EventArgs.Empty})
-                   keys = "950" : focus.Invoke(f.TxtPrice, {EventArgs.Empty})
-                   keys = "50" : focus.Invoke(f.TxtDC, {EventArgs.Empty})
-                   keys = "3=" : focus.Invoke(f.txtQty, {EventArgs.Empty})    ' the pad's 저장 saves the line
+                   keys = "1" : Raise(f.TxtBoxQnt, "OnGotFocus", EventArgs.Empty)
+                   keys = "950" : Raise(f.TxtPrice, "OnGotFocus", EventArgs.Empty)
+                   keys = "50" : Raise(f.TxtDC, "OnGotFocus", EventArgs.Empty)
+                   keys = "3=" : Raise(f.txtQty, "OnGotFocus", EventArgs.Empty)    ' the pad's 저장 saves the line
                End Sub)
-        Assert.Equal("1|3|13|950|50", Col(f, 4) & "|" & Col(f, 5) & "|" & Col(f, 6) & "|" & Col(f, 7) & "|" & Col(f, 12))
+        Assert.Equal("1/3/13/950/50", Col(f, 4, 5, 6, 7, 12))
         ' without the price-edit right the price box opens no pad; the total quantity box shows the total
         OPT_TRADE_PRICE_EDIT = False
         Try
             Dim g = Open()
             Ui.Run(Sub()
                        keys = "5"
-                       focus.Invoke(g.TxtPrice, {EventArgs.Empty})
+                       Raise(g.TxtPrice, "OnGotFocus", EventArgs.Empty)
                        Assert.Equal("", g.TxtPrice.Text)
-                       focus.Invoke(g.TxtTotQty, {EventArgs.Empty})
+                       Raise(g.TxtTotQty, "OnGotFocus", EventArgs.Empty)
                        g.Close()
                    End Sub)
         Finally
@@ -446,13 +439,10 @@ Public Class FrmInputTests
         SetOptionValue("PrintPreviewUse", True)
         Option_Check()
         Dim previews As New List(Of String)
-        Ui.OnModal = Function(m)
-                         Dim p = TryCast(m, FrmInputPreview)
-                         If p Is Nothing Then Return False
-                         previews.Add(p.txtPreview.Text)
-                         p.btnPrints.PerformClick()
-                         Return True
-                     End Function
+        Answer(Of FrmInputPreview)(Sub(p)
+                                       previews.Add(p.txtPreview.Text)
+                                       p.btnPrints.PerformClick()
+                                   End Sub)
         For kind As Integer = enmPrinterTYpe.PT_BLUEPINT To enmPrinterTYpe.PT_BLUEPINT1300_2LINE
             SetOptionValue("Printer", kind)
             If kind > 0 Then Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
@@ -469,13 +459,10 @@ Public Class FrmInputTests
         SetOptionValue("PrintPDASign", True)
         SetOptionValue("Printer", enmPrinterTYpe.PT_BLUEPINT)
         Option_Check()
-        Ui.OnModal = Function(m)
-                         If Not TypeOf m Is FrmSignPad Then Return False
-                         Dim pad = m.Controls.Find("signature1", True)(0)
-                         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pad, {EventArgs.Empty})
-                         Btn(m, "확인").PerformClick()
-                         Return True
-                     End Function
+        Answer(Of FrmSignPad)(Sub(pad)
+                                  Raise(pad.Controls.Find("signature1", True)(0), "OnClick", EventArgs.Empty)   ' a tap on the pad
+                                  Btn(pad, "확인").PerformClick()
+                              End Sub)
         Lines(f, "가나", "사과", "1", "2", "배", "0", "3")
         pf = Behind.NewPrintFile()
         Ui.Run(Sub()
@@ -509,13 +496,8 @@ Public Class FrmInputTests
                        f.BtnSave.PerformClick()
                    End Sub)
         Next
-        Assert.Equal("2|0|1", Col(f, 4))
-        Assert.Equal("5|4|0", Col(f, 5))
-        Assert.Equal("25|4|10", Col(f, 6))
-        Assert.Equal("500|400|1000", Col(f, 12))
-        Assert.Equal("22727|8000|9091", Col(f, 18))
-        Assert.Equal("2273|0|909", Col(f, 19))
-        Assert.Equal("24500|7600|9000", Col(f, 17))
+        ' boxes/pieces/quantity/discount/supply/VAT/total
+        Assert.Equal("2/5/25/500/22727/2273/24500|0/4/4/400/8000/0/7600|1/0/10/1000/9091/909/9000", Col(f, 4, 5, 6, 12, 18, 19, 17))
         Ui.Run(Sub()
                    Assert.Equal("41,100", f.TxtTotal.Text)
                    f.BtnSend.PerformClick()
@@ -573,18 +555,15 @@ Public Class FrmInputTests
                    Assert.True(f.IsDisposed)
                End Sub)
         Assert.Equal({"FrmConsign", "FrmConSilsa", "FrmConTrade"}, opened)
-        f = Open()
-        Ui.Run(Sub()
-                   Assert.Equal(90, f.DGTrade.TableStyles(0).GridColumnStyles(2).Width)
-                   f.MenuItem2.PerformClick()
-                   Assert.True(f.IsDisposed)
-                   Dim info = Application.OpenForms.OfType(Of FrmInfo).Single
-                   info.MenuItem3.PerformClick()
-                   Dim trade = Application.OpenForms.OfType(Of FrmTradeInfo).Single
-                   trade.MenuItem3.PerformClick()
-                   f = Application.OpenForms.OfType(Of FrmInput).Single
-                   f.MenuItem3.PerformClick()
-                   Application.OpenForms.OfType(Of FrmTradeInfo).Single.Close()
-               End Sub)
+        ' 기초관리 and 처리내역 take this screen's place
+        For Each menu In {"FrmInfo", "FrmTradeInfo"}
+            f = Open()
+            Ui.Run(Sub()
+                       Assert.Equal(90, f.DGTrade.TableStyles(0).GridColumnStyles(2).Width)
+                       If menu = "FrmInfo" Then f.MenuItem2.PerformClick() Else f.MenuItem3.PerformClick()
+                       Assert.True(f.IsDisposed)
+                       Application.OpenForms.Cast(Of Form).Single(Function(x) x.Name = menu).Close()
+                   End Sub)
+        Next
     End Sub
 End Class
