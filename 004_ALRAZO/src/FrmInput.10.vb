@@ -257,7 +257,8 @@ Partial Public Class FrmInput
         ' holds tab-separated fields in SELECT order.
         If sRet.Substring(0, 1) <> "e" Then
             sRet = sRet.Substring(1)
-            split = sRet.Split(ControlChars.Tab)
+            ' No row (no customer chosen yet) reads as limit 0: nothing to check.
+            split = (sRet & vbTab & vbTab).Split(ControlChars.Tab)
             limitBaln = Val(split(0)) 'limitbaln
 
             ' Sales check the sales balance and purchases the purchase balance; for orders the
@@ -279,7 +280,7 @@ Partial Public Class FrmInput
 
         ' Room left is limit minus current balance minus this slip, e.g. 1,000,000 - 700,000 -
         ' 400,000 = -100,000, which blocks input.
-        preBaln = limitBaln - curBaln - Val(TxtTotal.Text)
+        preBaln = limitBaln - curBaln - Val(Replace(TxtTotal.Text, ",", ""))
 
         ' A limit of 0 means no limit, so the check never blocks that customer.
         If preBaln < 0 And Val(limitBaln) <> 0 Then
