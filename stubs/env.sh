@@ -6,5 +6,6 @@ export http_proxy="http://${STUB_HOST:-127.0.0.1}:${STUB_HTTP_PORT:-8080}" no_pr
 # Xvfb when there is no display
 if [ -z "$DISPLAY" ]; then
   export DISPLAY=${STUB_DISPLAY:-:97}
-  [ -e /tmp/.X11-unix/X${DISPLAY#:} ] || { setsid Xvfb $DISPLAY -screen 0 800x600x24 >/dev/null 2>&1 & sleep 1; }
+  [ -e /tmp/.X11-unix/X${DISPLAY#:} ] || { setsid Xvfb $DISPLAY -screen 0 800x600x24 >/dev/null 2>&1 & }
+  for _ in $(seq 50); do [ -e /tmp/.X11-unix/X${DISPLAY#:} ] && break; sleep 0.2; done
 fi
