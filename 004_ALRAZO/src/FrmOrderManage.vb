@@ -115,7 +115,7 @@ Public Class FrmOrderManage
             dt.Columns.Add(New DataColumn("상품코드", GetType(String)))
             dt.Columns.Add(New DataColumn("단가", GetType(String)))
             dt.Columns.Add(New DataColumn("SEQ", GetType(String)))
-
+            dt.Columns.Add(New DataColumn("비고", GetType(String)))
 
             DG1.DataSource = dt
 
