@@ -28,6 +28,8 @@ Public Class OrderTests
                    "(2, 1, 'P1', '사과', '1kg', 3, 1000, 3, 0, ''), (3, 1, 'P1', '사과', '1kg', 9, 1000, 0, 0, ''), " &
                    "(4, 1, 'P2', '배', '5kg', 4, 3000, 2, 0, ''), (5, 1, 'P1', '사과', '1kg', 7, 800, 0, 0, '')")
         SetRegeditValue("FrmInput_CmbCusSel", 0)
+        Option_Check()
+        OPT_BUYPRICEHIDE = False
     End Sub
 
     Private Shared Function Open(Of T As {Form, New})() As T
@@ -109,7 +111,7 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub OrderListsTheOrdersOfThePeriodAndCustomer()
+    Public Sub OrderListsTheOrdersWithStatesAndAmounts()
         Seed()
         Dim f = Open(Of FrmOrder)()
         Ui.Run(Sub()
