@@ -29,6 +29,8 @@ Public NotInheritable Class Behind
         gg_sOTelno1 = "02-123-4567"
         gg_sOCompno = "123-45-67890"
         gSvrCfg.Clear()
+        g_Product = New ProductData
+        g_Customer = New CustomerData
         LocalDbTests.FreshDb()
         SetOptionValue("BcodeServerIP", Host)
     End Sub
