@@ -2,7 +2,7 @@
 # Starts the stand-ins for the vendor's ERP database (MariaDB, database `erp` from schema.sql) and
 # transfer server (TransServer.exe: 127.0.0.1:50004, HTTP proxy, barcode relay).
 #   start.sh           start what is not running yet
-#   start.sh --fresh   also drop and recreate database erp from schema.sql
+#   start.sh --fresh   also drop and recreate database erp from schema.sql and restart the server
 #   start.sh stop      stop both
 # Env: STUB_HOST (127.0.0.1: the loopback address the server binds), STUB_DB_DIR (/tmp/alrazo-db), STUB_DB_PORT (3307), STUB_HTTP_PORT (8080), STUB_RELAY_PORT (25031).
 set -e
@@ -54,6 +54,10 @@ if [ -z "$($SQL -N -e "SHOW DATABASES LIKE 'erp'")" ]; then
   $SQL erp <"$HERE/schema.sql"
 fi
 
+if [ "$1" = --fresh ] && [ -f "$DIR/transserver.pid" ]; then   # a rebuilt server takes over
+  kill "$(cat "$DIR/transserver.pid")" 2>/dev/null || true; rm -f "$DIR/transserver.pid"
+  for _ in $(seq 40); do answers 50004 || break; sleep 0.25; done
+fi
 if ! srv_up; then
   [ -f "$HERE/bin/TransServer.exe" ] || (cd "$HERE/../.." && dotnet build stubs/TransServer/TransServer.csproj >/dev/null)
   setsid mono "$HERE/bin/TransServer.exe" </dev/null >>"$DIR/transserver.log" 2>&1 &
