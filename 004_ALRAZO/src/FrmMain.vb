@@ -65,12 +65,17 @@ Public Class FrmMain
 
     ''' <summary>
     ''' Called by the printer library with the magnetic stripe tracks. Only track 2 is used, and
-    ''' only while FrmCard is on screen; swipes at any other time are dropped before the beep.
+    ''' only while a FrmCard is on screen (the one the menus opened); swipes at any other time are
+    ''' dropped before the beep.
     ''' </summary>
     Public Sub GetMSRData(ByVal MSR1 As String, ByVal MSR2 As String, ByVal MSR3 As String, ByVal MSRJIS4 As String) Implements PrinterDLL_Net.IATPrint.GetMSRData
         Dim arrMSR2(), srMSR2 As String
+        Dim FrmCard As FrmCard = Nothing
+        For Each frm As Form In Application.OpenForms
+            If TypeOf frm Is FrmCard AndAlso frm.Visible Then FrmCard = frm
+        Next
 
-        If FrmCard.Visible = False Then Exit Sub
+        If FrmCard Is Nothing Then Exit Sub
 
         srMSR2 = MSR2
         Beep()

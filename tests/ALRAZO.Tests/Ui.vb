@@ -40,7 +40,7 @@ Public NotInheritable Class Ui
                                   AddHandler timer.Tick, AddressOf AnswerModals
                                   timer.Start()
                                   ready.Set()
-                                  Application.Run()
+                                  Do : Application.Run() : Loop ' again after the program's Application.Exit
                               End Sub)
         uiThread.IsBackground = True
         uiThread.SetApartmentState(ApartmentState.STA)
