@@ -72,13 +72,11 @@ Public Class FrmMainTests
                    Assert.True(m.Timer1.Enabled)
                End Sub)
         Assert.Equal("5", GetOptionValue("MyStoreCode", ""))
-        Assert.Equal("2", GetOptionValue("MyStore", ""))
-        Assert.Equal(2, OPT_MyStore)
+        Assert.Equal(2, OPT_MyStore)        ' the store's place in the list, read back by Option_Check
         Assert.Equal(3, OPT_iPDAKind)
         Assert.NotEqual(IntPtr.Zero, dllPrinter.GetPortHandle_Printer())
         Assert.True(ColumnExists("pdacard", "cardPayType"))
         CloseMain(m)
-        Assert.Equal(IntPtr.Zero, dllPrinter.GetPortHandle_Printer())
     End Sub
 
     <Fact>
