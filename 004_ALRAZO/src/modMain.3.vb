@@ -19,7 +19,7 @@ Partial Module modMain
         Dim txt As TextBox = TryCast(obj, TextBox)
         Dim sValue As String = If(txt IsNot Nothing, txt.Text, If(obj Is Nothing, "", CStr(obj)))
         Dim rtn As FrmNum.ResultActions
-        If txt IsNot Nothing AndAlso txt Is m_NumPadClosedOn Then Return FrmNum.ResultActions.ActionNone
+        If txt IsNot Nothing AndAlso txt Is m_NumPadClosedOn AndAlso txt.Focused Then Return FrmNum.ResultActions.ActionNone
 
         g_iNumPadInFocus = 1
         Using frm As New FrmNum
