@@ -1,0 +1,145 @@
+Imports System.Reflection
+
+''' <summary>입금/출금 (FrmInputPayIn), 어음 등록 (FrmInputBillInfo), 포인트 (FrmPoint).</summary>
+Public Class FrmInputPayInTests
+    Private Shared ReadOnly Today As String = Format(Now, "yyyy-MM-dd")
+
+    ''' <summary>거래처 C1 (매출 미수 50,000, 오늘 매출 30,000, 오늘 입금 5,000), 카드사 둘, 통장 하나.</summary>
+    Private Shared Sub Seed()
+        Behind.Login()
+        Behind.Clear("receive", "payment", "customer", "crcard", "bankbook", "billnote", "sale", "options")
+        Behind.Sql("INSERT INTO customer (code, compname, ocode, curn_baln_sale, curn_baln_buy, curnpoint, bigo) VALUES ('C1', '가나상회', 1, 50000, 7000, 1000, '카드/단골');" &
+                   "INSERT INTO sale (ccode, dealdate, ocode, total) VALUES ('C1', '" & Today & "', 1, 30000);" &
+                   "INSERT INTO receive (ccode, dealdate, ocode, amount, type) VALUES ('C1', '" & Today & "', 1, 5000, 1);" &
+                   "INSERT INTO crcard (code, name) VALUES (1, 'BC카드'), (2, '국민카드');" &
+                   "INSERT INTO bankbook (code, ocode, bkname, name, number) VALUES (3, 1, '국민은행', '홍길동', '123-45')")
+        GetSvrOptions()
+        Option_Value()
+    End Sub
+
+    Private Shared Function Open(Optional ByVal bizMode As Integer = 1) As FrmInputPayIn
+        Return Ui.Run(Function()
+                          Dim f As New FrmInputPayIn
+                          f.DataLoad("C1", "가나상회", "", bizMode)
+                          f.Show()
+                          Return f
+                      End Function)
+    End Function
+
+    ''' <summary>Raises a control's event as the control itself does (OnGotFocus, OnClick, ...).</summary>
+    Friend Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
+        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Answers the next number pad (FrmNum) with value and [적용].</summary>
+    Friend Shared Sub NumPadAnswers(ByVal value As String)
+        Ui.OnModal = Function(f As Form)
+                         If f.Name <> "FrmNum" Then Return False
+                         f.Controls.Find("TxtNum", True)(0).Text = value
+                         CType(f.Controls.Find("BtnApply", True)(0), Button).PerformClick()
+                         Return True
+                     End Function
+    End Sub
+
+    Private Shared Function Receive() As String()
+        Return Behind.Rows("SELECT amount, dc, type, subcode, TRIM(subname), submemo, savepoint, usepoint FROM receive WHERE ccode = 'C1' AND amount <> 5000 ORDER BY code")
+    End Function
+
+    <Fact>
+    Public Sub OpensWithBalancesKindsAndLastKind()
+        Seed()
+        SetOptionValue("LastPayMain", "통장")
+        SetOptionValue("LastPaySub", "3 국민은행 홍길동 123-45")
+        Dim f = Open()
+        Ui.Run(Sub()
+                   Assert.Equal("가나상회", f.TxtCusName.Text)
+                   Assert.Equal("30,000", f.txtTodayM.Text)
+                   Assert.Equal("5,000", f.txtTotalm.Text)
+                   ' 전미수 = 미수 50,000 + 당일입금 5,000 - 당일매출 30,000
+                   Assert.Equal("25,000", f.TxtMisu.Text)
+                   Assert.Equal("50000", f.txtInPrice.Text)
+                   Assert.Equal(New String() {"1 BC카드", "2 국민카드"}, f.CmbCard2.Items.Cast(Of String).ToArray())
+                   Assert.Equal(2, f.CmbCashType2.SelectedIndex)
+                   Assert.Equal("3 국민은행 홍길동 123-45", f.CmbBank.Text)
+                   Assert.True(f.CmbBank.Visible)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AmountFromNumberPadAndDiscountRate()
+        Seed()
+        Dim f = Open()
+        NumPadAnswers("20000")
+        Ui.Run(Sub() Raise(f.txtInPrice, "OnGotFocus"))
+        Ui.Run(Sub()
+                   Assert.Equal("20000", f.txtInPrice.Text)
+                   ' 할인율 5% of 20,000 = 1,000
+                   f.TxtIpDCP.Text = "5"
+                   f.BtnIpDCP.PerformClick()
+                   Assert.Equal("1000", f.TxtIpDC.Text)
+                   Assert.Equal("19000", f.txtInPrice.Text)
+                   ' 다시 적용해도 원래 금액 (19,000 + 1,000) 에서 다시 계산한다: 10% = 2,000
+                   f.TxtIpDCP.Text = "10"
+                   f.BtnIpDCP.PerformClick()
+                   Assert.Equal("2000", f.TxtIpDC.Text)
+                   Assert.Equal("18000", f.txtInPrice.Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ZeroAmountIsRefused()
+        Seed()
+        Dim f = Open()
+        Ui.Run(Sub()
+                   f.txtInPrice.Text = ""
+                   f.TxtIpDC.Text = "0"
+                   f.BtnipSave.PerformClick()
+               End Sub)
+        Ui.Pump(100)
+        Assert.True(Ui.MessageShown("입금액을 정확히 입력하세요."))
+        Assert.Empty(Receive())
+        Ui.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub TwoPaymentsOfDifferentKindsMoveTheBalance()
+        Seed()
+        Dim f = Open()
+        Ui.Run(Sub()
+                   f.CmbCashType2.SelectedIndex = 0
+                   f.txtInPrice.Text = "10000"
+                   f.TxtIpDC.Text = "500"
+                   f.TxtIpMemo.Text = "첫 입금"
+                   f.BtnipSave.PerformClick()
+                   ' 새 미수 50,000 - 10,500 이 다음 입금액으로 나온다
+                   Assert.Equal("39500", f.txtInPrice.Text)
+                   Assert.Equal("15,500", f.txtTotalm.Text)
+                   f.CmbCashType2.SelectedIndex = 2
+                   f.txtInPrice.Text = "20000"
+                   f.BtnipSave.PerformClick()
+                   Assert.Equal("19500", f.txtInPrice.Text)
+                   Assert.Equal(3, CType(f.DGReceive.DataSource, DataTable).Rows.Count)
+                   f.Close()
+               End Sub)
+        Assert.Equal(New String() {"10000" & vbTab & "500" & vbTab & "1" & vbTab & vbTab & vbTab & "첫 입금" & vbTab & "0" & vbTab & "0",
+                                   "20000" & vbTab & "0" & vbTab & "6" & vbTab & "3" & vbTab & "국민은행 홍길동 123-45" & vbTab & vbTab & "0" & vbTab & "0"}, Receive())
+        Assert.Equal("19500", Behind.Rows("SELECT curn_baln_sale FROM customer WHERE code = 'C1'")(0))
+        Assert.Equal("통장", GetOptionValue("LastPayMain", ""))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentOfAPurchaseGoesToPayment()
+        Seed()
+        Dim f = Open(2)
+        Ui.Run(Sub()
+                   Assert.Equal("7000", f.txtInPrice.Text)
+                   f.txtInPrice.Text = "3000"
+                   f.BtnipSave.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.Equal(New String() {"3000" & vbTab & "1"}, Behind.Rows("SELECT amount, type FROM payment WHERE ccode = 'C1'"))
+        Assert.Equal("4000", Behind.Rows("SELECT curn_baln_buy FROM customer WHERE code = 'C1'")(0))
+    End Sub
+End Class
