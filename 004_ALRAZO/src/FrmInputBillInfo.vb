@@ -102,7 +102,7 @@ Public Class FrmInputBillInfo
         sSendData = sSendData & g_sLogginID & vbTab & g_sUsercode & vbTab & "502" & vbTab & 1 & Chr(13)
         sSendData = sSendData & "INSERT INTO billnote (code, ocode, part, type, bkname, amount, publisher, issuedate, expiredate, ccode, dealdate, bigo, backsign, publish_type)"
         sSendData = sSendData & "VALUES ("
-        sSendData = sSendData & "'" & SqlText(txtBillno.Text) & " '"
+        sSendData = sSendData & "'" & SqlText(txtBillno.Text) & "'"
         sSendData = sSendData & ", " & g_nOcode
         sSendData = sSendData & ", 1"
         sSendData = sSendData & ", 1"

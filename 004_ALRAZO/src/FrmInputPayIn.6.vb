@@ -289,6 +289,17 @@ Partial Public Class FrmInputPayIn
         Me.Close()
     End Sub
 
+    ' 영수증: the routine of the printer chosen in FrmOption's list (option Printer).
+    Private Sub BtnReceipt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnReceipt.Click
+        Select Case CInt(Val(GetOptionValue("Printer", 0)))
+            Case 4, 5 : AT970_Rec()
+            Case 6, 7, 13, 14 : STM7100_Rec()
+            Case 8, 9 : Woosim_Rec()
+            Case 11, 12 : MC8800p_Rec()
+            Case 15 To 18 : STM7700_Rec()
+        End Select
+    End Sub
+
     Private Sub BtnIpDCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnIpDCP.Click
         Dim dcp As Double
 

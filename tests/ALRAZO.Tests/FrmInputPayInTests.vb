@@ -31,15 +31,13 @@ Public Class FrmInputPayInTests
         GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Answers the next number pad (FrmNum) with value and [적용].</summary>
-    Friend Shared Sub NumPadAnswers(ByVal value As String)
-        Ui.OnModal = Function(f As Form)
-                         If f.Name <> "FrmNum" Then Return False
-                         f.Controls.Find("TxtNum", True)(0).Text = value
-                         CType(f.Controls.Find("BtnApply", True)(0), Button).PerformClick()
-                         Return True
-                     End Function
-    End Sub
+    ''' <summary>Answers a number pad (FrmNum) titled title with value and [적용]; True when f was that pad.</summary>
+    Friend Shared Function NumPad(ByVal f As Form, ByVal title As String, ByVal value As String) As Boolean
+        If f.Name <> "FrmNum" OrElse f.Controls.Find("LblTitle", True)(0).Text <> title Then Return False
+        f.Controls.Find("TxtNum", True)(0).Text = value
+        CType(f.Controls.Find("BtnApply", True)(0), Button).PerformClick()
+        Return True
+    End Function
 
     Private Shared Function Receive() As String()
         Return Behind.Rows("SELECT amount, dc, type, subcode, TRIM(subname), submemo, savepoint, usepoint FROM receive WHERE ccode = 'C1' AND amount <> 5000 ORDER BY code")
@@ -70,7 +68,7 @@ Public Class FrmInputPayInTests
     Public Sub AmountFromNumberPadAndDiscountRate()
         Seed()
         Dim f = Open()
-        NumPadAnswers("20000")
+        Ui.OnModal = Function(d) NumPad(d, "입금액 입력", "20000")
         Ui.Run(Sub() Raise(f.txtInPrice, "OnGotFocus"))
         Ui.Run(Sub()
                    Assert.Equal("20000", f.txtInPrice.Text)
@@ -141,5 +139,111 @@ Public Class FrmInputPayInTests
                End Sub)
         Assert.Equal(New String() {"3000" & vbTab & "1"}, Behind.Rows("SELECT amount, type FROM payment WHERE ccode = 'C1'"))
         Assert.Equal("4000", Behind.Rows("SELECT curn_baln_buy FROM customer WHERE code = 'C1'")(0))
+    End Sub
+    <Fact>
+    Public Sub SaveOfTheseLoginsPutsTheKindBeforeTheMemo()
+        Seed()
+        g_sLogginID = "demo_user01"
+        Dim f = Open()
+        Ui.Run(Sub()
+                   f.txtInPrice.Text = "1000"
+                   f.BtnipSave.PerformClick()
+                   f.Close()
+               End Sub)
+        ' "카드/단골" becomes "현금/단골" through 502
+        Assert.Equal("현금/단골", Behind.Rows("SELECT bigo FROM customer WHERE code = 'C1'")(0))
+    End Sub
+
+    <Fact>
+    Public Sub BillIsRegisteredThenPaid()
+        Seed()
+        g_sLogginID = "demo_user_one"
+        Dim f = Open()
+        Dim acted As Boolean = False
+        Ui.OnModal = Function(d As Form)
+                         If d.Name <> "FrmInputBillInfo" OrElse acted Then Return True
+                         acted = True
+                         Dim b = CType(d, FrmInputBillInfo)
+                         b.BeginInvoke(New MethodInvoker(Sub()
+                                                             b.BtnSave.PerformClick()
+                                                             b.txtBillno.Text = "B001"
+                                                             b.txtAmount.Text = "15000"
+                                                             b.txtBankName.Text = "우리은행"
+                                                             b.txtPublisher.Text = "가나상회"
+                                                             b.txtBackSign.Text = "홍길동"
+                                                             b.cmbPublish_type.SelectedIndex = 1
+                                                             b.BtnSave.PerformClick()
+                                                         End Sub))
+                         Return True
+                     End Function
+        Ui.Run(Sub()
+                   Assert.Equal("어음", f.CmbCashType2.Items(3))
+                   f.CmbCashType2.SelectedIndex = 3
+                   f.btnBill.PerformClick()
+                   Assert.Equal("B001", f.btnBill.Text)
+                   f.txtInPrice.Text = "15000"
+                   f.BtnipSave.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.True(Ui.MessageShown("어음 번호는 필수입력 사항입니다."))
+        Assert.Equal(New String() {"B001" & vbTab & "1" & vbTab & "우리은행" & vbTab & "15000" & vbTab & "가나상회" & vbTab & "C1" & vbTab & "홍길동" & vbTab & "1" & vbTab & Today & vbTab & Today},
+                     Behind.Rows("SELECT code, ocode, bkname, amount, publisher, ccode, backsign, publish_type, issuedate, expiredate FROM billnote"))
+        Assert.Equal(New String() {"15000" & vbTab & "0" & vbTab & "2" & vbTab & "B001" & vbTab & "B001" & vbTab & vbTab & "0" & vbTab & "0"}, Receive())
+    End Sub
+
+    <Fact>
+    Public Sub PointsEarnedUsedAndSaved()
+        Seed()
+        Behind.Sql("INSERT INTO options (optname, optvalue) VALUES ('포인트사용', '1'), ('포인트적립율', '5')")
+        GetSvrOptions()
+        Option_Value()
+        Dim f = Open()
+        Dim shown As String = "", total As String = ""
+        Ui.OnModal = Function(d As Form)
+                         If NumPad(d, "입금액 입력", "12345") OrElse NumPad(d, "사용포인트 입력", "300") Then Return True
+                         If d.Name <> "FrmPoint" OrElse shown <> "" Then Return d.Name <> "FrmNum"
+                         Dim p = CType(d, FrmPoint)
+                         shown = p.TxtOldPnt.Text & "/" & p.TxtPointPecent.Text & "/" & p.TxtSavePnt.Text & "/" & p.TxtTotalPnt.Text
+                         p.BeginInvoke(New MethodInvoker(Sub()
+                                                             Raise(p.TxtUsePnt, "OnGotFocus")
+                                                             total = p.TxtTotalPnt.Text
+                                                             p.BtnSave.PerformClick()
+                                                         End Sub))
+                         Return True
+                     End Function
+        Ui.Run(Sub() Raise(f.txtInPrice, "OnGotFocus"))
+        Ui.Run(Sub()
+                   Assert.True(f.BtnPoint.Visible)
+                   f.BtnPoint.PerformClick()
+                   f.BtnipSave.PerformClick()
+                   f.Close()
+               End Sub)
+        ' 5% of 12,345 = 617 (rounded); remaining 1,000 + 617 - 300
+        Assert.Equal("1000/5/617/1617", shown)
+        Assert.Equal("1317", total)
+        Assert.Equal(New String() {"12345" & vbTab & "0" & vbTab & "1" & vbTab & vbTab & vbTab & vbTab & "617" & vbTab & "300"}, Receive())
+        Assert.Equal("1317", Behind.Rows("SELECT curnpoint FROM customer WHERE code = 'C1'")(0))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptPrintsOnEachPrinter()
+        Seed()
+        Behind.Sql("DELETE FROM office; DELETE FROM local_user;" &
+                   "INSERT INTO office (code, compname, ceoname) VALUES (1, '본사상사', '김대표');" &
+                   "INSERT INTO local_user (code, ocode, name) VALUES ('01', 1, '홍길동')")
+        Ui.Run(Sub()
+                   print = New PrinterDLL_Net.Printer()
+                   print.PrnDef_OpenEx()
+                   dllPrinter = New M3PosDllNet.M3PosPrinterNet
+               End Sub)
+        Dim f = Open()
+        For Each printer As Integer In New Integer() {4, 6, 8, 11, 15}
+            SetOptionValue("Printer", printer)
+            Dim file = Behind.NewPrintFile()
+            Ui.Run(Sub() f.BtnReceipt.PerformClick())
+            Dim text = Behind.Printed(file)
+            Assert.True(text.Contains("본사상사") AndAlso text.Contains("가나상회") AndAlso text.Contains("5,000"), printer & ": " & text)
+        Next
+        Ui.Run(Sub() f.Close())
     End Sub
 End Class
