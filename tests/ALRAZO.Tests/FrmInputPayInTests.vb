@@ -246,4 +246,34 @@ Public Class FrmInputPayInTests
         Next
         Ui.Run(Sub() f.Close())
     End Sub
+    <Fact>
+    Public Sub CardKindIsApprovedInFrmCardThenSaved()
+        Seed()
+        FrmCardTests.CardOptions(1, 4, False)
+        SetOptionValue("ChkInputCard", "True")
+        SetOptionValue("CardPrtPice_Customer", 0)
+        Option_Check()
+        FrmCardTests.StubSetVanApproval(1)
+        Dim f = Open()
+        Dim card As String = ""
+        Ui.OnModal = Function(d As Form)
+                         Dim fc = TryCast(d, FrmCard)
+                         If fc Is Nothing OrElse fc.g_sCardNum = "" OrElse card <> "" Then Return True
+                         card = fc.TxtMoney.Text
+                         fc.BeginInvoke(New MethodInvoker(Sub()
+                                                              fc.BtnSendData.PerformClick()
+                                                              fc.Close()
+                                                          End Sub))
+                         Return True
+                     End Function
+        Ui.Run(Sub()
+                   f.CmbCashType2.SelectedIndex = 1
+                   f.CmbCard2.SelectedIndex = 1
+                   f.txtInPrice.Text = "11000"
+                   f.BtnipSave.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.Equal("11000", card)
+        Assert.Equal(New String() {"11000" & vbTab & "0" & vbTab & "5" & vbTab & "2" & vbTab & "국민카드" & vbTab & vbTab & "0" & vbTab & "0"}, Receive())
+    End Sub
 End Class
