@@ -134,9 +134,9 @@ L_EndProc:
             ' 201309 VAN 전문 데이터 변경
             ' VAN 정송 데이터 저장
             sCardYZFlag = ""
-            ' g_sTermAll needs at least 6 characters, and 거래일시 needs at least 10. Otherwise
+            ' g_sTermAll needs at least 4 characters, and 거래일시 needs at least 10. Otherwise
             ' Substring throws, and this method has no handler for it.
-            Insert_vanindata(g_nOcode, sCardYZFlag, "0", g_sCardNum, danno, "", g_sCardNum, g_sTermAll.Substring(2, 4), Val(TxtMoney.Text), CmbInstallment.SelectedItem.ToString(), 승인번호, 거래일시.Substring(0, COL_처리자명), Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"), dbl_Money_VAT)
+            Insert_vanindata(g_nOcode, sCardYZFlag, "0", g_sCardNum, danno, "", g_sCardNum, g_sTermAll.Substring(0, 4), Val(TxtMoney.Text), CmbInstallment.SelectedItem.ToString(), 승인번호, 거래일시.Substring(0, COL_처리자명), Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"), dbl_Money_VAT)
 
             ' VAN 수신 데이터 저장
             Insert_vanOutdata(g_nOcode, sCardYZFlag, "0", "", "", 거래일시.Substring(0, COL_처리자명), "", 승인번호, "", 카드종류명, "", 카드종류명, "", "", Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"))
@@ -293,7 +293,7 @@ L_EndProc:
             ' VAN 정송 데이터 저장
             Dim sCardYZFlag As String = ""
             ' A cancel passes "A" where an approval passes "", and it always reports VAT as 0.
-            Insert_vanindata(g_nOcode, sCardYZFlag, "1", g_sCardNum, danno, "A", g_sCardNum, g_sTermAll.Substring(2, 4), Val(TxtMoney.Text), CmbInstallment.SelectedItem.ToString(), 승인번호, 거래일시.Substring(0, COL_처리자명), Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"), 0)
+            Insert_vanindata(g_nOcode, sCardYZFlag, "1", g_sCardNum, danno, "A", g_sCardNum, g_sTermAll.Substring(0, 4), Val(TxtMoney.Text), CmbInstallment.SelectedItem.ToString(), 승인번호, 거래일시.Substring(0, COL_처리자명), Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"), 0)
 
             ' VAN 수신 데이터 저장
             Insert_vanOutdata(g_nOcode, sCardYZFlag, "0", "", "", 거래일시.Substring(0, COL_처리자명), "", 승인번호, "", 카드종류명, "", 카드종류명, "", "", Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"))

@@ -200,8 +200,8 @@ Public Class FrmCardTests
         Assert.Single(rows)
         Dim appno As String = rows(0).Split(vbTab)(1)
         Assert.Equal("0|" & appno & "|11000|00|1234567812345678|2512|2", rows(0).Replace(vbTab, "|"))
-        ' 과세 11,000: VAT 1,000; the card number masked; the expiry as track 2 gives it from its third character
-        Assert.Equal(New String() {Join(New String() {"0", "1234-5678-****-5678", "1234-5678-****-5678", "", "1210", "11000", "00", "1000", Format(Now, "yyyy-MM-dd"), "STUBCARD", "STUBCARD"}, vbTab)}, VanRows())
+        ' 과세 11,000: VAT 1,000; the card number masked; the expiry YYMM
+        Assert.Equal(New String() {Join(New String() {"0", "1234-5678-****-5678", "1234-5678-****-5678", "", "2512", "11000", "00", "1000", Format(Now, "yyyy-MM-dd"), "STUBCARD", "STUBCARD"}, vbTab)}, VanRows())
         Dim text = Behind.Printed(file)
         Assert.Contains("승인번호: " & appno, text)
         Assert.Contains("할부개월: 일시불", text)
@@ -221,5 +221,138 @@ Public Class FrmCardTests
         Assert.StartsWith("1|", rows(1).Replace(vbTab, "|"))
         Assert.Equal(2, VanRows().Length)
         Assert.StartsWith("1" & vbTab & "1234-5678-****-5678" & vbTab & "1234-5678-****-5678" & vbTab & "A" & vbTab, VanRows()(1))
+    End Sub
+    Private Shared Sub SeedRow(ByVal gubun As Integer, ByVal cardno As String, ByVal affno As String)
+        Assert.True(SQLExcuteLocal("INSERT INTO pdacard (gubun, appdate, appno, appprice, install, cardno, affno, cardkind, cardoffname, unitno, username, cardPayType) VALUES (" &
+                                   gubun & ", '" & Format(Date.Now, "yyyy-MM-dd HH:mm") & "', '12345678', 11000, '00', '" & cardno & "', '" & affno & "', 'BC', 'BC카드', 'DPT0000001', '홍길동', 1)"))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptReprintsThroughEachDevicesRoutine()
+        Setup()
+        SeedRow(0, "1234567812345678", "2512")
+        SeedRow(2, "01012345678", "0")
+        Ui.Run(Sub()
+                   print = New PrinterDLL_Net.Printer()
+                   print.PrnDef_OpenEx()
+               End Sub)
+        For Each device As Integer In New Integer() {1, 2, 4}
+            SetOptionValue("EquitMent", device)
+            Option_Check()
+            Dim card = Behind.NewPrintFile()
+            Dim f = Open()
+            Ui.Run(Sub() f.BtnMainPrt.PerformClick())
+            Dim cash = Behind.NewPrintFile()
+            Ui.Run(Sub()
+                       ' 현금영수증 (on one device: each copy waits on the printer)
+                       If device = 2 Then f.CmbGubun.SelectedIndex = 1 : f.BtnMainPrt.PerformClick()
+                       f.Close()
+                   End Sub)
+            Dim text = Behind.Printed(card)
+            ' the customer copy masks the card number; 11,000 taxed is 10,000 + 1,000
+            Assert.True(text.Contains("1234-5678-****-5678") AndAlso text.Contains("12345678") AndAlso text.Contains("10,000") AndAlso text.Contains("1,000") AndAlso
+                        text.Contains("일시불") AndAlso text.Contains("본사상사"), device & ": " & text)
+            If device = 2 Then
+                text = Behind.Printed(cash)
+                Assert.True(text.Contains("01012345678") AndAlso text.Replace(" ", "").Contains("소득공제") AndAlso text.Contains("12345678"), "cash: " & text)
+            End If
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SupplierFieldsAreSavedAndPrinted()
+        Setup()
+        SeedRow(0, "1234567812345678", "2512")
+        Dim file = Behind.NewPrintFile()
+        Dim f = Open()
+        Ui.Run(Sub()
+                   FrmInputPayInTests.Raise(f.PicOpt, "OnClick")
+                   Assert.True(f.PnlOffice.Visible)
+                   f.TxtNum01.Text = "다라상사"
+                   f.TxtNum02.Text = "999-88-77777"
+                   f.ChkOfficeUse.Checked = True
+                   f.BtnSave2.PerformClick()
+                   Assert.False(f.PnlOffice.Visible)
+                   f.BtnMainPrt.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.True(Ui.MessageShown("저장되었습니다."))
+        Assert.Equal("다라상사", GetOptionValue("FrmCreditCard_Office_공급자", ""))
+        Dim text = Behind.Printed(file)
+        Assert.Contains("공 급 자: 다라상사", text)
+        Assert.Contains("사업자NO: 999-88-77777", text)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingReleasesTheReader()
+        Setup()
+        Dim f = Open()
+        Ui.Run(Sub()
+                   f.BtnIntConn.PerformClick()
+                   f.BtnMainClose.PerformClick()
+                   Assert.True(f.IsDisposed)
+               End Sub)
+        ' the reader was closed, so the next screen opens it again and gets the next swipe
+        f = Open()
+        Ui.Run(Sub()
+                   Assert.Equal("1234567812345678", f.g_sCardNum)
+                   f.MenuItem3.PerformClick()
+                   Assert.True(f.IsDisposed)
+               End Sub)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LicenceCheckStaysInForce()
+        Setup()
+        g_bCardLicensed = False
+        Dim f = Open()
+        ' the screen's first activation asks vendor.example (the stand-in refuses)
+        Ui.Run(Sub() FrmInputPayInTests.Raise(f, "OnActivated"))
+        Ui.Run(Sub()
+                   Assert.False(f.BtnSendData.Enabled)
+                   f.Close()
+               End Sub)
+        Assert.True(Ui.MessageShown("정품인증후 [신용카드 결제]기능을 사용하실 수 있습니다."))
+        Assert.False(g_bCardLicensed)
+    End Sub
+    <Fact>
+    Public Sub VanRecordsMaskTheNumberAndSplitTheVat()
+        Setup(vanKind:=2, equipment:=3)
+        Environment.SetEnvironmentVariable("STUB_MSR_TRACK2", ";123456781234567=2601101?")
+        Dim f = Open()
+        Dim approve = Sub(money As String)
+                          PayAtApproves()
+                          Ui.Run(Sub()
+                                     f.TxtMoney.Text = money
+                                     f.BtnSendData.PerformClick()
+                                 End Sub)
+                      End Sub
+        Ui.Run(Sub()
+                   f.cmbTaxType.SelectedIndex = 0
+                   f.CmbInstallment.SelectedIndex = 1
+               End Sub)
+        approve("10000")
+        Ui.Run(Sub()
+                   ' 과세 10,000 = 9,091 + 909 (next screen, installment back to 00)
+                   f.cmbTaxType.SelectedIndex = 1
+                   f.Close()
+               End Sub)
+        Environment.SetEnvironmentVariable("STUB_MSR_TRACK2", Track2)
+        f = Open()
+        approve("10000")
+        For Each user As String In New String() {"01012345678", "0111234567"}
+            Ui.Run(Sub()
+                       f.CmbGubun.SelectedIndex = 1
+                       f.TxtCardNO.Text = user
+                   End Sub)
+            approve("5000")
+        Next
+        Ui.Run(Sub() f.Close())
+        Dim rows = VanRows().Select(Function(r) String.Join("|", r.Split(vbTab).Take(8))).ToArray()
+        Assert.Equal(New String() {"0|12345678****567|12345678****567||2601|10000|02|0",
+                                   "0|1234-5678-****-5678|1234-5678-****-5678||2512|10000|00|909",
+                                   "2|010****5678|010****5678|||5000||0",
+                                   "2|011****4567|011****4567|||5000||0"}, rows)
     End Sub
 End Class

@@ -28,7 +28,7 @@ Public Class FrmInputPayInTests
 
     ''' <summary>Raises a control's event as the control itself does (OnGotFocus, OnClick, ...).</summary>
     Friend Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
-        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
     ''' <summary>Answers a number pad (FrmNum) titled title with value and [적용]; True when f was that pad.</summary>
