@@ -95,8 +95,10 @@ Public Class FrmCardTests
     Public Sub SwipedAndTypedCardsAreDeclined()
         Setup()
         Dim f = Open()
+        Ui.OnModal = Function(d) FrmInputPayInTests.NumPad(d, "금액 입력", "11000")
+        Ui.Run(Sub() FrmInputPayInTests.Raise(f.TxtMoney, "OnGotFocus"))
         Ui.Run(Sub()
-                   f.TxtMoney.Text = "11000"
+                   Assert.Equal("11000", f.TxtMoney.Text)
                    f.BtnSendData.PerformClick()
                    ' 현금영수증: 사용자번호 typed
                    f.CmbGubun.SelectedIndex = 1
@@ -348,7 +350,11 @@ Public Class FrmCardTests
                    End Sub)
             approve("5000")
         Next
-        Ui.Run(Sub() f.Close())
+        Ui.Run(Sub()
+                   ' today's cash receipts are listed (the gateway's approval_time is the date they are kept under)
+                   Assert.Equal(2, CType(f.DGCreditCard.DataSource, DataTable).Rows.Count)
+                   f.Close()
+               End Sub)
         Dim rows = VanRows().Select(Function(r) String.Join("|", r.Split(vbTab).Take(8))).ToArray()
         Assert.Equal(New String() {"0|12345678****567|12345678****567||2601|10000|02|0",
                                    "0|1234-5678-****-5678|1234-5678-****-5678||2512|10000|00|909",
