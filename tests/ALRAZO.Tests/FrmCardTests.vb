@@ -16,6 +16,8 @@ Public Class FrmCardTests
     End Sub
 
     Friend Shared Sub CardOptions(ByVal vanKind As Integer, ByVal equipment As Integer, ByVal sign As Boolean)
+        ' a screen a failed test left open would keep its reader
+        Ui.Run(Sub() Application.OpenForms.OfType(Of FrmCard)().ToList().ForEach(Sub(c) c.Close()))
         AddColumn("pdacard", "cardPayType", "INT DEFAULT 1 NOT NULL")   ' as FrmMain_Load does
         SetOptionValue("CardKind", vanKind)
         SetOptionValue("EquitMent", equipment)
@@ -27,6 +29,7 @@ Public Class FrmCardTests
         Option_Check()
         g_bCardLicensed = True
         g_iCardPrtTime = 0
+        g_iNumPadInFocus = 0
         StubSetVanApproval(0)
         Environment.SetEnvironmentVariable("STUB_MSR_TRACK2", Track2)
         If equipment = 3 Then Ui.Run(Sub() dllMsr = New M3PosDllNet.M3PosMsrNet)   ' FrmMain_Load, PDA kind 3

@@ -15,6 +15,7 @@ Public Class FrmInputPayInTests
                    "INSERT INTO bankbook (code, ocode, bkname, name, number) VALUES (3, 1, '국민은행', '홍길동', '123-45')")
         GetSvrOptions()
         Option_Value()
+        g_iNumPadInFocus = 0
     End Sub
 
     Private Shared Function Open(Optional ByVal bizMode As Integer = 1) As FrmInputPayIn
@@ -255,10 +256,12 @@ Public Class FrmInputPayInTests
         Option_Check()
         FrmCardTests.StubSetVanApproval(1)
         Dim f = Open()
-        Dim card As String = ""
+        Dim card As String = "", ticks As Integer = 0
         Ui.OnModal = Function(d As Form)
                          Dim fc = TryCast(d, FrmCard)
-                         If fc Is Nothing OrElse fc.g_sCardNum = "" OrElse card <> "" Then Return True
+                         If fc Is Nothing OrElse card <> "" Then Return True
+                         ticks += 1
+                         If fc.g_sCardNum = "" AndAlso ticks < 50 Then Return True   ' the swipe comes after the screen opens
                          card = fc.TxtMoney.Text
                          fc.BeginInvoke(New MethodInvoker(Sub()
                                                               fc.BtnSendData.PerformClick()
