@@ -5,7 +5,17 @@ Public Class FrmCardTests
     Private Const Track2 As String = ";1234567812345678=2512101?"
 
     <DllImport("EVC_SIGN_ADSL.dll")>
-    Friend Shared Sub StubSetVanApproval(ByVal approve As Integer)
+    Private Shared Sub StubSetVanApproval(ByVal approve As Integer)
+    End Sub
+
+    ''' <summary>Runs action on the UI thread with the KSNET VAN stand-in approving (the test's own call).</summary>
+    Friend Shared Sub VanApproving(ByVal action As Action)
+        StubSetVanApproval(1)
+        Try
+            Ui.Run(action)
+        Finally
+            StubSetVanApproval(0)
+        End Try
     End Sub
 
     ''' <summary>VAN(1) 또는 PG(2), 장치 (1 BlueBird, 3 M3, 4 STM), 전자서명 사용 여부.</summary>
@@ -131,15 +141,14 @@ Public Class FrmCardTests
     Public Sub ApprovalWithSignatureIsStoredAndPrintedThenCancelled()
         Setup(sign:=True)
         Dim file = Behind.NewPrintFile()
-        StubSetVanApproval(1)
         Ui.OnModal = AddressOf SignPad
         Dim f = Open()
-        Ui.Run(Sub()
-                   f.TxtMoney.Text = "11000"
-                   f.CmbInstallment.SelectedIndex = 2
-                   f.BtnSendData.PerformClick()
-                   f.Close()
-               End Sub)
+        VanApproving(Sub()
+                         f.TxtMoney.Text = "11000"
+                         f.CmbInstallment.SelectedIndex = 2
+                         f.BtnSendData.PerformClick()
+                         f.Close()
+                     End Sub)
         Dim rows = Pdacard()
         Assert.Single(rows)
         Dim appno As String = rows(0).Split(vbTab)(1)
@@ -155,13 +164,13 @@ Public Class FrmCardTests
         ' 취소: pick the approval in the list, swipe the card again
         file = Behind.NewPrintFile()
         f = Open(Sub(c) c.RdoCancle.PerformClick())
-        Ui.Run(Sub()
-                   FrmInputPayInTests.Raise(f.DGCreditCard, "OnClick")
-                   Assert.Equal(appno, f.TxtAppNO.Text)
-                   Assert.Equal("11000", f.TxtMoney.Text)
-                   f.BtnSendData.PerformClick()
-                   f.Close()
-               End Sub)
+        VanApproving(Sub()
+                         FrmInputPayInTests.Raise(f.DGCreditCard, "OnClick")
+                         Assert.Equal(appno, f.TxtAppNO.Text)
+                         Assert.Equal("11000", f.TxtMoney.Text)
+                         f.BtnSendData.PerformClick()
+                         f.Close()
+                     End Sub)
         rows = Pdacard()
         Assert.Equal(2, rows.Length)
         Assert.StartsWith("1|", rows(1).Replace(vbTab, "|"))

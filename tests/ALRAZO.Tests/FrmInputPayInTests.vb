@@ -254,7 +254,6 @@ Public Class FrmInputPayInTests
         SetOptionValue("ChkInputCard", "True")
         SetOptionValue("CardPrtPice_Customer", 0)
         Option_Check()
-        FrmCardTests.StubSetVanApproval(1)
         Dim f = Open()
         Dim card As String = "", ticks As Integer = 0
         Ui.OnModal = Function(d As Form)
@@ -269,13 +268,13 @@ Public Class FrmInputPayInTests
                                                           End Sub))
                          Return True
                      End Function
-        Ui.Run(Sub()
-                   f.CmbCashType2.SelectedIndex = 1
-                   f.CmbCard2.SelectedIndex = 1
-                   f.txtInPrice.Text = "11000"
-                   f.BtnipSave.PerformClick()
-                   f.Close()
-               End Sub)
+        FrmCardTests.VanApproving(Sub()
+                                      f.CmbCashType2.SelectedIndex = 1
+                                      f.CmbCard2.SelectedIndex = 1
+                                      f.txtInPrice.Text = "11000"
+                                      f.BtnipSave.PerformClick()
+                                      f.Close()
+                                  End Sub)
         Assert.Equal("11000", card)
         Assert.Equal(New String() {"11000" & vbTab & "0" & vbTab & "5" & vbTab & "2" & vbTab & "국민카드" & vbTab & vbTab & "0" & vbTab & "0"}, Receive())
     End Sub
