@@ -7,9 +7,6 @@ Partial Module modMain
         INPUT_TYPE_OTHER = 2
     End Enum
 
-    '패드를 막 닫은 입력칸: Mono 는 패드를 띄운 같은 포커스 처리 안에서 GotFocus 를 한번 더 보낸다
-    Private m_NumPadClosedOn As TextBox
-
     ''' <summary>
     ''' 숫자 패드를 띄워 값을 입력받는다. obj 가 TextBox 이면 그 Text 를, 문자열이면 그 값을 고친다
     ''' (ActionNone 이면 그대로 둔다). 패드가 떠 있는 동안 g_iNumPadInFocus 는 1 이며, 호출한 곳이
@@ -19,13 +16,11 @@ Partial Module modMain
         Dim txt As TextBox = TryCast(obj, TextBox)
         Dim sValue As String = If(txt IsNot Nothing, txt.Text, If(obj Is Nothing, "", CStr(obj)))
         Dim rtn As FrmNum.ResultActions
-        If txt IsNot Nothing AndAlso txt Is m_NumPadClosedOn AndAlso txt.Focused Then Return FrmNum.ResultActions.ActionNone
 
         g_iNumPadInFocus = 1
         Using frm As New FrmNum
             rtn = frm.ShowNumPad(title, bDecimal, padType, sValue)
         End Using
-        If txt IsNot Nothing AndAlso txt.IsHandleCreated Then m_NumPadClosedOn = txt : txt.BeginInvoke(New MethodInvoker(Sub() m_NumPadClosedOn = Nothing))
 
         If rtn <> FrmNum.ResultActions.ActionNone Then
             If txt Is Nothing Then

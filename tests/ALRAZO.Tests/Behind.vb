@@ -31,6 +31,7 @@ Public NotInheritable Class Behind
         gSvrCfg.Clear()
         g_Product = New ProductData
         g_Customer = New CustomerData
+        g_iNumPadInFocus = 0
         LocalDbTests.FreshDb()
         SetOptionValue("BcodeServerIP", Host)
     End Sub

@@ -56,10 +56,6 @@ Public Class ConsignTests
         Return CType(dg.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", cols.Select(Function(c) CStr(r(c))))).ToArray()
     End Function
 
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {e})
-    End Sub
-
     ' Answers the number pad (digits, then [적용]), the initial-consonant picker (its button of that
     ' consonant) and keeps the rows of the result list FrmInputResult before closing it.
     Private Shared Results As String()

@@ -109,7 +109,7 @@ Public Class FrmCardTests
         Setup()
         Dim f = Open()
         Ui.OnModal = Function(d) FrmInputPayInTests.NumPad(d, "금액 입력", "11000")
-        Ui.Run(Sub() FrmInputPayInTests.Raise(f.TxtMoney, "OnGotFocus"))
+        Ui.Run(Sub() Raise(f.TxtMoney, "OnGotFocus"))
         Ui.Run(Sub()
                    Assert.Equal("11000", f.TxtMoney.Text)
                    f.BtnSendData.PerformClick()
@@ -132,7 +132,7 @@ Public Class FrmCardTests
         Dim move = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         down.Invoke(sig, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
         move.Invoke(sig, New Object() {New MouseEventArgs(MouseButtons.Left, 0, 100, 40, 0)})
-        FrmInputPayInTests.Raise(sig, "OnClick")
+        Raise(sig, "OnClick")
         pad.BtnSave.PerformClick()
         Return True
     End Function
@@ -165,7 +165,7 @@ Public Class FrmCardTests
         file = Behind.NewPrintFile()
         f = Open(Sub(c) c.RdoCancle.PerformClick())
         VanApproving(Sub()
-                         FrmInputPayInTests.Raise(f.DGCreditCard, "OnClick")
+                         Raise(f.DGCreditCard, "OnClick")
                          Assert.Equal(appno, f.TxtAppNO.Text)
                          Assert.Equal("11000", f.TxtMoney.Text)
                          f.BtnSendData.PerformClick()
@@ -225,7 +225,7 @@ Public Class FrmCardTests
         f = Open(Sub(c) c.RdoCancle.PerformClick())
         PayAtApproves()
         Ui.Run(Sub()
-                   FrmInputPayInTests.Raise(f.DGCreditCard, "OnClick")
+                   Raise(f.DGCreditCard, "OnClick")
                    Assert.Equal(appno, f.TxtAppNO.Text)
                    f.BtnSendData.PerformClick()
                    f.Close()
@@ -280,7 +280,7 @@ Public Class FrmCardTests
         Dim file = Behind.NewPrintFile()
         Dim f = Open()
         Ui.Run(Sub()
-                   FrmInputPayInTests.Raise(f.PicOpt, "OnClick")
+                   Raise(f.PicOpt, "OnClick")
                    Assert.True(f.PnlOffice.Visible)
                    f.TxtNum01.Text = "다라상사"
                    f.TxtNum02.Text = "999-88-77777"
@@ -322,7 +322,7 @@ Public Class FrmCardTests
         g_bCardLicensed = False
         Dim f = Open()
         ' the screen's first activation asks vendor.example (the stand-in refuses)
-        Ui.Run(Sub() FrmInputPayInTests.Raise(f, "OnActivated"))
+        Ui.Run(Sub() Raise(f, "OnActivated"))
         Ui.Run(Sub()
                    Assert.False(f.BtnSendData.Enabled)
                    f.Close()

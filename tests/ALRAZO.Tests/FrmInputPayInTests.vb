@@ -27,11 +27,6 @@ Public Class FrmInputPayInTests
                       End Function)
     End Function
 
-    ''' <summary>Raises a control's event as the control itself does (OnGotFocus, OnClick, ...).</summary>
-    Friend Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
-        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Answers a number pad (FrmNum) titled title with value and [적용]; True when f was that pad.</summary>
     Friend Shared Function NumPad(ByVal f As Form, ByVal title As String, ByVal value As String) As Boolean
         If f.Name <> "FrmNum" OrElse f.Controls.Find("LblTitle", True)(0).Text <> title Then Return False

@@ -247,10 +247,6 @@ Public Class FrmInputTests
     End Sub
 
     ' Raises a control's event as its input would (OnClick, OnGotFocus, OnMouseUp, ...).
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
     Private Shared Sub ChooseInitial(ByVal cho As String)
         Answer(Of FrmChoSung)(Sub(c) Btn(c, cho).PerformClick())
     End Sub

@@ -47,11 +47,6 @@ Public Class OrderTests
         Return CType(dg.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", cols.Select(Function(c) CStr(r(c))))).ToArray()
     End Function
 
-    ''' <summary>Raises a control's event (KeyPress, Click, …) as the control itself does.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {e})
-    End Sub
-
     ''' <summary>Answers the number pad: types the digits, then [적용].</summary>
     Private Shared Function Pad(ByVal digits As String) As Func(Of Form, Boolean)
         Return Function(m As Form)

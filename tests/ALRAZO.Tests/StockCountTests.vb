@@ -61,11 +61,6 @@ Public Class StockCountTests
                End Function
     End Function
 
-    ''' <summary>Raises a control's event (GotFocus, Click, …) as the control itself does.</summary>
-    Friend Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, Optional ByVal e As EventArgs = Nothing)
-        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {If(e, EventArgs.Empty)})
-    End Sub
-
     <Fact>
     Public Sub SilsaOpensOnTheUsersFixedStoreAndQueriesItsCounts()
         Seed()

@@ -88,19 +88,19 @@ Public Class StockMoveTests
         Ui.Run(Sub()
                    ' Enter in the product box searches, Enter in the quantity saves
                    f.txtStorePro.Text = "P1"
-                   StockCountTests.Raise(f.txtStorePro, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                   Raise(f.txtStorePro, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                    Assert.Equal("사과", f.txtStorePro.Text)
                    f.btnStorePlus.PerformClick()
                    f.btnStorePlus.PerformClick()
                    f.btnStoreMinus.PerformClick()
-                   StockCountTests.Raise(f.txtStoreNum, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                   Raise(f.txtStoreNum, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                    ' several products go to the grid; the box count comes from the number pad
                    f.txtStorePro.Text = ""
                    f.btnStoreProSel.PerformClick()
                    Assert.True(f.pnlProductStore.Visible)
                    f.DGProductStore.CurrentCell = New DataGridCell(1, 1)
                    Assert.Equal("P2", f.txtStoreProCode.Text)
-                   StockCountTests.Raise(f.TxtBoxQnt, "OnGotFocus")
+                   Raise(f.TxtBoxQnt, "OnGotFocus")
                    f.txtStoreNum.Text = "0"
                    f.btnStoreSave.PerformClick()
                    ' 전체상품 lists every line of the move
@@ -120,7 +120,7 @@ Public Class StockMoveTests
                    StockCountTests.Count(f, "사과", 0, 3)
                    StockCountTests.Count(f, "P2", 2, 1)
                    Assert.True(f.PnlSave.Visible)
-                   StockCountTests.Raise(f.PicSave, "OnClick")
+                   Raise(f.PicSave, "OnClick")
                    Assert.False(f.PnlSave.Visible)
                End Sub)
         Assert.Equal({Today & vbTab & "1	1	1	2	P1	0	3	3	01", Today & vbTab & "1	1	1	2	P2	2	1	25	01"}, Moves())

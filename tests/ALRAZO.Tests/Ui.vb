@@ -102,3 +102,12 @@ Public NotInheritable Class Ui
         Next
     End Sub
 End Class
+
+Public Module TestEvents
+    ''' <summary>
+    ''' Raises a control's event (OnGotFocus, OnClick, OnKeyDown, ...) as the control itself does.
+    ''' </summary>
+    Public Sub Raise(ByVal c As Control, ByVal onEvent As String, Optional ByVal e As EventArgs = Nothing)
+        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
+    End Sub
+End Module
