@@ -25,13 +25,7 @@ Public Class ConsignTests
     End Sub
 
     Private Shared Function OpenConsign() As FrmConsign
-        Dim f As FrmConsign = Ui.Run(Function()
-                                         Dim x As New FrmConsign
-                                         x.Show()
-                                         Return x
-                                     End Function)
-        Ui.Pump(100)
-        Return f
+        Return Ui.Open(Of FrmConsign)()
     End Function
 
     ' Picks the kind (0 입고, 1 출고) and customer C1 by name.

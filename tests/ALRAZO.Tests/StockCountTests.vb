@@ -24,13 +24,7 @@ Public Class StockCountTests
     End Sub
 
     Private Shared Function OpenSilsa() As FrmSilsa
-        Dim f As FrmSilsa = Ui.Run(Function()
-                                       Dim x As New FrmSilsa
-                                       x.Show()
-                                       Return x
-                                   End Function)
-        Ui.Pump(100)
-        Return f
+        Return Ui.Open(Of FrmSilsa)()
     End Function
 
     ' Searches a product and saves the quantity in boxes and pieces.

@@ -28,13 +28,7 @@ Public Class StockMoveTests
     End Sub
 
     Private Shared Function OpenMove() As FrmMove
-        Dim f As FrmMove = Ui.Run(Function()
-                                      Dim x As New FrmMove
-                                      x.Show()
-                                      Return x
-                                  End Function)
-        Ui.Pump(100)
-        Return f
+        Return Ui.Open(Of FrmMove)()
     End Function
 
     ' FrmMain opens the printer its terminal kind names: the AT970 (kind 2) and the MC8800p (kind 3).

@@ -70,6 +70,17 @@ Public NotInheritable Class Ui
         Return result
     End Function
 
+    ''' <summary>Opens a screen as the program does (New, Show) and lets its Load finish.</summary>
+    Public Shared Function Open(Of T As {Form, New})() As T
+        Dim f As T = Run(Function()
+                             Dim x As New T
+                             x.Show()
+                             Return x
+                         End Function)
+        Pump(100)
+        Return f
+    End Function
+
     ''' <summary>Lets posted messages and timers run for a while on the UI thread.</summary>
     Public Shared Sub Pump(Optional ByVal milliseconds As Integer = 200)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
