@@ -70,16 +70,7 @@ Public Class FrmInfo
         End If
 
         Dim dt As New DataTable("Info")
-        Dim ts As New DataGridTableStyle
-        ts.MappingName = dt.TableName
-        For i As Integer = 0 To headers.Length - 1
-            dt.Columns.Add(New DataColumn(headers(i), GetType(String)))
-            Dim col As New DataGridTextBoxColumn
-            col.HeaderText = headers(i) : col.MappingName = headers(i) : col.Width = Int(widths(i) * g_dMulty) : col.NullText = ""
-            ts.GridColumnStyles.Add(col)
-        Next
-        DGInfo.TableStyles.Clear()
-        DGInfo.TableStyles.Add(ts)
+        SetGridColumns(DGInfo, dt, headers, widths)
         If sRtn <> "s" Then MakeDbGrid(DGInfo, dt, sRtn.Substring(1))
         DGInfo.DataSource = dt
         DG_Degign(DGInfo)

@@ -55,18 +55,9 @@ Public Class FrmInputResult
         End If
 
         Dim dt As New DataTable("Result")
-        Dim ts As New DataGridTableStyle
-        ts.MappingName = dt.TableName
         Dim headers() As String = {"일자", "상품명", "수량", "단가", "금액"}
         Dim widths() As Integer = {70, 90, 35, 50, 60}
-        For i As Integer = 0 To headers.Length - 1
-            dt.Columns.Add(New DataColumn(headers(i), GetType(String)))
-            Dim col As New DataGridTextBoxColumn
-            col.HeaderText = headers(i) : col.MappingName = headers(i) : col.Width = Int(widths(i) * g_dMulty) : col.NullText = ""
-            ts.GridColumnStyles.Add(col)
-        Next
-        DGResult.TableStyles.Clear()
-        DGResult.TableStyles.Add(ts)
+        SetGridColumns(DGResult, dt, headers, widths)
         If sRtn <> "s" Then MakeDbGrid(DGResult, dt, sRtn.Substring(1))
 
         Dim dQty As Double, dAmt As Double

@@ -59,18 +59,9 @@ Public Class FrmTradeInfo
         End If
 
         Dim dt As New DataTable("TradeInfo")
-        Dim ts As New DataGridTableStyle
-        ts.MappingName = dt.TableName
         Dim headers() As String = {"거래처", "상품명", "수량", "단가", "금액"}
         Dim widths() As Integer = {70, 90, 35, 50, 60}
-        For i As Integer = 0 To headers.Length - 1
-            dt.Columns.Add(New DataColumn(headers(i), GetType(String)))
-            Dim col As New DataGridTextBoxColumn
-            col.HeaderText = headers(i) : col.MappingName = headers(i) : col.Width = Int(widths(i) * g_dMulty) : col.NullText = ""
-            ts.GridColumnStyles.Add(col)
-        Next
-        DGTradeInfo.TableStyles.Clear()
-        DGTradeInfo.TableStyles.Add(ts)
+        SetGridColumns(DGTradeInfo, dt, headers, widths)
         If sRtn <> "s" Then MakeDbGrid(DGTradeInfo, dt, sRtn.Substring(1))
 
         Dim dAmt As Double

@@ -34,6 +34,19 @@ Module modDBGrid
         Catch ex As Exception
         End Try
     End Sub
+    ''' <summary>dt 에 문자열 컬럼을 만들고, 같은 이름의 컬럼 스타일(폭은 g_dMulty 배)을 그리드에 건다.</summary>
+    Public Sub SetGridColumns(ByRef dbGrid As DataGrid, ByVal dt As DataTable, ByVal headers() As String, ByVal widths() As Integer)
+        Dim ts As New DataGridTableStyle
+        ts.MappingName = dt.TableName
+        For i As Integer = 0 To headers.Length - 1
+            dt.Columns.Add(New DataColumn(headers(i), GetType(String)))
+            Dim col As New DataGridTextBoxColumn
+            col.HeaderText = headers(i) : col.MappingName = headers(i) : col.Width = Int(widths(i) * g_dMulty) : col.NullText = ""
+            ts.GridColumnStyles.Add(col)
+        Next
+        dbGrid.TableStyles.Clear()
+        dbGrid.TableStyles.Add(ts)
+    End Sub
     Public Sub MakeDbGrid(ByRef dbGrid As DataGrid, ByRef dt As DataTable, ByVal Result As String)
         Dim i As Integer
         Dim Datas() As String

@@ -358,11 +358,6 @@ Partial Module modMain
         OPT_ProdChangeRealtime = SvrOpt("MJ몰상품실시간", "0")
         OPT_StockChageRealtime = SvrOpt("MJ몰재고실시간", "0")
     End Sub
-
-    ' 저장 완료 알림 (자체 MesaageSave 가 없는 화면용)
-    Public Sub MesaageSave()
-        MyMsgBox("저장되었습니다.", "")
-    End Sub
 #End Region
 
 #Region "레지스트리 (HKEY_CURRENT_USER\Software\ALRAZO)"
