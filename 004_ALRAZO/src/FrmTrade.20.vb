@@ -29,6 +29,7 @@ Partial Public Class FrmTrade
     ''' 그리드(GradeReset 의 TradeList 표, COL_ 열 순서)에 채우고 끝에 합계 행을 붙인다.
     ''' 돌려주는 값은 합계 행을 포함한 행 수(내역이 없으면 0): 인쇄/삭제는 0 ~ 행수-2 만 본다.
     ''' 거래번호 열은 라인 번호(code), 상품분류별 보기면 상품분류 순서.
+    ''' 단가 열은 부가세를 더한 단가((공급가액+부가세)/수량): 재출력이 수량 × 단가 − 할인 을 라인 합계로 찍는다.
     ''' </summary>
     Private Function Load_Search_Trader(ByRef DG1 As DataGrid, ByVal eBSG As enmBuySellGubun, ByVal sCCode As String) As Integer
         Dim dt As DataTable = CType(DG1.DataSource, DataTable)
@@ -36,7 +37,7 @@ Partial Public Class FrmTrade
         Dim sRtn As String
 
         dt.Clear()
-        sSQL = "SELECT '', s.dealdate, s.pcode, s.pname, s.pnorm, s.boxqnt, s.piceqnt, s.qnt, s.price, s.amount, s.vat, s.dc, s.total,"
+        sSQL = "SELECT '', s.dealdate, s.pcode, s.pname, s.pnorm, s.boxqnt, s.piceqnt, s.qnt, IFNULL((s.amount + s.vat) / s.qnt, s.price), s.amount, s.vat, s.dc, s.total,"
         sSQL &= " s.barcode, s.ccode, s.ocode, s.scode, s.code, IFNULL(d.loadplace, ''), s.dealtime"
         sSQL &= " FROM " & IIf(eBSG = enmBuySellGubun.BSG_매입, "buy", "sale") & " AS s"
         sSQL &= " LEFT JOIN product_d AS d ON d.pcode = s.pcode AND d.ocode = s.ocode"

@@ -143,7 +143,8 @@ Public Class FrmTradeTests
             SetOptionValue("Printer", p)
             Ui.Run(Sub() f.BtnPrint.PerformClick())
             Dim text = Behind.Printed(file)
-            Assert.True(text.Contains("가나상회") AndAlso text.Contains("배") AndAlso Not text.Contains("사과"), "printer " & p & ":" & vbLf & text)
+            ' 배: 2 × 2,200 (단가 with its VAT) − 100 = 4,300, the line's 합계 on every kind.
+            Assert.True(text.Contains("가나상회") AndAlso text.Contains("배") AndAlso Not text.Contains("사과") AndAlso text.Contains("4,300"), "printer " & p & ":" & vbLf & text)
         Next
         Ui.Run(Sub() f.Close())
     End Sub
@@ -172,8 +173,9 @@ Public Class FrmTradeTests
             End If
         Next
         Assert.True(Ui.MessageShown("1건 중 1건 이 완료"))
-        ' Office 2 sells the line to its customer for office 1 on the chosen day (sent as command 501).
-        Assert.Equal(New String() {String.Join(vbTab, "C201", Today, "1", "P2", "배", "4", "500", "2000", "200", "0", "2200", "01", "22")},
+        ' Office 2 sells the line to its customer for office 1 on the chosen day (sent as command 501),
+        ' at the grid's 단가 with its VAT.
+        Assert.Equal(New String() {String.Join(vbTab, "C201", Today, "1", "P2", "배", "4", "550", "2000", "200", "0", "2200", "01", "22")},
                      Behind.Rows("SELECT ccode, dealdate, scode, pcode, pname, qnt, price, amount, vat, dc, total, charge, orgcode FROM sale WHERE ocode = 2"))
         Ui.Run(Sub() f.Close())
     End Sub
