@@ -354,6 +354,7 @@ Partial Public Class FrmConsign
         Dim aStr() As String
 
         Dim strndsn As String
+        Dim strUserName As String
         Dim strText As String
         Dim irem1 As String
         Dim total_val1 As Double
@@ -398,7 +399,7 @@ Partial Public Class FrmConsign
                 aStr = strndsn.Split(ChrW(9))
                 ' Unlike the preview, the handler line uses the u.name column. This query has no
                 ' compsn, so index 6 does not exist here.
-                strndsn = aStr(0)
+                strUserName = aStr(0)
 
                 strCompnamecomp = aStr(1)
                 strCeoname = aStr(2)
@@ -491,7 +492,7 @@ Partial Public Class FrmConsign
                 End If
 
                 BI.PrintText("대  표  자: " & strCeoname & vbCrLf, FontRegist)
-                BI.PrintText("담  당  자: " & strndsn & vbCrLf, FontRegist)
+                BI.PrintText("담  당  자: " & strUserName & vbCrLf, FontRegist)
                 BI.PrintText("담당자  HP: " & g_sUserhp & vbCrLf, FontRegist)
 
                 BI.PrintText("주      소: " & strAddr1 & strAddr2 & vbCrLf, FontRegist)

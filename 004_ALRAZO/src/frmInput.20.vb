@@ -28,7 +28,7 @@ Partial Public Class FrmInput
         Dim strTemp As String, strName As String
         Dim strTemp1 As String, strTemp2 As String, strTemp3 As String
         Dim strUsername As String, strOffceCompanyName As String, strX As String, _
-        strY As String, strOfficetelno As String, strOfficeComSn As String
+        strY As String, strOfficetelno As String, strOfficeComSn As String, strOfficeAddr2 As String
         Dim dblAmountTOT As Double, dblOldBaln As Double, dblCurnPoint As Double
         Dim strField As String = ""
         Dim strResult As String
@@ -84,7 +84,7 @@ Partial Public Class FrmInput
                 strOffceCompanyName = strArr(1) '공급자상호
                 strMyname = strArr(2) 'ceo
                 strTemp1 = strArr(3) '주소1
-                strTemp2 = strArr(4) '주소2
+                strOfficeAddr2 = strArr(4) '주소2
                 strOfficetelno = strArr(5) '전화번호
                 strOfficeComSn = strArr(6) '사업자등록번호
             Else
@@ -242,7 +242,7 @@ Partial Public Class FrmInput
                 print.PrnDef_TextPacketAddString("대  표  자: " & strMyname & vbNewLine)
                 print.PrnDef_TextPacketAddString("담  당  자: " & strUsername & vbNewLine)
                 print.PrnDef_TextPacketAddString("담당자  HP: " & g_sUserhp & vbNewLine)
-                print.PrnDef_TextPacketAddString("주      소: " & strTemp1 & strTemp2 & vbNewLine)
+                print.PrnDef_TextPacketAddString("주      소: " & strTemp1 & strOfficeAddr2 & vbNewLine)
                 print.PrnDef_TextPacketAddString("전화  번호: " & strOfficetelno & vbNewLine)
             End If
             '● 인쇄거래처 정보 옵션

@@ -238,6 +238,7 @@ Public Class ConsignTests
             Assert.Contains("내 역 서", text)
             Assert.Contains(layouts(kind), text)
             Assert.Contains("사과", text)
+            Assert.Contains("담  당  자: 홍길동" & vbLf, text)
             Assert.DoesNotContain("서명", text)
         Next
         ' 위탁관리 금액숨김 leaves the amounts off

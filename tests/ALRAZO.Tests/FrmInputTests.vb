@@ -403,6 +403,7 @@ Public Class FrmInputTests
     <Fact>
     Public Sub EveryPrinterPrintsTheSlip()
         Seed()
+        Behind.Sql("UPDATE office SET addr1 = '부산시 해운대구', addr2 = ' 1번지'; UPDATE customer SET addr1 = '김해시 대동면' WHERE code = 'C1'")
         Printers()
         Dim f = Open()
         For Each kind As enmPrinterTYpe In [Enum].GetValues(GetType(enmPrinterTYpe))
@@ -412,6 +413,7 @@ Public Class FrmInputTests
             Ui.Run(Sub() f.BtnPnt.PerformClick())
             Dim t = Behind.Printed(pf)
             Assert.True(t.Contains("영 수 증") AndAlso t.Contains("사과") AndAlso t.Contains("배") AndAlso t.Contains("19,200"), kind.ToString & vbLf & t)
+            If kind = enmPrinterTYpe.PT_EXCELL Then Assert.True(t.Contains("주      소: 부산시 해운대구 1번지") AndAlso t.Contains("주      소: 김해시 대동면"), t)   ' AT970: each party's own address
         Next
         Ui.Run(Sub() f.Close())
         Assert.Equal(2 * 19, Behind.Rows("SELECT code FROM sale").Length)
