@@ -96,7 +96,7 @@ Public Class FrmNum
         Me.Close()
     End Sub
 
-    '단말기 자판: 숫자 . - 는 입력, BackSpace 는 지움, Enter 는 적용, Esc 는 취소
+    '단말기 자판: 숫자 . - 는 입력, BackSpace 는 지움, Enter 는 적용 (엔터키 자동 저장이면 [저장]이 있는 패드는 저장), Esc 는 취소
     Private Sub FrmNum_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Select Case e.KeyChar
             Case "0"c To "9"c, "."c, "-"c
@@ -104,7 +104,7 @@ Public Class FrmNum
             Case ChrW(8)
                 BtnBack_Click(sender, e)
             Case ChrW(13)
-                Finish(ResultActions.ActionApply)
+                Finish(If(OPT_KeyNumEnterSave AndAlso BtnSave.Visible, ResultActions.ActionSave, ResultActions.ActionApply))
             Case ChrW(27)
                 BtnCancel_Click(sender, e)
             Case Else

@@ -385,16 +385,17 @@ Partial Public Class FrmOption
         End Try
     End Sub
 
-    ' Shows the other-options panel with the values BtnOptSave_Etc_Click keeps (the interval list is
-    ' set in Load).
+    ' Shows the other-options panel with the values BtnOptSave_Etc_Click keeps (same keys and defaults as
+    ' Option_Check reads).
     Private Sub btnEtcOpt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEtcOpt.Click
         Try
             pnlEtcOpt.Location = New Point(g_iOSX, g_iOSY)
             pnlEtcOpt.Visible = True
             ChkKeyBoard.Checked = CBool(GetOptionValue("KeyBoardView", "False"))
-            ChkKeyNum.Checked = CBool(GetOptionValue("KeyNumView", "False"))
+            ChkKeyNum.Checked = CBool(GetOptionValue("KeyNumView", "True"))
             ChkEnterSave.Checked = CBool(GetOptionValue("KeyNumEnterSave", "False"))
             chkCDMACnn.Checked = CBool(GetOptionValue("chkCDMACnn", "False"))
+            FillOptCombo(cmbInterval1, "CDMACnn_Interval", "3")
             ' Set without its CheckedChanged, which would ask again and connect at once.
             RemoveHandler chkCDMACnnOmnia.CheckedChanged, AddressOf chkCDMACnnOmnia_CheckStateChanged
             chkCDMACnnOmnia.Checked = CBool(GetOptionValue("chkCDMACnnOmnia", "False"))
@@ -417,7 +418,7 @@ Partial Public Class FrmOption
             FillOptCombo(CmbPrtKind, "EquitMent", "0", "선택안함", "BlueBird", "AT970", "M3 MC-8800p", "STM-7700")
             FillOptCombo(CmbPrtNO_Customer, "CardPrtPice_Customer", "1", "0", "1", "2", "3")
             FillOptCombo(CmbPrtNO_Store, "CardPrtPice_Store", "1", "0", "1", "2", "3")
-            FillOptCombo(CmbPrtNO_CardCompany, "CardPrtPice_CardCompany", "0", "0", "1", "2", "3")
+            FillOptCombo(CmbPrtNO_CardCompany, "CardPrtPice_CardComp", "0", "0", "1", "2", "3")
             TxtCardMemo.Text = GetOptionValue("CardPrtMemo", "")
             TxtDanNO.Text = GetOptionValue("DanNO", "")
             TxtOfficeCompNo.Text = GetOptionValue("OfficeCompNo", "")

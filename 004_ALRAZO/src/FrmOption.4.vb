@@ -202,7 +202,7 @@ Partial Public Class FrmOption
             SetOptionValue("EquitMent", CmbPrtKind.SelectedIndex)
             SetOptionValue("CardPrtPice_Customer", CmbPrtNO_Customer.SelectedIndex)
             SetOptionValue("CardPrtPice_Store", CmbPrtNO_Store.SelectedIndex)
-            SetOptionValue("CardPrtPice_CardCompany", CmbPrtNO_CardCompany.SelectedIndex)
+            SetOptionValue("CardPrtPice_CardComp", CmbPrtNO_CardCompany.SelectedIndex)
             SetOptionValue("CardPrtMemo", TxtCardMemo.Text)
             If CmbCardKind.SelectedIndex = 2 Then
                 SetOptionValue("PGstoreName", txtStoreName.Text)

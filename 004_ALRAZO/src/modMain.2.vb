@@ -68,6 +68,8 @@ Partial Module modMain
 
     '--- 기타 옵션
     Public OPT_KeyBoardView As String = "False"
+    Public OPT_KeyNumView As Boolean = True         'KeyNumView: 숫자판 사용 (끄면 입력칸에 바로 입력)
+    Public OPT_KeyNumEnterSave As Boolean           'KeyNumEnterSave: 숫자판 엔터키시 자동 저장
     Public OPT_chkCDMACnn As String = "False"
     Public OPT_CDMACnn_Interval As Integer = 60000  'CDMACnn_Interval: 0..3 = 30..60초 (ms)
     Public OPT_chkCDMACnnOmnia As String = "False"
@@ -285,6 +287,8 @@ Partial Module modMain
 
         '기타
         OPT_KeyBoardView = OptTF(d, "KeyBoardView", False)
+        OPT_KeyNumView = OptBool(d, "KeyNumView", True)
+        OPT_KeyNumEnterSave = OptBool(d, "KeyNumEnterSave", False)
         OPT_chkCDMACnn = OptTF(d, "chkCDMACnn", False)
         OPT_CDMACnn_Interval = (30 + 10 * Math.Min(Math.Max(OptInt(d, "CDMACnn_Interval", 3), 0), 3)) * 1000
         OPT_chkCDMACnnOmnia = OptTF(d, "chkCDMACnnOmnia", False)
@@ -298,7 +302,7 @@ Partial Module modMain
         OPT_CardPrtMemo = OptStr(d, "CardPrtMemo", "")
         OPT_CardPrtPice_Customer = OptInt(d, "CardPrtPice_Customer", 1)
         OPT_CardPrtPice_Store = OptInt(d, "CardPrtPice_Store", 1)
-        OPT_CardPrtPice_CardCompany = OptInt(d, "CardPrtPice_CardCompany", 0)
+        OPT_CardPrtPice_CardCompany = OptInt(d, "CardPrtPice_CardComp", 0)
     End Sub
 
     ' 서버(PC 프로그램) 환경설정 전체를 한번에 읽어 gSvrCfg(GetOptValSvr 캐시)를 새로 채운다.

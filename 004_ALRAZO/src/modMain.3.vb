@@ -11,12 +11,14 @@ Partial Module modMain
     ''' 숫자 패드를 띄워 값을 입력받는다. obj 가 TextBox 이면 그 Text 를, 문자열이면 그 값을 고친다
     ''' (ActionNone 이면 그대로 둔다). 패드가 떠 있는 동안 g_iNumPadInFocus 는 1 이며, 호출한 곳이
     ''' 돌아온 뒤 0 으로 되돌린다 (패드가 닫히며 입력칸이 다시 포커스를 받아도 패드가 다시 뜨지 않게).
+    ''' 숫자판 사용(OPT_KeyNumView)이 꺼져 있으면 입력칸은 패드 없이 바로 입력받는다 (ActionNone).
     ''' </summary>
     Public Function GotNumberTextBox(ByVal title As String, ByVal bDecimal As Boolean, ByRef obj As Object, ByVal padType As enmNumPadType) As FrmNum.ResultActions
         Dim txt As TextBox = TryCast(obj, TextBox)
         Dim sValue As String = If(txt IsNot Nothing, txt.Text, If(obj Is Nothing, "", CStr(obj)))
         Dim rtn As FrmNum.ResultActions
 
+        If Not OPT_KeyNumView AndAlso txt IsNot Nothing Then Return FrmNum.ResultActions.ActionNone
         g_iNumPadInFocus = 1
         Using frm As New FrmNum
             rtn = frm.ShowNumPad(title, bDecimal, padType, sValue)

@@ -149,6 +149,36 @@ Public Class FrmOptionTests
     End Sub
 
     <Fact>
+    Public Sub NumberPadOptionsTakeEffect()
+        Behind.Login()
+        Open(Function(x) x.btnEtcOpt)
+        Assert.True(C("ChkKeyNum").Checked)     ' on until saved off: the pad opens as before
+        Tap(C("ChkEnterSave"))
+        Click(f.BtnOptSave_Etc)
+        Dim pads As Integer = 0
+        Ui.OnModal = Function(m)
+                         pads += 1
+                         Raise(m, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                         Return True
+                     End Function
+        ' Enter in a quantity pad is its 저장
+        Assert.Equal(FrmNum.ResultActions.ActionSave, Ui.Run(Function() GotNumberTextBox("수량", False, New TextBox, enmNumPadType.INPUT_TYPE_QTY)))
+        ' 숫자판 사용 off: a focused number box opens no pad
+        Reopen(Function(x) x.btnEtcOpt)
+        Tap(C("ChkKeyNum"))
+        Click(f.BtnOptSave_Etc)
+        Ui.Run(Sub() f.Close())
+        pads = 0 : g_iNumPadInFocus = 0     ' as GotNumberTextBox's callers do
+        Dim p = Ui.Open(Of FrmPoint)()
+        Ui.Run(Sub() p.TxtUsePnt.Focus())
+        Ui.Pump(300)
+        Assert.Equal(0, pads)
+        Ui.Run(Sub() p.Close())
+        LocalDbTests.FreshDb()
+        Option_Check()
+    End Sub
+
+    <Fact>
     Public Sub CardPageKeepsTheKindTheReaderAndThePgIds()
         Behind.Login()
         Open(Function(x) x.BtnOptCard)
