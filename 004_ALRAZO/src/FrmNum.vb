@@ -113,4 +113,11 @@ Public Class FrmNum
         e.Handled = True
     End Sub
 
+    '포커스를 가진 버튼이 Enter 를 먼저 가져가 누르지 않게, 단말기 자판의 Enter 는 위 FrmNum_KeyPress 로 보낸다
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If keyData <> Keys.Enter Then Return MyBase.ProcessDialogKey(keyData)
+        FrmNum_KeyPress(Me, New KeyPressEventArgs(ChrW(13)))
+        Return True
+    End Function
+
 End Class

@@ -158,7 +158,8 @@ Public Class FrmOptionTests
         Dim pads As Integer = 0
         Ui.OnModal = Function(m)
                          pads += 1
-                         Raise(m, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                         If pads > 1 Then Return False   ' a pad still open after Enter is cancelled
+                         GetType(FrmNum).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, {Keys.Enter})   ' the terminal's Enter key
                          Return True
                      End Function
         ' Enter in a quantity pad is its 저장
