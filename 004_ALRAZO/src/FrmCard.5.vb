@@ -561,6 +561,7 @@ Partial Public Class FrmCard
 					If i > g_nMaxLine Then Exit While
 				End While
 				DG1.DataSource = dt
+				NoNewRow(dt)
 				DG_Degign(DG1)
 				CreateStyleApplist(DG1)
 

@@ -65,6 +65,7 @@ Public Class FrmConSilsa
             dt.Columns.Add(New DataColumn("현재고", GetType(String)))
             dt.Columns.Add(New DataColumn("pcode", GetType(String)))
             DG1.DataSource = dt
+            NoNewRow(dt)
             DG_Degign(DG1)
             CreateStyleSilsa(DG1)
             dt.Clear()
@@ -323,6 +324,7 @@ Public Class FrmConSilsa
                 dt.Rows.Add(datarow)
             Next
             DG1.DataSource = dt
+            NoNewRow(dt)
             CreateStyleSilsa(DG1)
             Return dt.Rows.Count()
         Catch exm As Exception

@@ -134,6 +134,7 @@ Partial Public Class FrmConsign
             ' The table style created next applies only if its MappingName equals this table's
             ' TableName.
             DG1.DataSource = dt
+            NoNewRow(dt)
 
             DG_Degign(DG1)
             CreateStyleConsign(DG1)

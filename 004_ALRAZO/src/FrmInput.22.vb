@@ -238,9 +238,12 @@ Partial Public Class FrmInput
         If File.Exists(sFileName) = False Then Exit Sub
 
 
+        ' The grid moves onto the first line read, which is no tap on a line.
+        DGTrade.Tag = "SKIP"
         ' The detail file is written without a schema, so xDataTable must already have its columns
         ' before reading.
         xDataTable.ReadXml(sFileName)
+        DGTrade.Tag = ""
 
     End Sub
 
@@ -518,6 +521,20 @@ Partial Public Class FrmInput
         End Try
 
 
+    End Sub
+
+    ' A line the user taps brings its product back into the entry boxes at the line's price, so the
+    ' next 저장 goes to that product (IntProCheck adds it into the line when quantities accumulate).
+    ' The grid is not edited in place, and the code's own row moves are marked "SKIP".
+    Private Sub DGTrade_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGTrade.CurrentCellChanged
+        If Me.DGTrade.Tag = "SKIP" Then Exit Sub
+        If Me.xDataTable.Rows.Count = 0 Then Exit Sub
+        Dim nRow As Integer = Me.DGTrade.CurrentCell.RowNumber
+
+        txtPCode.Text = Me.DGTrade(nRow, COL_E상품코드).ToString
+        txtPName.Text = Me.DGTrade(nRow, 2).ToString
+        txtPNorm.Text = Me.DGTrade(nRow, 3).ToString
+        TxtPrice.Text = Me.DGTrade(nRow, 7).ToString
     End Sub
 
     Private Sub DGTrade_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGTrade.MouseDown

@@ -178,6 +178,7 @@ Partial Public Class FrmInput
 
             dataset.Tables.Add(dt)
             DG1.DataSource = dt
+            NoNewRow(dt)
             DG_Degign(DG1)
 
             CreateStyleTrader(DG1)

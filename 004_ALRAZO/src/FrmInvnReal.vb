@@ -75,6 +75,7 @@ Public Class FrmInvnReal
             dt.Columns.Add(New DataColumn("현재고", GetType(String)))
 
             DG1.DataSource = dt                                 '// 데이타 그리드에 데이타 대입
+            NoNewRow(dt)
             Call DG_Degign(DG1)
             Call CreateStyleMain(DG1)                           '// 초기 스타일 생성
 
@@ -342,6 +343,7 @@ Public Class FrmInvnReal
                 Next
 
                 DG1.DataSource = dt                                 '// 데이타 그리드에 데이타 대입
+                NoNewRow(dt)
                 Call DG_Degign(DG1)
                 Call CreateStyleMain(DG1)                           '// 초기 스타일 생성
                 Load_Main = dt.Rows.Count

@@ -82,6 +82,7 @@ Partial Public Class FrmMove
 			dt.Columns.Add(New System.Data.DataColumn("입창고", GetType(String)))
 			dt.Columns.Add(New System.Data.DataColumn("처리자", GetType(String)))
 			DG1.DataSource = dt
+			NoNewRow(dt)
 			DG_Degign(DG1)
 			Call CreateStyleMove(DG1)
 			dt.Clear()

@@ -144,6 +144,7 @@ Partial Public Class FrmMove
                 Next
 
                 DG1.DataSource = DT1
+                NoNewRow(DT1)
 
                 DG_Degign(DG1)
                 CreateStyleMove(DG1)

@@ -118,6 +118,7 @@ Public Class FrmOrderManage
             dt.Columns.Add(New DataColumn("비고", GetType(String)))
 
             DG1.DataSource = dt
+            NoNewRow(dt)
 
             DG_Degign(DG1)
             CreateStyleOrder(DG1)
@@ -385,6 +386,7 @@ Public Class FrmOrderManage
                     dt.Rows.Add(row)
                 Next temp1
                 DG1.DataSource = dt
+                NoNewRow(dt)
                 DG_Degign(DG1)
                 CreateStyleOrder(DG1)
 

@@ -80,6 +80,7 @@ Public Class FrmSilsa
             dt.Columns.Add(New DataColumn("pcode", GetType(System.String)))
 
             DG1.DataSource = dt
+            NoNewRow(dt)
             DG_Degign(DG1)
 
             Me.CreateStyleSilsa(DG1)
@@ -438,6 +439,7 @@ Public Class FrmSilsa
             Next X
 
             DG1.DataSource = DB_Table
+            NoNewRow(DB_Table)
             Me.CreateStyleSilsa(DG1)
             Return (DB_Table.Rows.Count)
         Catch ex As Exception

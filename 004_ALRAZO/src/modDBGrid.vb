@@ -47,6 +47,17 @@ Module modDBGrid
         dbGrid.TableStyles.Clear()
         dbGrid.TableStyles.Add(ts)
     End Sub
+    ''' <summary>
+    ''' No empty new row under the lines, as on the terminal's grid, so an empty list has no visible
+    ''' row. Mono's DataGrid moves to the first line put into an empty list before it has made room
+    ''' for it (and its current row is stuck from then on), so the list takes a new row only while a
+    ''' line goes into it empty.
+    ''' </summary>
+    Public Sub NoNewRow(ByVal dt As DataTable)
+        dt.DefaultView.AllowNew = False
+        AddHandler dt.RowChanging, Sub(s, e) dt.DefaultView.AllowNew = (dt.DefaultView.Count = 0)
+        AddHandler dt.RowChanged, Sub(s, e) dt.DefaultView.AllowNew = False
+    End Sub
     Public Sub MakeDbGrid(ByRef dbGrid As DataGrid, ByRef dt As DataTable, ByVal Result As String)
         Dim i As Integer
         Dim Datas() As String

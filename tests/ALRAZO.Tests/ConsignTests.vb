@@ -267,11 +267,13 @@ Public Class ConsignTests
         Ui.Run(Sub()
                    f.BtnPnt.PerformClick()
                    Assert.Empty(GridRows(f.DGConsign, 1))
+                   f.BtnPnt.PerformClick()     ' the empty slip is not sent
                    f.Close()
                End Sub)
         Assert.Contains("공급받는자: 가나상회", preview)
         Assert.Contains("판      매", preview)
         Assert.Equal({"1	39000"}, Behind.Rows("SELECT type, amount FROM consignment_m"))
+        Assert.True(Ui.MessageShown("출력할 데이터가 없습니다."))
         Dim printed = Behind.Printed(slip)
         Assert.Contains("영 수 증", printed)
         Assert.Contains("판매합계( 2건):           39,000", printed)

@@ -118,10 +118,12 @@ Public Class FrmCardTests
                    f.TxtCardNO.Text = "01012345678"
                    f.TxtMoney.Text = "5000"
                    f.BtnSendData.PerformClick()
+                   f.BtnMainPrt.PerformClick()     ' nothing to reprint
                    f.Close()
                End Sub)
         Assert.Equal(2, Ui.Messages.Where(Function(m) m.StartsWith("'승인거절' 로 인하여 정상적으로 처리 되지 않았습니다.")).Count())
         Assert.Empty(Pdacard())
+        Assert.True(Ui.MessageShown("출력 할 내역이 없습니다."))
     End Sub
 
     Private Shared Function SignPad(ByVal d As Form) As Boolean

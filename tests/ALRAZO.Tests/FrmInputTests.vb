@@ -145,11 +145,12 @@ Public Class FrmInputTests
         Seed()
         Dim f = Open()
         Ui.Run(Sub()
-                   f.BtnSend.PerformClick()     ' nothing to send and no customer: no limit to check
                    f.BtnSave.PerformClick()
                    f.BtnProduct.PerformClick()
                    f.txtCName.Text = "가나"
                    f.BtnCustom.PerformClick()
+                   f.BtnSend.PerformClick()     ' an empty slip is neither sent nor printed
+                   f.BtnPnt.PerformClick()
                    f.BtnSave.PerformClick()
                    f.txtPName.Text = "사과"
                    f.BtnProduct.PerformClick()
@@ -157,7 +158,9 @@ Public Class FrmInputTests
                    f.BtnSave.PerformClick()
                    f.Close()
                End Sub)
-        Assert.Equal({"먼저 거래처를 검색해 주십시요", "거래처를 먼저 선택해 주세요", "먼저 상품을 검색해 주십시요", "수량을 정확히 입력하세요."}, Ui.Messages)
+        Assert.Equal({"먼저 거래처를 검색해 주십시요", "거래처를 먼저 선택해 주세요", "전송 데이타가 없습니다.", "출력할 데이터가 없습니다.",
+                      "먼저 상품을 검색해 주십시요", "수량을 정확히 입력하세요."}, Ui.Messages)
+        Assert.Empty(Behind.Rows("SELECT code FROM sale"))
     End Sub
 
     <Fact>
@@ -299,13 +302,23 @@ Public Class FrmInputTests
                End Sub)
         Assert.Equal("2/5/25|0/3/3", Col(f, 4, 5, 6))
 
+        ' a tap on a line brings its product back at the line's price; 저장 adds into that line
+        Ui.Run(Sub()
+                   Dim r As Rectangle = f.DGTrade.GetCellBounds(1, 2)
+                   Raise(f.DGTrade, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0))
+                   Assert.Equal("P2 배 5kg 2000", f.txtPCode.Text & " " & f.txtPName.Text & " " & f.txtPNorm.Text & " " & f.TxtPrice.Text)
+                   f.txtQty.Text = "2"
+                   f.BtnSave.PerformClick()
+               End Sub)
+        Assert.Equal("2/5/25|0/5/5", Col(f, 4, 5, 6))
+
         ' 삭제: the checked line goes, the other stays and the total follows
         Ui.Run(Sub()
                    f.BtnChk.PerformClick()
                    f.DGTrade(1, 0) = ""
                    f.BtnDel.PerformClick()
                    Assert.True(f.PnlDel.Visible)
-                   Assert.Equal("6,000", f.TxtTotal.Text)
+                   Assert.Equal("10,000", f.TxtTotal.Text)
                End Sub)
         Assert.Equal("배", Col(f, 2))
         Ui.Run(Sub() f.Close())

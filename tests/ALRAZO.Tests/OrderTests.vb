@@ -206,6 +206,8 @@ Public Class OrderTests
         Seed()
         Dim f = Open(Of FrmOrderManage)()
         Ui.Run(Sub()
+                   f.BtnSend.PerformClick()
+                   Assert.True(Ui.MessageShown("전송 할 내역이 없습니다."))
                    f.MenuItem4.PerformClick()
                    Assert.True(f.pnlOrdList.Visible)
                    f.btnQuery.PerformClick()

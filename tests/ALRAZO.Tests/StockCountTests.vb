@@ -67,6 +67,7 @@ Public Class StockCountTests
                    Assert.False(f.CmbStore.Enabled)
                    Assert.Equal(Now.Date, f.DTPstore.Value.Date)
                    Assert.Equal("수량저장:수정", f.Label4.Text)
+                   Assert.Equal(0, f.DGStore.VisibleRowCount)    ' no blank row to tap a count into
                    f.BtnSel.PerformClick()
                    Assert.Equal({"사과|4|30|P1"}, GridRows(f.DGStore, 0, 2, 3, 4))
                    f.Close()
@@ -241,6 +242,7 @@ Public Class StockCountTests
                    ' ㄷ finds 다라상회, which holds no consignment
                    f.BtnChoSel01.PerformClick()
                    Assert.Equal("", f.txtCcode.Text)
+                   Assert.Equal(0, f.DGStore.VisibleRowCount)
                    cho = "ㄱ"
                    f.BtnChoSel01.PerformClick()
                    Assert.Equal("C1", f.txtCcode.Text)

@@ -136,6 +136,8 @@ Public Class StockMoveTests
         Dim f = OpenMove()
         Ui.Run(Sub()
                    OpenPrinters(f)
+                   f.BtnPrint.PerformClick()
+                   Assert.True(Ui.MessageShown("출력할 데이터가 없습니다."))
                    StockCountTests.Count(f, "사과", 0, 3)
                    StockCountTests.Count(f, "P2", 2, 1)
                    f.ChkAll.Checked = True
@@ -230,6 +232,8 @@ Public Class StockMoveTests
         Dim f As FrmInvnReal = Ui.Run(Function() Application.OpenForms.OfType(Of FrmInvnReal)().Single())
         Ui.Run(Sub()
                    OpenPrinters(f)
+                   f.BtnPrt.PerformClick()
+                   Assert.True(Ui.MessageShown("출력할 데이터가 없습니다."))
                    Assert.Equal({"1 본사", "2 지점"}, f.CmbOffice.Items.Cast(Of String)())
                    Assert.Equal({"0000 전체분류", "0101 과일", "0102 채소"}, f.CmbBunru.Items.Cast(Of String)())
                    f.CmbStore.SelectedIndex = 1
