@@ -532,9 +532,9 @@ Partial Public Class FrmInput
         Dim nRow As Integer = Me.DGTrade.CurrentCell.RowNumber
 
         txtPCode.Text = Me.DGTrade(nRow, COL_E상품코드).ToString
-        txtPName.Text = Me.DGTrade(nRow, 2).ToString
-        txtPNorm.Text = Me.DGTrade(nRow, 3).ToString
-        TxtPrice.Text = Me.DGTrade(nRow, 7).ToString
+        txtPName.Text = Me.DGTrade(nRow, COL_E상품명).ToString
+        txtPNorm.Text = Me.DGTrade(nRow, COL_E규격).ToString
+        TxtPrice.Text = Me.DGTrade(nRow, COL_E단가).ToString
     End Sub
 
     Private Sub DGTrade_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGTrade.MouseDown
