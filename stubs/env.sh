@@ -2,6 +2,8 @@
 ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
 export LANG=ko_KR.EUC-KR LC_ALL=ko_KR.EUC-KR MONO_IOMAP=all
 export LD_LIBRARY_PATH="$ROOT/stubs/native/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
+# a card swiped on the AT970 reader: its track 2 written to this file (PrinterDll's stand-in takes it)
+export STUB_MSR_SWIPE="${STUB_MSR_SWIPE:-${TMPDIR:-/tmp}/alrazo-swipe}"
 export http_proxy="http://${STUB_HOST:-127.0.0.1}:${STUB_HTTP_PORT:-8080}" no_proxy=
 # Xvfb when there is no display
 if [ -z "$DISPLAY" ]; then

@@ -105,6 +105,22 @@ Public Class FrmCardTests
         Next
     End Sub
     <Fact>
+    Public Sub AT970SwipeReachesTheCardScreenOpenedFromTheMenu()
+        Behind.Login()
+        FrmMainTests.UseAT970()
+        Dim m As FrmMain = FrmMainTests.OpenMain()
+        FrmMainTests.Click(m.MenuItem14)
+        Dim f As FrmCard = FrmMainTests.Opened(Of FrmCard)().Single()
+        FrmMainTests.Swipe(";1234567890123456=2512101?")
+        Ui.Run(Sub()
+                   Assert.Equal("1234-5678-****-3456", f.TxtCardNO.Text)
+                   Assert.Equal("1234567890123456", f.g_sCardNum)
+                   Assert.Equal("2512101", f.g_sTermAll)
+                   Assert.Equal("2512", f.g_sTerm)
+               End Sub)
+        FrmMainTests.CloseMain(m)
+    End Sub
+    <Fact>
     Public Sub SwipedAndTypedCardsAreDeclined()
         Setup()
         Dim f = Open()

@@ -37,19 +37,17 @@ Public Class FrmMainTests
     End Function
 
     ''' <summary>The AT970 printer with its card reader (CmbPda 2), card payments set up for it.</summary>
-    Private Shared Sub UseAT970()
+    Friend Shared Sub UseAT970()
         SetOptionValue("CmbPda", 2)
         SetOptionValue("CardKind", 1)
         SetOptionValue("EquitMent", 2)
         SetOptionValue("DanNO", "1234567")
     End Sub
 
-    ''' <summary>Swipes a card on the AT970: its stand-in delivers STUB_MSR_TRACK2 when the printer opens.</summary>
-    Private Shared Sub Swipe(ByVal track2 As String)
-        Environment.SetEnvironmentVariable("STUB_MSR_TRACK2", track2)
-        Ui.Run(Sub() print.PrnDef_OpenEx())
-        Ui.Pump(200)
-        Environment.SetEnvironmentVariable("STUB_MSR_TRACK2", Nothing)
+    ''' <summary>Swipes a card on the open AT970: its stand-in reads the file STUB_MSR_SWIPE names.</summary>
+    Friend Shared Sub Swipe(ByVal track2 As String)
+        IO.File.WriteAllText(Environment.GetEnvironmentVariable("STUB_MSR_SWIPE"), track2)
+        Ui.Pump(500)
     End Sub
 
     <Fact>
@@ -162,23 +160,6 @@ Public Class FrmMainTests
         SetOptionValue("PGemployeeName", "emp")
         Click(m.MenuItem14)
         Assert.Single(Opened(Of FrmCard)())
-        CloseMain(m)
-    End Sub
-
-    <Fact>
-    Public Sub SwipeFillsTheCardScreenOnShow()
-        Behind.Login()
-        UseAT970()
-        Dim m As FrmMain = OpenMain()
-        Click(m.MenuItem14)
-        Dim card As FrmCard = Opened(Of FrmCard)().Single()
-        Swipe("1234567890123456=2512101")
-        Ui.Run(Sub()
-                   Assert.Equal("1234-5678-****-3456", card.TxtCardNO.Text)
-                   Assert.Equal("1234567890123456", card.g_sCardNum)
-                   Assert.Equal("2512101", card.g_sTermAll)
-                   Assert.Equal("2512", card.g_sTerm)
-               End Sub)
         CloseMain(m)
     End Sub
 
