@@ -36,9 +36,12 @@ Public NotInheritable Class Behind
         SetOptionValue("BcodeServerIP", Host)
     End Sub
 
-    ''' <summary>Runs statements on the stand-in ERP database (command 005) and returns the reply.</summary>
+    ''' <summary>
+    ''' Runs statements on the stand-in ERP database (command 005) and returns the reply, on the UI
+    ''' thread, so that they never share the program's one connection with a transfer of its own.
+    ''' </summary>
     Public Shared Function Sql(ByVal statements As String) As String
-        Dim reply As String = SendDataToServer(g_sLogginID & vbTab & g_sUsercode & vbTab & "005" & vbTab & "1" & vbCr & statements)
+        Dim reply As String = Ui.Run(Function() SendDataToServer(g_sLogginID & vbTab & g_sUsercode & vbTab & "005" & vbTab & "1" & vbCr & statements))
         If reply.StartsWith("e") Then Throw New Exception(reply)
         Return reply
     End Function
