@@ -16,9 +16,11 @@ answers() { (exec 3<>"/dev/tcp/$STUB_HOST/$1") 2>/dev/null; }
 wait_for() { for _ in $(seq 1 "$2"); do "$1" && return 0; sleep 0.5; done; echo "start.sh: $3 did not come up" >&2; return 1; }
 db_up() { mariadb-admin --socket="$SOCK" -uroot ping >/dev/null 2>&1; }
 srv_up() { answers 50004 && answers "$STUB_HTTP_PORT" && answers "$STUB_RELAY_PORT"; }
+# the server of the pid file, only while that pid is still a TransServer (a file left from another boot names any process)
+stop_srv() { p=$(cat "$DIR/transserver.pid" 2>/dev/null) && grep -qs TransServer.exe "/proc/$p/cmdline" && { kill "$p" 2>/dev/null || true; }; rm -f "$DIR/transserver.pid"; }
 
 if [ "$1" = stop ]; then
-  if [ -f "$DIR/transserver.pid" ]; then kill "$(cat "$DIR/transserver.pid")" 2>/dev/null || true; rm -f "$DIR/transserver.pid"; fi
+  stop_srv
   if db_up; then mariadb-admin --socket="$SOCK" -uroot shutdown; fi
   exit 0
 fi
@@ -55,7 +57,7 @@ if [ -z "$($SQL -N -e "SHOW DATABASES LIKE 'erp'")" ]; then
 fi
 
 if [ "$1" = --fresh ] && [ -f "$DIR/transserver.pid" ]; then   # a rebuilt server takes over
-  kill "$(cat "$DIR/transserver.pid")" 2>/dev/null || true; rm -f "$DIR/transserver.pid"
+  stop_srv
   for _ in $(seq 40); do answers 50004 || break; sleep 0.25; done
 fi
 if ! srv_up; then
