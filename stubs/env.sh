@@ -8,8 +8,8 @@ export http_proxy="http://${STUB_HOST:-127.0.0.1}:${STUB_HTTP_PORT:-8080}" no_pr
 # Xvfb when there is no display
 if [ -z "$DISPLAY" ]; then
   export DISPLAY=${STUB_DISPLAY:-:97}
-  # an Xvfb whose lock names no live process is gone: its socket is cleared and a new one started
-  kill -0 $(cat /tmp/.X${DISPLAY#:}-lock 2>/dev/null) 2>/dev/null ||
+  # an Xvfb whose lock names no running Xvfb is gone: its socket is cleared and a new one started
+  grep -qs Xvfb /proc/$(($(cat /tmp/.X${DISPLAY#:}-lock 2>/dev/null)))/cmdline ||
     { rm -f /tmp/.X${DISPLAY#:}-lock /tmp/.X11-unix/X${DISPLAY#:}; setsid Xvfb $DISPLAY -screen 0 800x600x24 >/dev/null 2>&1 & }
   for _ in $(seq 50); do [ -e /tmp/.X11-unix/X${DISPLAY#:} ] && break; sleep 0.2; done
 fi
