@@ -85,7 +85,7 @@ namespace ConnectionManager {
 		);
 
 		[DllImport("cellcore.dll", EntryPoint = "ConnMgrReleaseConnection")]
-		private static extern int ConnMgrReleaseConnection(ref IntPtr hConnection, bool bCache);
+		private static extern int ConnMgrReleaseConnection(IntPtr hConnection, bool bCache);
 
 		/// <summary>
 		/// Handle from ConnMgrEstablishConnection; zero means no connection is held.
@@ -122,7 +122,7 @@ namespace ConnectionManager {
 			// at once.
 			if (ConnMgrEstablishConnection(ci, out hconnmgr) == 0) {
 				bool waiting = false;
-				// The loop ends only on the connected status or one of the failure statuses below;
+				// The loop ends on the connected status, one of the failure statuses below or a failed status query;
 				// every other status, including the waiting ones, keeps polling with no timeout.
 				while (!waiting) {
 					int status;
@@ -156,6 +156,8 @@ namespace ConnectionManager {
 						}
 						// Polls the status every 500 ms while the request is pending.
 						System.Threading.Thread.Sleep(500);
+					} else {
+						break;
 					}
 				}
 			}
@@ -167,7 +169,7 @@ namespace ConnectionManager {
 		/// </summary>
 		public void Disconnect() {
 			if (hconnmgr != IntPtr.Zero) {
-				ConnMgrReleaseConnection(ref hconnmgr, false);
+				ConnMgrReleaseConnection(hconnmgr, false);
 			}
 		}
 		#endregion

@@ -18,4 +18,4 @@ EXPORT int ConnMgrConnectionStatus(intptr_t connection, int *status)
     return 0;
 }
 
-EXPORT int ConnMgrReleaseConnection(intptr_t *connection, int cache) { return 0; }
+EXPORT int ConnMgrReleaseConnection(intptr_t connection, int cache) { return 0; }
