@@ -334,7 +334,7 @@ namespace M3PosDllNet
                 cmd[i + 3] = (byte)_char[i];                
             }
             cmd[data.Length + 3] = 0x00;
-            b = Add_Command(cmd, data.Length+3);
+            b = Add_Command(cmd, data.Length+4);
             if(!b)
                 return false;
 
