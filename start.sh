@@ -4,7 +4,7 @@
 # relay), Xvfb when there is no display, and the native device stand-ins.
 set -e
 cd "$(dirname "$0")"
-APP=004_ALRAZO/src/bin/Debug
+APP=ALRAZO/src/bin/Debug
 [ -f $APP/ALRAZO.exe ] && [ -d stubs/native/lib ] || { make -s -C stubs/native; dotnet build ALRAZO.slnx -nologo -v q -clp:ErrorsOnly; }
 . stubs/env.sh
 stubs/TransServer/start.sh

@@ -1,5 +1,5 @@
 /* Stand-in for M3PosDll.dll, the M3 terminal's printer, card reader (MSR), RFID and IC card driver
-   used by 003_M3PosDllNet. The printer prints its spool to STUB_PRINT_FILE and is always ready with
+   used by M3PosDllNet. The printer prints its spool to STUB_PRINT_FILE and is always ready with
    paper. Turning the card reader on swipes the card in STUB_MSR_TRACK2 (when set): the reader's
    WM_MSR_READ_EVENT is posted to HWND_BROADCAST, as no window is given to the reader. RFID and IC
    card readers never find a card. */

@@ -1,4 +1,4 @@
-/* Stand-in for PrinterDll.dll, the AT970 belt printer with card reader used by 005_PrinterDLLNet.
+/* Stand-in for PrinterDll.dll, the AT970 belt printer with card reader used by PrinterDLL_Net.
    A text packet is printed to STUB_PRINT_FILE when sent; the printer is on, ready and has paper.
    While it is open a card is swiped whenever the file named by STUB_MSR_SWIPE appears: a thread
    started at the first open reads track 2 from it (';' and '?' optional) and removes it, then

@@ -1,4 +1,4 @@
-/* Stand-in for Windows Mobile cellcore.dll (Connection Manager, used by 001_ConnectionManager).
+/* Stand-in for Windows Mobile cellcore.dll (Connection Manager, used by ConnectionManager).
    Nothing is dialled: a requested connection is connected when this machine has a network
    connection, and has no path to its destination otherwise. */
 #include "stub.h"

@@ -1,6 +1,6 @@
 /* Stand-in for Windows CE coredll.dll (also loaded as CoreDll.Dll): the named mutex that keeps a
    second copy of the program out (CreateMutexW/GetLastError), PostMessageW to a managed
-   MessageWindow, PlaySound and the RAS calls of 002_MJRasDial and 001_ConnectionManager. RAS dials
+   MessageWindow, PlaySound and the RAS calls of MJRasDial and ConnectionManager. RAS dials
    nothing: it reports whether this machine has a network connection. */
 #include "stub.h"
 #include <fcntl.h>
