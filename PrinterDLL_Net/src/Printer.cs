@@ -140,7 +140,7 @@ namespace PrinterDLL_Net
         internal static extern bool _PrnDef_GetMSRData(string MsrData1, string MsrData2, string MsrData3, string MsrJIS4);
 
         [DllImport("PrinterDll.dll", EntryPoint = "PrnDef_BarcodeSend", SetLastError = true)]
-        internal static extern bool _BarcodeSend_Test(byte[] Data, int Length, int Type, int Align, int Thick, int Height);
+        internal static extern bool _PrnDef_BarcodeSend(byte[] Data, int Length, int Type, int Align, int Thick, int Height);
 
         [DllImport("PrinterDll.dll", EntryPoint = "PrnDef_PowerSet", SetLastError = true)]
         internal static extern bool _PrnDef_PowerSet(bool bOn);
@@ -269,7 +269,7 @@ namespace PrinterDLL_Net
 
             for (int i = 0; i < Data.Length; i++) data2[i] = (byte)Data[i];
 
-            return _BarcodeSend_Test(data2, Length, Type, Align, Thick, Height);
+            return _PrnDef_BarcodeSend(data2, Length, Type, Align, Thick, Height);
         }
 
         public bool PrnDef_PowerSet(bool bOn)
