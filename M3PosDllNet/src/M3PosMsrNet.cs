@@ -153,10 +153,7 @@ namespace M3PosDllNet
             // The length returned by the driver is discarded; only the success flag is passed
             // back.
             UInt32 len = 0;
-            bool ret = false;
-            ret = WDataRead_POSMsr(id, data, ref len);
-
-            return ret;
+            return WDataRead_POSMsr(id, data, ref len);
         }
         //---------------------------------------------------------------------------------
         public bool GetDriverVersion_Msr(ref UInt32 version)
