@@ -340,7 +340,7 @@ namespace M3PosDllNet
 
             // Passes true, so the spool is emptied after printing, including anything queued
             // earlier.
-            return Print_Spool(true);;
+            return Print_Spool(true);
         }
         //---------------------------------------------------------------------------------
         public bool SetRightSpace_Printer(Byte space)
@@ -493,7 +493,7 @@ namespace M3PosDllNet
                 return false;
 
             // Prints at once and empties the spool.
-            return Print_Spool(true);;
+            return Print_Spool(true);
         }
     }
 }
