@@ -32,14 +32,19 @@ Public Class FrmAppRegist
 
         Dim sGetURL As String = "http://vendor.example/html/ProgramState/install.php?" & sParmString
 
-        Dim req As HttpWebRequest = HttpWebRequest.Create(sGetURL)
-        Dim res As HttpWebResponse = req.GetResponse
+        Dim res As HttpWebResponse = Nothing
+        Dim stream As StreamReader = Nothing
+        Try
+            Dim req As HttpWebRequest = HttpWebRequest.Create(sGetURL)
+            res = req.GetResponse
 
-        Dim stream As New StreamReader(res.GetResponseStream)
-        Dim result As String = stream.ReadToEnd
-
-        stream.Close()
-        res.Close()
+            stream = New StreamReader(res.GetResponseStream)
+            Dim result As String = stream.ReadToEnd
+        Catch ex As WebException
+        Finally
+            If stream IsNot Nothing Then stream.Close()
+            If res IsNot Nothing Then res.Close()
+        End Try
 
     End Sub
 
