@@ -60,7 +60,7 @@ Public Class FrmAppUpdate
                     FileHandle.Write(Buffer, OFFSET, Size)
                     'SumDownSize에 Size만큼 더해준다
                     SumDownSize = SumDownSize + Size
-                    Percent = CType(Format(SumDownSize / FileLength, "#.00"), Double) * 100
+                    If FileLength > 0 Then Percent = CType(Format(SumDownSize / FileLength, "#.00"), Double) * 100
                     lblTitle.Text = SumDownSize.ToString & "/" & FileLength.ToString
                     'PorgressBar의 값 갱신
                     progBar.Value = Percent
@@ -79,6 +79,10 @@ Public Class FrmAppUpdate
             MyMsgBox("인터넷 연결을 확인 후 재시도 하세요.", "인터넷 연결오류")
 
             g_bInternet = False
+        Finally
+            If FileHandle IsNot Nothing Then FileHandle.Close()
+            If DownStream IsNot Nothing Then DownStream.Close()
+            If Response IsNot Nothing Then Response.Close()
         End Try
 
 
