@@ -477,10 +477,10 @@ L_EndProc:
                         sMessages(1) = 거래일시
                         sMessages(2) = 승인번호
                         sMessages(3) = Val(TxtMoney.Text)   '금액
-                        If g_sCardNum.Length = 16 Then
-                            sMessages(5) = Mid(g_sCardNum, 1, 4) + "-" + Mid(g_sCardNum, 5, 4) + "-" + Mid(g_sCardNum, 9, 4) + "-" + "****"
+                        If TxtCardNO.Text.Length = 16 Then
+                            sMessages(5) = Mid(TxtCardNO.Text, 1, 4) + "-" + Mid(TxtCardNO.Text, 5, 4) + "-" + Mid(TxtCardNO.Text, 9, 4) + "-" + "****"
                         Else
-                            sMessages(5) = Strings.Left(g_sCardNum, COL_코드) + "****"
+                            sMessages(5) = Strings.Left(TxtCardNO.Text, COL_코드) + "****"
                         End If
 
                         m_calledform.SetCardSucc(True, sMessages)
