@@ -158,8 +158,8 @@ Partial Public Class FrmCard
 
       Dim iPos1 As Integer = InStr(sTrackII, ";", CompareMethod.Text)
       ' A failed read, or a track II of 20 characters or fewer, leaves sTrackII empty and is
-      ' rejected here. Any later parse error is dropped without a message.
-      If iPos1 <= 0 AndAlso Len(sTrackII) < 20 Then
+      ' rejected here. Any later parse error also asks for a re-read.
+      If iPos1 <= 0 OrElse Len(sTrackII) < 20 Then
         MessageBox.Show("카드가 정상적으로 리딩되지 않았습니다. 다시한번 리딩하세요.")
         Exit Sub
       End If
@@ -177,7 +177,7 @@ Partial Public Class FrmCard
 
       SetText(sData2)
     Catch ex As Exception
-
+      MessageBox.Show("카드가 정상적으로 리딩되지 않았습니다. 다시한번 리딩하세요.")
     End Try
 
   End Sub
@@ -288,7 +288,7 @@ Partial Public Class FrmCard
         If g_sCardNum.Length = 16 Then
           TxtCardNO.Text = Mid(g_sCardNum, 1, 4) & "-" & Mid(g_sCardNum, 5, 4) & "-****-" & Mid(g_sCardNum, 13, 4)
         Else
-          TxtCardNO.Text = Microsoft.VisualBasic.Left(g_sCardNum, 8) & "****" & Mid(g_sCardNum, 13, g_sCardNum.Length - 12)
+          TxtCardNO.Text = Microsoft.VisualBasic.Left(g_sCardNum, 8) & "****" & Mid(g_sCardNum, 13)
         End If
       Else
         ' Cash receipt mode shows the number without a mask.
