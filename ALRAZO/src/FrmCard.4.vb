@@ -247,8 +247,7 @@ Partial Public Class FrmCard
                 dAmt1 = RoundArith(dAmt / 1.1, 0)
                 dAmt3 = dAmt - dAmt1
                 ' The full amount goes in the first field, dAmt3 in the third and dAmt1 in the
-                ' fourth. The signature request in Sub2 always uses the untaxed layout, whatever
-                ' cmbTaxType says.
+                ' fourth. The signature request in Sub2 uses the same layout.
                 sSndMesg = sSndMesg & Val(dAmt).ToString.PadLeft(9, "0") '금액(본금액)
                 sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(Surtax)
                 sSndMesg = sSndMesg & Val(dAmt3).ToString.PadLeft(9, "0") '금액(Tip)
@@ -356,13 +355,14 @@ Partial Public Class FrmCard
 
         ' -- 사인입력관련 실행
         CardPaymentLogWrite("new FrmSignPad()")
-        Dim frmSign As New FrmSignPad()
-        frmSign.lblAmount.Text = Format(Val(TxtMoney.Text), "#,##0")
-        CardPaymentLogWrite("call frmSign.ShowDialog()")
-        If frmSign.ShowDialog() <> Windows.Forms.DialogResult.OK Then
-            CardPaymentLogWrite("end frmSign.ShowDialog()")
-            Return ""
-        End If
+        Using frmSign As New FrmSignPad()
+            frmSign.lblAmount.Text = Format(Val(TxtMoney.Text), "#,##0")
+            CardPaymentLogWrite("call frmSign.ShowDialog()")
+            If frmSign.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                CardPaymentLogWrite("end frmSign.ShowDialog()")
+                Return ""
+            End If
+        End Using
 
         CardPaymentLogWrite("end frmSign.ShowDialog()")
 
@@ -442,10 +442,21 @@ Partial Public Class FrmCard
             sSndMesg = sSndMesg & Chr(28) 'FS
             sSndMesg = sSndMesg & CmbInstallment.SelectedItem.ToString.PadLeft(2, "0") '할부기간
 
-            sSndMesg = sSndMesg & Val(TxtMoney.Text).ToString.PadLeft(9, "0") '금액(본금액)
-            sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(Surtax)
-            sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(Tip)
-            sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(부가세)
+            If cmbTaxType.SelectedIndex = 0 Then
+                sSndMesg = sSndMesg & Val(TxtMoney.Text).ToString.PadLeft(9, "0") '금액(본금액)
+                sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(Surtax)
+                sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(Tip)
+                sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(부가세)
+            Else
+                '부가세 계산
+                Dim dAmt As Double = Val(TxtMoney.Text)
+                Dim dAmt1 As Double = RoundArith(dAmt / 1.1, 0) ' 본금액
+                Dim dAmt3 As Double = dAmt - dAmt1 ' 부가세
+                sSndMesg = sSndMesg & Val(dAmt).ToString.PadLeft(9, "0") '금액(본금액)
+                sSndMesg = sSndMesg & "0".PadLeft(9, "0") '금액(Surtax)
+                sSndMesg = sSndMesg & Val(dAmt3).ToString.PadLeft(9, "0") '금액(Tip)
+                sSndMesg = sSndMesg & Val(dAmt1).ToString.PadLeft(9, "0") '금액(부가세)
+            End If
 
             sSndMesg = sSndMesg & "AA" '거래구분
 
