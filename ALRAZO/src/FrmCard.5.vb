@@ -90,6 +90,7 @@ Partial Public Class FrmCard
 			' values for a retry.
 			If RtnCnt <= 0 Then
 				MsgBox("취소가 정상적으로 이루어 지지 않았습니다. 인터넷 연결 확인 후 재시도 하세요.")
+				Cursor.Current = Cursors.Default
 				Return False
 			End If
 
@@ -130,6 +131,7 @@ Partial Public Class FrmCard
 
 		Catch ex As Exception
 			MyMsgBox(ex.Message, "")
+			Cursor.Current = Cursors.Default
 			Return False
 		End Try
 	End Function
@@ -529,9 +531,8 @@ Partial Public Class FrmCard
 							"****" & "-" & _
 							Mid(Rs.Item(5).ToString, 13, 4)
 						Else
-							' This needs at least 12 characters, or Mid gets a negative length.
 							' For example, 15 characters show 1-8, then ****, then 13-15.
-							dr.Item(5) = Mid(Rs.Item(5).ToString, 1, 8) & "****" & Mid(Rs.Item(5).ToString, 13, Rs.Item(5).ToString.Length - 12)
+							dr.Item(5) = Mid(Rs.Item(5).ToString, 1, 8) & "****" & Mid(Rs.Item(5).ToString, 13)
 						End If
 					ElseIf Val(Rs.Item(0).ToString) = 1 Then
 						If Rs.Item(5).ToString.Length = 16 Then
@@ -540,7 +541,7 @@ Partial Public Class FrmCard
 							"****" & "-" & _
 							Mid(Rs.Item(5).ToString, 13, 4)
 						Else
-							dr.Item(5) = Mid(Rs.Item(5).ToString, 1, 8) & "****" & Mid(Rs.Item(5).ToString, 13, Rs.Item(5).ToString.Length - 12)
+							dr.Item(5) = Mid(Rs.Item(5).ToString, 1, 8) & "****" & Mid(Rs.Item(5).ToString, 13)
 						End If
 					ElseIf Val(Rs.Item(0).ToString) = 2 Then
 						dr.Item(5) = Rs.Item(5).ToString
