@@ -324,10 +324,7 @@ Partial Public Class FrmCard
             Dim unitno As String
             Dim affname As String
 
-            ' When a reader exists but no row matches, Read returns False and the Item calls
-            ' throw. The Catch below then shows the message.
-            If Not SqlReader1 Is Nothing Then
-                SqlReader1.Read() '데이타 읽기
+            If Not SqlReader1 Is Nothing AndAlso SqlReader1.Read() Then '데이타 읽기
                 gubun = SqlReader1.Item(0).ToString
                 appdate = SqlReader1.Item(1).ToString
                 appno = SqlReader1.Item(2).ToString
@@ -442,6 +439,8 @@ Partial Public Class FrmCard
             ' caller's loop creates a new Printer for the next copy.
             Printer.WaitUntilPrintEnd()
             Printer.Close()
+            If Not SqlReader1 Is Nothing Then SqlReader1.Close()
+            If Not sqlConnection1 Is Nothing Then sqlConnection1.Close()
         End Try
     End Sub
 
