@@ -13,6 +13,7 @@ Partial Public Class FrmCard
     Private Sub Cash_CardPrn_STM(ByVal Code As Integer)
 
         Dim cn As SqlCeConnection = Nothing
+        Dim bPrnOpen As Boolean = False
 
         Dim 승인금액 As Double
 
@@ -147,14 +148,8 @@ Partial Public Class FrmCard
 
             Call GetSQLReaderLocal(cn, sCommand, grs)
 
-            ' A reader of Nothing means the query could not be run. In that case a message is
-            ' shown and nothing is printed.
-            If Not grs Is Nothing Then
-
-                ' The result of Read is not checked. When no row matches Code, the Item calls
-                ' below raise an exception, which ends in the Catch message rather than the
-                ' not-found branch.
-                grs.Read()
+            ' A reader of Nothing, or no row for Code, shows a message and prints nothing.
+            If Not grs Is Nothing AndAlso grs.Read() Then
 
                 t_gubun = grs.Item(0).ToString()
                 str_appdate = grs.Item(1).ToString()
@@ -223,6 +218,7 @@ Partial Public Class FrmCard
 
 
             PrinterControl.PrinterOpen()
+            bPrnOpen = True
 
 
             PrinterControl.PrinterSetBarCodeHeight(50)
@@ -314,8 +310,9 @@ Partial Public Class FrmCard
             ' language mode that this method started with.
             PrinterControl.PrinterSetFontLang(2013)
 
-            ' Only these three wait results close the printer. 1017 and 1018 also tell the user
+            ' Every wait result closes the printer. 1017 and 1018 also tell the user
             ' that paper is out or the printer is overheated.
+            bPrnOpen = False
             If iRet = 999 Then
                 PrinterControl.PrinterClose()
             ElseIf iRet = 1017 Then
@@ -324,6 +321,8 @@ Partial Public Class FrmCard
             ElseIf iRet = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
 
 
@@ -338,6 +337,9 @@ Partial Public Class FrmCard
             Exit Sub
 
         Finally
+            If Not grs Is Nothing Then grs.Close()
+            If Not cn Is Nothing Then cn.Close()
+            If bPrnOpen Then PrinterControl.PrinterClose()
 
 
         End Try
@@ -455,9 +457,7 @@ Partial Public Class FrmCard
 
             Call GetSQLReaderLocal(cn, sCommand, grs)
 
-            If Not grs Is Nothing Then
-
-                grs.Read()
+            If Not grs Is Nothing AndAlso grs.Read() Then
 
                 t_gubun = grs.Item(0).ToString()
                 str_appdate = grs.Item(1).ToString()
@@ -614,6 +614,8 @@ Partial Public Class FrmCard
             Exit Sub
 
         Finally
+            If Not grs Is Nothing Then grs.Close()
+            If Not cn Is Nothing Then cn.Close()
 
 
         End Try
