@@ -11,6 +11,7 @@ Partial Public Class FrmCard
         ' Prints one receipt copy for the pdacard row with the given code, through PrinterControl.
         ' The same layout is used for all three copies; only the card-number masking and the copy
         ' label differ.
+        Dim bPrnOpen As Boolean = False
         Dim m_DB As SqlCeConnection = Nothing
         Dim nPrice As Double
         Dim rc As String = "", strsqlerr As String
@@ -62,10 +63,9 @@ Partial Public Class FrmCard
 
             Call GetSQLReaderLocal(m_DB, strsqlerr, r2)
 
-            ' When no reader is returned, the method shows a message and leaves before the printer
-            ' is opened, so nothing needs closing.
-            If Not r2 Is Nothing Then
-                r2.Read()
+            ' When no reader or no row is returned, the method shows a message and leaves before
+            ' the printer is opened.
+            If Not r2 Is Nothing AndAlso r2.Read() Then
                 strGubun = r2(0).ToString
                 strAppdate = r2(1).ToString
                 strAppno = r2(2).ToString
@@ -108,10 +108,8 @@ Partial Public Class FrmCard
                     strCardNo = Mid(strCardNo, 1, 4) & "-" & Mid(strCardNo, 5, 4) & "-****-" & Mid(strCardNo, 13, 4)
                 Else
                     ' For numbers other than 16 characters, characters 9 to 12 become four
-                    ' asterisks. A 15-character number keeps its first 8 and last 3. Under 12
-                    ' characters, Mid gets a negative length and raises, and the Catch shows the
-                    ' message.
-                    strCardNo = Microsoft.VisualBasic.Left(strCardNo, 8) & "****" & Mid(strCardNo, 12 + 1, strCardNo.Length - 12)
+                    ' asterisks. A 15-character number keeps its first 8 and last 3.
+                    strCardNo = Microsoft.VisualBasic.Left(strCardNo, 8) & "****" & Mid(strCardNo, 13)
                 End If
             Else
                 If strCardNo.Length = 16 Then
@@ -126,6 +124,7 @@ Partial Public Class FrmCard
             strAffno = "** 년 ** 월"
 
             PrinterControl.PrinterOpen()                 'select printer
+            bPrnOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)   'set barcode height
             PrinterControl.PrinterSetBarCodeWidth(2211)  'set barcode width  Small Size
             PrinterControl.PrinterSetBarcodeText(2222)   'Bardcode NO Text
@@ -256,7 +255,8 @@ Partial Public Class FrmCard
             PrinterControl.PrinterSetFontLang(2013) 'rollback to default
 
             ' ret now holds the PrinterWaitComplete result, not the image-load result. Codes other
-            ' than the three checked close nothing and show nothing.
+            ' than the three checked close the printer and show nothing.
+            bPrnOpen = False
             If ret = 999 Then 'PTR_SUCCESS 
                 PrinterControl.PrinterClose()
                 Exit Sub
@@ -267,10 +267,15 @@ Partial Public Class FrmCard
             ElseIf ret = 1018 Then 'PTR_OVER_HEAT 
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
         Catch ex As Exception
             MyMsgBox(ex.Message, "")
         Finally
+            If bPrnOpen Then PrinterControl.PrinterClose()
+            If Not r2 Is Nothing Then r2.Close()
+            If Not m_DB Is Nothing Then m_DB.Close()
         End Try
     End Sub
 
@@ -329,8 +334,7 @@ Partial Public Class FrmCard
 
             Call GetSQLReaderLocal(m_DB, strsqlerr, r2)
 
-            If Not r2 Is Nothing Then
-                r2.Read()
+            If Not r2 Is Nothing AndAlso r2.Read() Then
                 strGubun = r2(0).ToString             'gubun
                 strAppdate = r2(1).ToString           'date
                 strAppno = r2(2).ToString             'no
@@ -361,7 +365,7 @@ Partial Public Class FrmCard
                 If strCardNo.Length = 16 Then
                     strCardNo = Mid(strCardNo, 1, 4) & "-" & Mid(strCardNo, 5, 4) & "-****-" & Mid(strCardNo, 13, 4)
                 Else
-                    strCardNo = Microsoft.VisualBasic.Left(strCardNo, 8) & "****" & Mid(strCardNo, 12 + 1, strCardNo.Length - 12)
+                    strCardNo = Microsoft.VisualBasic.Left(strCardNo, 8) & "****" & Mid(strCardNo, 13)
                 End If
             Else
                 If strCardNo.Length = 16 Then
@@ -503,6 +507,8 @@ Partial Public Class FrmCard
         Catch ex As Exception
             MyMsgBox(ex.Message, "")
         Finally
+            If Not r2 Is Nothing Then r2.Close()
+            If Not m_DB Is Nothing Then m_DB.Close()
         End Try
     End Sub
 
