@@ -69,8 +69,7 @@ Partial Public Class FrmCard
 
             Call GetSQLReaderLocal(gcON, sSql, rs)
 
-            If rs IsNot Nothing Then
-                rs.Read()
+            If rs IsNot Nothing AndAlso rs.Read() Then
                 sGalbu = rs(0).ToString
                 sDate = rs(1).ToString
                 sAppNum = rs(2).ToString
@@ -104,7 +103,7 @@ Partial Public Class FrmCard
                 If sYooHyo.Length = 16 Then
                     sYooHyo = Mid(sYooHyo, 1, 4) & "-" & Mid(sYooHyo, 5, 4) & "-****-" & Mid(sYooHyo, 13, 4)
                 Else
-                    sYooHyo = Microsoft.VisualBasic.Left(sYooHyo, 8) & "****" & Mid(sYooHyo, 13, sYooHyo.Length - 12)
+                    sYooHyo = Microsoft.VisualBasic.Left(sYooHyo, 8) & "****" & Mid(sYooHyo, 13)
                 End If
             Else
                 If sYooHyo.Length = 16 Then
@@ -273,6 +272,8 @@ Partial Public Class FrmCard
         Catch ex As System.Exception
             MyMsgBox(ex.Message, "")
         Finally
+            If rs IsNot Nothing Then rs.Close()
+            If gcON IsNot Nothing Then gcON.Close()
             Printer1.WaitUntilPrintEnd()
             Printer1.Close()
         End Try
@@ -507,10 +508,10 @@ Partial Public Class FrmCard
 
     Private Sub CardResultLogToWeb(ByVal dpt_no As String, ByVal appv_no As String, ByVal appv_type As String)
         Dim appcode As String = "081"
-        Dim gURL As String = "dpt_no=" & dpt_no
-        gURL &= " & appv_no=" & appv_no
-        gURL &= " & appv_type=" & appv_type
-        gURL &= " & app_code=" & appcode
+        Dim gURL As String = "dpt_no=" & Uri.EscapeDataString(dpt_no & "")
+        gURL &= "&appv_no=" & Uri.EscapeDataString(appv_no & "")
+        gURL &= "&appv_type=" & Uri.EscapeDataString(appv_type & "")
+        gURL &= "&app_code=" & Uri.EscapeDataString(appcode)
 
         Dim request As Net.HttpWebRequest
 
@@ -527,6 +528,8 @@ Partial Public Class FrmCard
             stream = request.GetRequestStream()
             stream.Write(heads, 0, heads.Length)
             stream.Close()
+            Dim response As Net.WebResponse = request.GetResponse()
+            response.Close()
 
         Catch ex As Exception
         End Try
@@ -636,6 +639,7 @@ Partial Public Class FrmCard
 
             SetText(cardData)
         Catch ex As Exception
+            MessageBox.Show("카드가 정상적으로 리딩되지 않았습니다. 다시한번 리딩하세요.")
             Return
         End Try
     End Sub
