@@ -278,17 +278,17 @@ Public Class FrmConSilsa
             sql = sql & " SELECT p.name, p.norm, i.qnt"
 
             If OPT_SHOW_INVN_REAL = True Then
-                sql = sql & ", r.qnt as realqnt"
+                sql = sql & ", IFNULL(r.qnt, 0) as realqnt"
             Else
                 sql = sql & ", 0 as realqnt"
             End If
 
             sql = sql & ", i.pcode"
-            sql = sql & " FROM Consign_chk as i, product_m as p, invn_real AS r"
-            sql = sql & " WHERE i.pcode = p.code"
-            sql = sql & " AND i.pcode = r.pcode"
+            sql = sql & " FROM Consign_chk as i INNER JOIN product_m as p ON i.pcode = p.code"
+            sql = sql & " LEFT JOIN invn_real AS r ON i.pcode = r.pcode"
             sql = sql & " AND i.scode = r.scode"
             sql = sql & " AND i.ocode = r.ocode"
+            sql = sql & " WHERE 1 = 1"
             sql = sql & " AND i.dealdate = '" & Strings.Left(DataFormatChange(DTPstore.Value.ToShortDateString), 10) & "'"
             sql = sql & " AND i.ocode = " & g_nOcode
             sql = sql & " AND i.scode = " & Me.c_Storage
@@ -724,15 +724,18 @@ Public Class FrmConSilsa
             iForm.ShowDialog()
         End If
 
+        Me.c_Storage = 0
         If iForm.DialogResult <> DialogResult.OK Then
             Me.txtCcode.Text = ""
             Me.txtCName.Text = ""
             Me.txtCName.Focus()
+            iForm.Dispose()
             Exit Sub
         End If
 
         Me.txtCcode.Text = iForm.SelData.CustCode
         Me.txtCName.Text = iForm.SelData.CustName
+        iForm.Dispose()
 
         If Consign_CustomerYn(Me.txtCcode.Text) <> 1 Then
             MyMsgBox("위탁계약처가 아닙니다.", "")

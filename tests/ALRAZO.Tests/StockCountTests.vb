@@ -191,6 +191,8 @@ Public Class StockCountTests
     <Fact>
     Public Sub ConSilsaFromTheInputScreenSavesAsCommand150()
         Seed()
+        ' 배 has no stock row in C1's store: its count still lists, with stock 0
+        Behind.Sql("DELETE FROM invn_real WHERE scode = 3 AND pcode = 'P2'")
         Dim rows() As String = Nothing, failure As Exception = Nothing, once As Boolean
         Ui.OnModal = Function(m As Form)
                          Dim c As FrmConSilsa = TryCast(m, FrmConSilsa)
@@ -249,9 +251,13 @@ Public Class StockCountTests
                    f.BtnSel.PerformClick()
                    f.DGStore.CurrentCell = New DataGridCell(0, 2)
                    Assert.Equal({"사과|9"}, GridRows(f.DGStore, 0, 2))
+                   ' 다라상회 refused after C1: a count no longer goes to C1's store
+                   cho = "ㄷ"
+                   f.BtnChoSel01.PerformClick()
+                   Count(f, "P1", 0, 2)
                    f.Close()
                End Sub)
         Assert.True(Ui.MessageShown("위탁계약처가 아닙니다."))
-        Assert.Equal({"9"}, Behind.Rows("SELECT qnt FROM consign_chk WHERE pcode = 'P1'"))
+        Assert.Equal({"9"}, Behind.Rows("SELECT qnt FROM consign_chk WHERE pcode = 'P1' AND scode = 3"))
     End Sub
 End Class
