@@ -40,9 +40,9 @@ Partial Public Class FrmConsign
 
             ' OPT_MyStore is one-based, and 0 also means the first warehouse. For example, 3
             ' selects index 2.
-            If OPT_MyStore = 0 Then
+            If OPT_MyStore = 0 AndAlso cbStorage.Items.Count > 0 Then
                 cbStorage.SelectedIndex = OPT_MyStore
-            ElseIf OPT_MyStore > 0 Then
+            ElseIf OPT_MyStore > 0 AndAlso OPT_MyStore <= cbStorage.Items.Count Then
                 cbStorage.SelectedIndex = OPT_MyStore - 1
             End If
 
@@ -361,8 +361,8 @@ Partial Public Class FrmConsign
                 MyMsgBox("창고데이타가 로드되지 못했습니다." & vbCrLf & " 종료후 다시 시작해 주십시요.", "")
             End If
 
-            ' If the list is empty, this throws and the Catch shows the message.
-            cbStorage.SelectedIndex = 0
+            ' If the list is empty, nothing is selected.
+            If cbStorage.Items.Count > 0 Then cbStorage.SelectedIndex = 0
 
         Catch ex As Exception
             MyMsgBox(ex.Message, "")
@@ -528,12 +528,14 @@ Partial Public Class FrmConsign
                     txtCcode.Text = ""
                     txtCName.Text = ""
                     txtCName.Focus()
+                Else
+                    txtPName.Focus()
                 End If
-                txtPName.Focus()
             End If
 
         End If
 
+        frm.Dispose()
     End Sub
 
     Private Sub BtnChoSel01_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnChoSel01.Click

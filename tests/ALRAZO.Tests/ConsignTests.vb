@@ -99,6 +99,17 @@ Public Class ConsignTests
                    Assert.Equal({"가나상회|사과|3|1000|3000"}, GridRows(f.DGConsign, 0, 1, 5, 6, 15))
                    f.Close()
                End Sub)
+        ' a kept store beyond the list picks none, and the rest of the screen still loads
+        SetOptionValue("MyStore", 9)
+        Option_Check()
+        OPT_TRADE_PRICE_EDIT = False
+        f = OpenConsign()
+        OPT_TRADE_PRICE_EDIT = True
+        Ui.Run(Sub()
+                   Assert.True(f.TxtPrice.ReadOnly)
+                   Assert.Equal({"가나상회|사과|3|1000|3000"}, GridRows(f.DGConsign, 0, 1, 5, 6, 15))
+                   f.Close()
+               End Sub)
     End Sub
 
     <Fact>
