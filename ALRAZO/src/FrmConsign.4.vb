@@ -73,7 +73,7 @@ Partial Public Class FrmConsign
             strndsn = modTransServer.SendDataToServer(strSendData)
 
             ' A reply starting with "e" is an error. An empty reply makes Substring throw, and the
-            ' outer Catch then ends the preview with no message.
+            ' outer Catch then ends the preview with a message.
             If Not strndsn.Substring(0, 1) = "e" Then  '지금상태는 에러
 
                 ' Drops the one-character status prefix so the fields start at index 0.
@@ -136,6 +136,7 @@ Partial Public Class FrmConsign
                            " curn_baln_sale "
             strSendData &= " FROM customer "
             strSendData &= " WHERE code= '" & Replace(txtCcode.Text, "'", "''") & "'"
+            strSendData &= " AND part <> 9 "
 
             strndsn = modTransServer.SendDataToServer(strSendData)
 
@@ -187,7 +188,7 @@ Partial Public Class FrmConsign
             ' least as many rows. Otherwise Item throws and the preview is dropped.
             For ii = 0 To xDataTable.Rows.Count - 1
 
-                irem1 = IIf(Trim(DGConsign.Item(ii, 5).ToString) = "0", "1", DGConsign.Item(ii, 5).ToString)
+                irem1 = IIf(Trim(DGConsign.Item(ii, 5).ToString) = "0" OrElse Trim(DGConsign.Item(ii, 5).ToString) = "", "1", DGConsign.Item(ii, 5).ToString)
                 input_price = Trim(DGConsign.Item(ii, 6).ToString)
                 input_num = Trim(DGConsign.Item(ii, 7))
                 ' Val stops at the first character it cannot read. "1,000" gives 1, so this column
@@ -245,7 +246,7 @@ Partial Public Class FrmConsign
             End If
 
         Catch ex As Exception
-
+            MyMsgBox(ex.Message, "")
         End Try
 
     End Sub
@@ -428,6 +429,7 @@ Partial Public Class FrmConsign
                            " curn_baln_sale" & _
                            " FROM customer "
             strSendData &= " WHERE code= '" & Replace(txtCcode.Text, "'", "''") & "'"
+            strSendData &= " AND part <> 9 "
 
             strndsn = modTransServer.SendDataToServer(strSendData)
 
@@ -443,7 +445,7 @@ Partial Public Class FrmConsign
                 strCustAddr2Cust = aStr(3)
                 strCustTelno1Cust = aStr(4)
 
-                CurnBaln = aStr(6) - aStr(5)
+                CurnBaln = Val(aStr(6)) - Val(aStr(5))
             Else
                 MyMsgBox("통신 상태가 좋지 못합니다.", "")
                 Exit Sub
@@ -619,7 +621,7 @@ Partial Public Class FrmConsign
             Next
 
         Catch ex As Exception
-
+            MyMsgBox(ex.Message, "")
         Finally
             ' This runs on errors too. It waits for the print to finish before the port is closed.
             BI.WaitUntilPrintEnd()
