@@ -287,9 +287,9 @@ Partial Public Class FrmConsign
 			xPrinter.PrintText(vbCrLf, 0)
 		Next
        	Catch Ex As Exception
-
+			MyMsgBox(Ex.Message, "")
 		Finally
-			' Runs after a normal finish and after any exception, which the empty Catch discards.
+			' Runs after a normal finish and after any exception, which the Catch reports.
 			' The job is drained before the port is closed.
 			xPrinter.WaitUntilPrintEnd()
 			xPrinter.Close()
@@ -349,6 +349,7 @@ Partial Public Class FrmConsign
 		sWhereInfo = sWhereInfo & " SELECT compname, ceoname, addr1, addr2, telno1, curn_baln_buy, curn_baln_sale "
 		sWhereInfo = sWhereInfo & " FROM customer "
 		sWhereInfo = sWhereInfo & " WHERE code= '" & Replace(txtCcode.Text, "'", "''") & "'"
+		sWhereInfo = sWhereInfo & " AND part <> 9 "
 		strRet = SendDataToServer(sWhereInfo)
 		If strRet.Substring(0, 1) = "e" Then
 			MyMsgBox("통신 상태가 좋지 못합니다.", "")
@@ -536,7 +537,7 @@ Partial Public Class FrmConsign
 		Next
 
 	Catch Ex As Exception
-
+		MyMsgBox(Ex.Message, "")
 	Finally
 		xPrinter.WaitUntilPrintEnd()
 		xPrinter.Close()
