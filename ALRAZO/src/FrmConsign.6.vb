@@ -304,6 +304,7 @@ Partial Public Class FrmConsign
             Next
 
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
 
             Printer.WaitUntilPrintEnd()
