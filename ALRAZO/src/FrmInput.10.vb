@@ -275,6 +275,7 @@ Partial Public Class FrmInput
         Else
             '에러 처리
             Call MyMsgBox("통신 상태가 좋지 못합니다.", "")
+            LimitBalnCheck = False
             Exit Function
         End If
 
@@ -349,7 +350,7 @@ Partial Public Class FrmInput
             For j As Integer = 0 To frmResult.m_resultList.Count - 1
                 For k As Integer = 0 To xDataTable.Rows.Count - 1
                     With frmResult.m_resultList(j)
-                        If .Name = xDataTable.Rows(k).ItemArray(2).ToString Then
+                        If Not xlist.Contains(k) AndAlso .Name = xDataTable.Rows(k).ItemArray(2).ToString Then
                             If Val(frmResult.m_resultList(j).Count) = Val(xDataTable.Rows(k).ItemArray(6)) Then
                                 xlist.Add(k)
                                 Exit For
@@ -365,6 +366,7 @@ Partial Public Class FrmInput
                 xDataTable.Rows.RemoveAt(xlist.Item(k))
             Next
         End If
+        frmResult.Dispose()
     End Sub
 
 #End Region
