@@ -122,7 +122,7 @@ Partial Public Class FrmInput
 
                 temp = SendDataToServer(windorSend)
                 temp = Trim(temp)
-                If temp = "e" Then
+                If temp.StartsWith("e") Then
                     bAni = False
                     MyMsgBox("전송도중에 실패하였습니다.", "전송실패!!!")
                     Exit Function
@@ -309,7 +309,8 @@ Partial Public Class FrmInput
                     Try
                         objResponse = objRequest.GetResponse()
                     Catch ex As Exception
-                        GoTo end1
+                        MyMsgBox("쇼핑몰 동기화에 실패하였습니다.", "")
+                        Exit For
                     End Try
 
                     Dim sr As New StreamReader(objResponse.GetResponseStream())
@@ -355,7 +356,7 @@ Partial Public Class FrmInput
                 Refresh_Trader(txtCcode.Text, totalLine, Val(Replace(TxtTotal.Text, ",", "")), cbDate.SelectedIndex, m_oldOrdCnt)
             End If
 
-            If DGTrade.VisibleRowCount <> 0 Then IntTotal(DGTrade.VisibleRowCount)
+            If xDataTable.Rows.Count <> 0 Then IntTotal(xDataTable.Rows.Count)
             If m_bSendSuccess = False Then
                 SaveLoclaFileD()
             Else
@@ -369,6 +370,7 @@ Partial Public Class FrmInput
             End If
         Catch ex As Exception
             bAni = False
+            MyMsgBox(ex.Message, "")
         End Try
 end1:
         Return bAni
@@ -416,6 +418,8 @@ end1:
                 ElseIf nRtn = enmPrinterTYpe.PT_SIMUL_MC8800P_OUT Then
                     Print_Start()
                 ElseIf nRtn = enmPrinterTYpe.PT_SIMUL_STM Then
+                    Print_Start()
+                ElseIf nRtn = enmPrinterTYpe.PT_SIMUL_OUT_STM OrElse nRtn = enmPrinterTYpe.PT_SIMUL_SERIES OrElse nRtn = enmPrinterTYpe.PT_SIMUL_SERIES_Box OrElse nRtn = enmPrinterTYpe.PT_SIMUL_SERIES_2LINE Then
                     Print_Start()
                 End If
             Else
@@ -594,7 +598,7 @@ end1:
             Exit Sub
 
         Catch ex As Exception
-
+            MyMsgBox(ex.Message, "")
         Finally
             Cursor.Current = Cursors.Default
         End Try
