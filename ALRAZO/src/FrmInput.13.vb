@@ -14,7 +14,7 @@ Partial Public Class FrmInput
     ''' <summary>
     ''' Builds and prints one slip. It fetches the supplier, the customer and today's payments from
     ''' the server, spools every line, then prints. A failed server reply shows a message and
-    ''' returns; any exception returns silently through the Catch below.
+    ''' returns; any exception shows a failure message through the Catch below.
     ''' </summary>
     Private Sub Prt_WooSim_Out()
         Dim BaudRate As Integer
@@ -40,6 +40,7 @@ Partial Public Class FrmInput
         Dim strVat As String, strSTDNorm As String, g_OutAmount As Double
         Dim sTimeStr As String = ""
         Dim strPersonInCharge As String
+        Dim bPortOpen As Boolean = False
 
         Try
             Dim pAck As Integer
@@ -69,7 +70,7 @@ Partial Public Class FrmInput
 
             sResult = SendDataToServer(sSQL)
             ' A reply starting with "e" is a failure. Otherwise its first character is a prefix
-            ' and is stripped before splitting. An empty reply throws here and ends in the silent
+            ' and is stripped before splitting. An empty reply throws here and ends in the
             ' Catch.
             If sResult.Substring(0, 1) <> "e" Then
                 sResult = sResult.Substring(1)
@@ -158,6 +159,7 @@ Partial Public Class FrmInput
             End Select
 
             pAck = WoosimPrt.InitPrinter(strPort, BaudRate, bProtocol)
+            bPortOpen = True
 
             ' This three-byte command goes out before any spooled text. The count passed must
             ' match the three-element array.
@@ -394,6 +396,7 @@ Partial Public Class FrmInput
             End If
 
             pMsg = ""
+            bPortOpen = False
             If WoosimPrt.ClosePrinter() Then
                 pMsg = "Close success"
                 Exit Sub
@@ -404,9 +407,11 @@ Partial Public Class FrmInput
 
         Catch ex As Exception
             ' Every exception, including a short reply array or a failed conversion, ends the slip
-            ' without any message.
+            ' with a failure message.
+            MessageBox.Show("출력에 실패했습니다.")
             Exit Sub
         Finally
+            If bPortOpen Then WoosimPrt.ClosePrinter()
         End Try
 
 
