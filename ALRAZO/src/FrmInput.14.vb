@@ -65,6 +65,7 @@ Partial Public Class FrmInput
         Dim strTempPrtMsg1 As String = ""
 
         Dim nInitPrinter As Integer
+        Dim bPrinterOpen As Boolean = False
 
 
         Try
@@ -252,6 +253,7 @@ Partial Public Class FrmInput
             '  기본 통신속도는 부팅시 설정하며 BSP2: 로 사용시 이후 변경한 통신속도로 변경할 수 있습니다.
             '  z4M, RD3, RD5, m-Tablet의 경우 RS232 기본 보드레이트가 9600이며 BSP2:는 38400 입니다.
             nInitPrinter = ModWoosim.WoosimPrt.InitPrinter(szDeviceName, nBaudRate, bParity)
+            bPrinterOpen = True
 
             ' This is sent as a direct command before anything is spooled, so it comes before the
             ' whole slip.
@@ -584,6 +586,7 @@ Partial Public Class FrmInput
             End If
 
             Dim strCloseResult As String = ""
+            bPrinterOpen = False
             If ModWoosim.WoosimPrt.ClosePrinter() Then
                 strCloseResult = "Close success"
 
@@ -594,7 +597,9 @@ Partial Public Class FrmInput
         Catch ex As Exception
             MsgBox((ex.Message))
         Finally
-
+            If bPrinterOpen Then
+                ModWoosim.WoosimPrt.ClosePrinter()
+            End If
         End Try
 
     End Sub 'Prt_WooSim//우심 바로출력 루틴
