@@ -37,6 +37,7 @@ Partial Public Class FrmInput
         Dim sName As String, sCeoName As String, sAddr1 As String, sAddr2 As String, sTelno As String, sCompsn As String, sSS As String
         Dim sName_Cus As String, sCeoName_Cus As String, sAddr1_Cus As String, sAddr2_Cus As String, sTelno_Cus As String
         Dim xMJPrint(2) As Byte
+        Dim bPrtOpened As Boolean = False
         Dim bPrtGong As Boolean
 
         Try
@@ -163,6 +164,7 @@ Partial Public Class FrmInput
             ' Barcode and font settings are applied once here. The sections below only change
             ' size, alignment and bold.
             PrinterControl.PrinterOpen()
+            bPrtOpened = True
             With New PrinterControl
                 .PrinterSetBarCodeHeight(50)
                 .PrinterSetBarCodeWidth(2211)
@@ -544,10 +546,12 @@ Partial Public Class FrmInput
                     MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
                     Exit Sub
                 End If
+                .PrinterClose()
             End With
 
             Exit Sub
         Catch ex As Exception
+            If bPrtOpened Then PrinterControl.PrinterClose()
             MsgBox(ex.Message)
         Finally
         End Try
