@@ -64,6 +64,7 @@ Partial Public Class FrmInput
         Dim v_이월액합 As Double
         Dim v_반품합 As Double
         Dim v_총수량 As Double
+        Dim bPrinterOpened As Boolean = False
 
         Try
 
@@ -208,6 +209,7 @@ Partial Public Class FrmInput
             ' The printer is opened only after all three queries have succeeded, so the early
             ' returns above never leave it open.
             PrinterControl.PrinterOpen()
+            bPrinterOpened = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -653,8 +655,7 @@ Partial Public Class FrmInput
             PrinterControl.PrinterLineFeed(Val(OPT_PrtBlank))
 
             ' This waits for printing to finish before reading the status. 999 is the same success
-            ' code the image load is checked against. Only 999, 1017 and 1018 close the printer
-            ' here.
+            ' code the image load is checked against. Every status closes the printer here.
             ErrorFlag = PrinterControl.PrinterWaitComplete
             ' The font language is restored right after printing. The Finally repeats this so that
             ' early returns and exceptions also restore it.
@@ -671,12 +672,18 @@ Partial Public Class FrmInput
                 If ErrorFlag = 1018 Then
                     PrinterControl.PrinterClose()
                     MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+                Else
+                    PrinterControl.PrinterClose()
+                    MessageBox.Show("!!ERROR!! " & ErrorFlag.ToString)
                 End If
             End If
 
             Exit Sub
 
         Catch ex As Exception
+            If bPrinterOpened Then
+                PrinterControl.PrinterClose()
+            End If
             MsgBox(ex.Message)
 
         Finally
