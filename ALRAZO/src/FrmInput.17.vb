@@ -40,6 +40,7 @@ Partial Public Class FrmInput
         Dim dPrice, dLineQty As Double
         Dim sResult, sSql As String
         Dim sMsg As String = ""
+        Dim bPrinterOpen As Boolean = False
 
         bytBuf = New Byte(2) {}
         Try
@@ -160,6 +161,7 @@ Partial Public Class FrmInput
             ' From here on the printer is open. The font language set to 2013 below is put back to
             ' 2012 after printing and again in the Finally.
             ModSTM7100Prt.PrinterControl.PrinterOpen()
+            bPrinterOpen = True
             ModSTM7100Prt.PrinterControl.PrinterSetBarCodeHeight(50)
             ModSTM7100Prt.PrinterControl.PrinterSetBarCodeWidth(2211)
             ModSTM7100Prt.PrinterControl.PrinterSetBarcodeText(2222)
@@ -400,6 +402,7 @@ Partial Public Class FrmInput
                 ModSTM7100Prt.PrinterControl.PrinterPrint("반품합계(" & nCount.ToString().PadLeft(2) & "건):" & Format(dReturnSum, "#,##0.###").PadLeft(COL_E합계액) & vbCrLf)
                 ModSTM7100Prt.PrinterControl.PrinterSetFontSize(2000, 2000)
                 ModSTM7100Prt.PrinterControl.PrinterSetAlign(2100)
+                ModSTM7100Prt.PrinterControl.PrinterSetFont(2000, 2000, 2000, 2000, 2000)
                 ModSTM7100Prt.PrinterControl.PrinterPrint("================================" & vbCrLf)
             End If
 
@@ -521,6 +524,7 @@ Partial Public Class FrmInput
             ' exception mid-print also restores it.
             ModSTM7100Prt.PrinterControl.PrinterSetFontLang(2012)
 
+            bPrinterOpen = Not (nResult = 999 OrElse nResult = 1017 OrElse nResult = 1018)
             If nResult = 999 Then
                 ModSTM7100Prt.PrinterControl.PrinterClose()
                 Exit Sub
@@ -540,6 +544,9 @@ Partial Public Class FrmInput
             MsgBox(ex.Message)
         Finally
             ModSTM7100Prt.PrinterControl.PrinterSetFontLang(2012)
+            If bPrinterOpen Then
+                ModSTM7100Prt.PrinterControl.PrinterClose()
+            End If
         End Try
     End Sub
 
