@@ -43,6 +43,7 @@ Partial Public Class FrmInput
 
         Dim sBarcode, sBarcode2 As String
         Dim nReturn As Integer
+        Dim bPrinterOpen As Boolean = False
         Dim dblCreditLine As Double    '여신한도 대체
 
         Dim Batch_Toi_Amt, Batch_Toi_Fax As String
@@ -179,6 +180,7 @@ Partial Public Class FrmInput
             End If
 
             Call PrinterControl.PrinterOpen()    'Open the Printer
+            bPrinterOpen = True
 
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
@@ -616,6 +618,7 @@ Partial Public Class FrmInput
             ' The printer status is read only after all output has been sent. It decides whether a
             ' message is shown and the printer closed.
             nReturn = PrinterControl.PrinterWaitComplete()
+            bPrinterOpen = Not (nReturn = 999 Or nReturn = 1017 Or nReturn = 1018)
             PrinterControl.PrinterSetFontLang(2012)
             If nReturn = 999 Then
                 PrinterControl.PrinterClose()
@@ -636,6 +639,7 @@ Partial Public Class FrmInput
             ' Errors from parsing a reply or from any printer call end up here.
             MsgBox(ex.Message)
         Finally
+            If bPrinterOpen Then PrinterControl.PrinterClose()
             PrinterControl.PrinterSetFontLang(2012)
         End Try
     End Sub
