@@ -54,6 +54,7 @@ Partial Public Class FrmInput
         Dim PrtPoint As Double
         Dim ReturnVal() As String
         Dim OLD_SealType As Integer
+        Dim bPrinterOpen As Boolean = False
         Try
 
             ' The language is set before the queries because the Finally block always restores it.
@@ -169,6 +170,7 @@ Partial Public Class FrmInput
             ' The printer is opened only after all three queries succeed, so an early Return never
             ' leaves it open.
             PrinterControl.PrinterOpen()
+            bPrinterOpen = True
 
             PrinterControl.PrinterSetBarCodeHeight(50)      'BarCode Height
             PrinterControl.PrinterSetBarCodeWidth(2211)     'BarCode Width
@@ -335,7 +337,7 @@ Partial Public Class FrmInput
                     ' Unlike Val, CDbl throws on blank or non-numeric text, so a bad cell here
                     ' stops the whole printout in the Catch.
                     PrintBuySale = CDbl(Trim(DGTrade.Item(PrintIdx, 7).ToString()))
-                    PrintDate = CDbl(Trim(CStr(DGTrade.Item(PrintIdx, CInt(COL_E할일액_수발주구분.ToString())))))
+                    PrintDate = Val(DGTrade.Item(PrintIdx, CInt(COL_E할일액_수발주구분.ToString())))
 
                     PrintSupportValue = Val(DGTrade.Item(PrintIdx, CInt(COL_E합계액.ToString())))
                     PrintTotalSaleValue = Val(DGTrade.Item(PrintIdx, COL_E부가세))
@@ -397,7 +399,7 @@ Partial Public Class FrmInput
                     PrintBatSale = Val(DGTrade.Item(PrintIdx, 5)) '단가
                     PrintCode = Val(DGTrade.Item(PrintIdx, 4)) '코드
                     PrintBuySale = CDbl(Trim(DGTrade.Item(PrintIdx, 7).ToString()))
-                    PrintDate = CDbl(Trim(CStr(DGTrade.Item(PrintIdx, CInt(COL_E할일액_수발주구분.ToString())))))
+                    PrintDate = Val(DGTrade.Item(PrintIdx, CInt(COL_E할일액_수발주구분.ToString())))
 
                     PrintSupportValue = Val(DGTrade.Item(PrintIdx, CInt(COL_E합계액.ToString())))
                     PrintTotalSaleValue = Val(DGTrade.Item(PrintIdx, COL_E부가세))
@@ -580,7 +582,7 @@ Partial Public Class FrmInput
             PrinterControl.PrinterLineFeed(Val(OPT_PrtBlank))
 
             ' Waits for the job to finish. 999 is success and 1017 is reported as out of paper.
-            ' Codes other than those handled below show no message.
+            ' Any other code closes the printer and shows the code.
             nResult = PrinterControl.PrinterWaitComplete
 
             ' Restored here as well so the language is back to 2012 before the result is handled.
@@ -593,8 +595,13 @@ Partial Public Class FrmInput
             ElseIf nResult = 1018 Then
                 PrinterControl.PrinterClose()
                 System.Windows.Forms.MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
+                System.Windows.Forms.MessageBox.Show("!!ERROR!! " & nResult.ToString())
             End If
+            bPrinterOpen = False
         Catch ex As Exception
+            If bPrinterOpen Then PrinterControl.PrinterClose()
             MsgBox(ex.Message)
         Finally
             ' Finally restores language 2012 even after an early Return or an exception, since the
