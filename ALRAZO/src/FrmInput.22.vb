@@ -609,9 +609,8 @@ Partial Public Class FrmInput
                 Exit Sub
             End If
 
-            ' The limit is checked before adding. At exactly m_AddMaxCount rows one more entry
-            ' still goes in, and a set can add several rows at once.
-            If Me.xDataTable.Rows.Count > m_AddMaxCount Then
+            ' The limit is checked before adding. A set can add several rows at once.
+            If Me.xDataTable.Rows.Count >= m_AddMaxCount Then
                 MyMsgBox("한번에 처리 할 수 있는 내역은 " & CStr(m_AddMaxCount) & "건 입니다. 현재 " & CStr(m_AddMaxCount) & "건을 초과 하였습니다.", "")
                 Exit Sub
             End If
@@ -691,8 +690,8 @@ Retry333:
                     sProdSetSale = ""
 
                     ' Parts are fetched by seq 1 to lProdSetCnt, one server call each, so seq must
-                    ' run without gaps. If a reply starts with "e", sProdSetSale and fX keep the
-                    ' previous part's values, or "" and 0 on the first part.
+                    ' run without gaps. If a reply starts with "e", the error is shown and no
+                    ' further parts are added.
                     For i = 1 To lProdSetCnt
 
                         fSalePrice = 0
@@ -707,6 +706,8 @@ Retry333:
 
 
                         If sReturn.Substring(0, 1) = "e" Then
+                            MyMsgBox(sReturn.Substring(1), "")
+                            Exit For
                         Else
 
                             sReturn = sReturn.Substring(1)
