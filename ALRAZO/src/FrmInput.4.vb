@@ -94,9 +94,9 @@ Partial Public Class FrmInput
             i_cbWhere.SelectedIndex = CInt(Val(GetOptionValue("inputopenpage", "2"))) ' 거래입력화면 초기 open 구분값을 수정
 
             Load_Storage()
-            If OPT_MyStore = 0 Then
+            If OPT_MyStore = 0 AndAlso cbStorage.Items.Count > 0 Then
                 cbStorage.SelectedIndex = OPT_MyStore
-            ElseIf OPT_MyStore > 0 Then
+            ElseIf OPT_MyStore > 0 AndAlso OPT_MyStore <= cbStorage.Items.Count Then
                 cbStorage.SelectedIndex = OPT_MyStore - 1
             End If
 
@@ -470,7 +470,7 @@ Partial Public Class FrmInput
             Else
                 MyMsgBox("창고데이타가 로드되지 못했습니다." & vbCrLf & " 종료후 다시 시작해 주십시요.", "")
             End If
-            cbStorage.SelectedIndex = 0
+            If cbStorage.Items.Count > 0 Then cbStorage.SelectedIndex = 0
         Catch ex As Exception
             MyMsgBox(ex.Message, "")
         End Try
