@@ -562,7 +562,11 @@ Partial Public Class FrmInput
 
 
             getdat = SendDataToServer(serverComLineText)
-            If getdat.Substring(0, 1) <> "e" Then
+            If getdat = "s" Then
+                MyMsgBox("거래처 정보가 없습니다.", "")
+                FrmIPreview.Dispose()
+                Exit Sub
+            ElseIf getdat.Substring(0, 1) <> "e" Then
                 getdat = getdat.Substring(1, getdat.Length - 1)
                 ArrayDat = getdat.Split(vbTab)
                 itmname = ArrayDat(0)
@@ -691,8 +695,7 @@ Partial Public Class FrmInput
             FrmIPreview.AddLog("총합  계액: " & Format(dcprice, "#,##0.###"))
             If i_cbWhere.SelectedIndex = 1 Then
                 FrmIPreview.AddLog("전  미불액: " & Format(hutdo, "#,##0.###"))
-                ' New balance = this statement's total + previous balance - paid amount, e.g.
-                ' 50,000 + 100,000 - 30,000 = 120,000.
+                ' New balance = previous balance (server, payments already netted) + this statement's total.
                 hutdo2 = dcprice + hutdo - li_cust_curbuy
                 FrmIPreview.AddLog("현  미불액: " & Format(hutdo2, "#,##0.###"))
             Else
@@ -718,9 +721,10 @@ Partial Public Class FrmInput
             If FrmIPreview.ShowDialog() = DialogResult.OK Then
                 Print_Start()
             End If
+            FrmIPreview.Dispose()
 
         Catch ex As Exception
-
+            MyMsgBox(ex.Message, "")
         End Try
 
     End Sub
