@@ -63,7 +63,7 @@ Partial Public Class FrmInput
 		Dim b_line As Boolean = False
 		Dim pFrmiPrev As New FrmInputPreview
 		pFrmiPrev.txtPreview.Text = ""
-        ' Any exception ends the method silently, with no preview and no message.
+        ' Any exception ends the method with a message and no preview.
         Try
             strSql = ""
             ' Each request is a tab-separated header line ending in vbCr, followed by the SQL
@@ -394,11 +394,11 @@ Partial Public Class FrmInput
                 pFrmiPrev.AddLog("합계: " & Format(Val(sSumAmt - Math.Abs(sSumReAmt)), "#,##0.###").PadLeft(COL_E거래처코드))
                 pFrmiPrev.AddLog("-----------------------------------------")
             End If
-            If OPT_PrtPointVeiw = "True" Then '누적포인트
-                Dim sPoint As Double = Val(GetSQLScalaSvr("customer", "curnpoint", "code = '" & Replace(g_sCusTomCode, "'", "''") & "'"))
+            If g_bListPrinting AndAlso OPT_PrtPointVeiw = "True" Then '누적포인트
+                Dim sPoint As Double = Val(GetSQLScalaSvr("customer", "curnpoint", "code = '" & Replace(txtCcode.Text, "'", "''") & "'"))
                 pFrmiPrev.AddLog("누적포인트: " & Format(sPoint, "#,##0.###").PadLeft(COL_E비고))
             End If
-            If OPT_PrtToipVeiw = "True" Then
+            If g_bListPrinting AndAlso OPT_PrtToipVeiw = "True" Then
                 If i_cbWhere.SelectedIndex = 1 Then
                     pFrmiPrev.AddLog("당일출금액: " & Format(sToipAmt - sDCAmt, "#,##0.###").PadLeft(COL_E비고))
                 ElseIf i_cbWhere.SelectedIndex = 2 Then
@@ -477,11 +477,11 @@ Partial Public Class FrmInput
                     pFrmiPrev.AddLog("=======================")
                     pFrmiPrev.AddLog("    서    명    ")
                     pFrmiPrev.AddLog("=======================")
-                    ' The signature goes straight to the printer, not into the preview text. It
-                    ' needs a positive m_signNID, the bitmap file and both signature options.
+                    ' The signature is not put into the preview text. It needs a positive
+                    ' m_signNID, the bitmap file and both signature options.
                     ' Otherwise two blank lines are left for a handwritten signature.
                     If m_signNID > 0 AndAlso System.IO.File.Exists("\Sign.bmp") AndAlso OPT_bSIGN_IMG AndAlso OPT_PrtPDASign Then
-                        pPrinter4.PrintBitmap("\sign.bmp", 3)
+                        ' Print_Start prints it with the slip, after this preview.
                     Else
                         pFrmiPrev.AddLog("")
                         pFrmiPrev.AddLog("")
@@ -502,6 +502,9 @@ Partial Public Class FrmInput
             End If
 
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
+        Finally
+            pFrmiPrev.Dispose()
         End Try
 
 
