@@ -415,16 +415,15 @@ Partial Public Class FrmInput
                 bp.PrintText("--------------------------------" & Chr(13) & Chr(10), bDivLine)
             End If
 
-            ' The points are looked up by g_sCusTomCode. The later point line looks them up by
-            ' txtCcode.Text.
-            If modMain.OPT_PrtPointVeiw = "True" Then
+            ' The points are looked up by txtCcode.Text, as in the later point line.
+            If modMain.OPT_PrtPointVeiw = "True" And g_bListPrinting Then
                 Dim totalPoint As Double
-                totalPoint = Val(ModDBFuncSVR.GetSQLScalaSvr("customer", "curnpoint", "code = '" & Replace(g_sCusTomCode, "'", "''") & "'"))
+                totalPoint = Val(ModDBFuncSVR.GetSQLScalaSvr("customer", "curnpoint", "code = '" & Replace(txtCcode.Text, "'", "''") & "'"))
                 bp.PrintText("누적포인트: " & Format(totalPoint, "#,##0.###").PadLeft(COL_E비고) & Chr(13) & Chr(10), bDivLine)
             End If
 
             '**********************************************************
-            If OPT_PrtToipVeiw = "True" Then
+            If OPT_PrtToipVeiw = "True" And g_bListPrinting Then
                 If i_cbWhere.SelectedIndex = 1 Then
                     bp.PrintText("당일출금액: " & Format(curammount - dc, "#,##0.###").PadLeft(COL_E비고) & Chr(13) & Chr(10), bDivLine)
                 ElseIf i_cbWhere.SelectedIndex = 2 Then
@@ -533,10 +532,10 @@ Partial Public Class FrmInput
             Next
 
         Catch ex As Exception
-
+            MyMsgBox(ex.Message, "")
         Finally
             ' This runs on every exit, including the Exit Sub calls before the port was opened and
-            ' after any exception, which the Catch ends without a message.
+            ' after any exception, which the Catch reports with a message.
             bp.WaitUntilPrintEnd()
             bp.Close()
         End Try
