@@ -400,6 +400,7 @@ Partial Public Class FrmInput
             Next
 
         Catch ex As Exception
+            Call MyMsgBox(ex.Message, "")
         Finally
             PDA_Printer.WaitUntilPrintEnd()
             PDA_Printer.Close()
@@ -462,6 +463,11 @@ Partial Public Class FrmInput
                 strMessage = strMessage & "SELECT DATE_FORMAT(NOW(),'%H:%i') AS svrtime from dual"
 
                 otherMessage = SendDataToServer(strMessage)
+                If otherMessage.Substring(0, 1) = "e" Then
+                    CheckLimitTime = True
+                    If bMsg Then MyMsgBox("통신 상태가 좋지 못합니다.", "")
+                    Exit Function
+                End If
                 otherMessage = otherMessage.Substring(1)
 
                 nTime = otherMessage
@@ -538,7 +544,7 @@ Partial Public Class FrmInput
                 Exit Sub
             End If
 
-            If xDataTable.Rows.Count > m_AddMaxCount Then
+            If xDataTable.Rows.Count >= m_AddMaxCount Then
                 MyMsgBox("한번에 처리 할 수 있는 내역은 " & m_AddMaxCount & "건 입니다. 현재 " & m_AddMaxCount & "건을 초과 하였습니다.", "")
                 Exit Sub
             End If
@@ -651,6 +657,9 @@ Partial Public Class FrmInput
 
                             spCode = strArr(0)
                             ResendSetQty = Val(strArr(1))
+                        Else
+                            MyMsgBox("통신 상태가 좋지 못합니다.", "")
+                            Exit For
                         End If
 
                         Dim tpnvcName As String
