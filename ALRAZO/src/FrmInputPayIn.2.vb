@@ -6,7 +6,7 @@ Partial Public Class FrmInputPayIn
 
 	''' <summary>
 	''' Prints the payment receipt. Both server queries must succeed before the printer is opened.
-	''' Any exception ends printing with no message, and Finally always restores font language 2012,
+	''' Any exception ends printing with an error message, and Finally always restores font language 2012,
 	''' which is set to 2013 only for this receipt.
 	''' </summary>
 	Private Sub STM7700_Rec()
@@ -45,6 +45,7 @@ Partial Public Class FrmInputPayIn
 
 		Dim lcParam As Long
 		Dim sStr As String
+		Dim bPrinterOpened As Boolean = False
 		Try
 			sSql = ""
 			' Every request starts with a tab-separated header line ended by CR, and the SQL
@@ -77,11 +78,11 @@ Partial Public Class FrmInputPayIn
 
 			sStr = SendDataToServer(sSql)
 			' The first character of a reply is a status flag, and "e" means failure. An empty
-			' reply makes Substring throw, which ends printing silently.
+			' reply makes Substring throw, which ends printing with an error message.
 			If sStr.Substring(0, 1) <> "e" Then
 				sStr = sStr.Substring(1)
 				' Fields arrive in SELECT order. Fewer fields than the indexes read makes the
-				' array access throw, which ends printing silently.
+				' array access throw, which ends printing with an error message.
 				tmpArray = sStr.Split(CChar(vbTab))
 				dmWHMstName = modTransServer.g_sUsername
 				dmGongMstCName = tmpArray(1)
@@ -129,6 +130,7 @@ Partial Public Class FrmInputPayIn
 
 			' The printer is opened only here, so the earlier Exit Sub paths never leave it open.
 			Call PrinterControl.PrinterOpen()
+			bPrinterOpened = True
 			Call PrinterControl.PrinterSetBarCodeHeight(50)
 			Call PrinterControl.PrinterSetBarCodeWidth(2211)
 			Call PrinterControl.PrinterSetBarcodeText(2222)
@@ -308,6 +310,8 @@ Partial Public Class FrmInputPayIn
 			Call PrinterControl.PrinterSetFontLang(2012)
 
 			' 999 means completion. 1017 and 1018 are reported by the messages shown.
+			' Every status closes the printer, so the Catch must not close it again.
+			bPrinterOpened = False
 			If nActualWritten = 999 Then
 				PrinterControl.PrinterClose()
 			ElseIf nActualWritten = 1017 Then
@@ -316,10 +320,14 @@ Partial Public Class FrmInputPayIn
 			ElseIf nActualWritten = 1018 Then
 				PrinterControl.PrinterClose()
 				System.Windows.Forms.MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+			Else
+				PrinterControl.PrinterClose()
 			End If
 
 			Exit Sub
 		Catch ex As Exception
+			If bPrinterOpened Then PrinterControl.PrinterClose()
+			MyMsgBox("출력 중 오류가 발생했습니다." & vbCrLf & ex.Message, "")
 			Exit Sub
 		Finally
 			' Runs on every exit path, including the early Exit Sub and exceptions, so the font
