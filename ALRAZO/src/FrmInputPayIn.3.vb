@@ -54,6 +54,7 @@ Partial Public Class FrmInputPayIn
 
         Dim irowcount As Integer
         Dim sReceiptDate As String
+        Dim bPrinterOpen As Boolean = False
 
         Try
             Dim scurnpoint As Double
@@ -194,6 +195,7 @@ Partial Public Class FrmInputPayIn
 
             Dim initResult As Integer
             initResult = ModWoosim.WoosimPrt.InitPrinter(Printer_Port, baudRate, isParity)
+            bPrinterOpen = True
 
             ' ESC (&H1B), &H20, &H0 is sent once before any text is spooled, so it applies to the
             ' whole receipt.
@@ -322,6 +324,7 @@ Partial Public Class FrmInputPayIn
                 MessageBox.Show("출력 데이터 전송" + ret.ToString + "Byte")
             Else
                 MessageBox.Show("출력에 실패했습니다.")
+                ModWoosim.WoosimPrt.ClosePrinter()
                 Exit Sub
             End If
 
@@ -336,6 +339,10 @@ Partial Public Class FrmInputPayIn
             End If
 
         Catch ex As Exception
+            If bPrinterOpen Then
+                ModWoosim.WoosimPrt.ClosePrinter()
+            End If
+            MessageBox.Show("출력에 실패했습니다." & vbCrLf & ex.Message)
         End Try
 
     End Sub
