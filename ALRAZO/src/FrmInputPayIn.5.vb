@@ -236,8 +236,12 @@ Partial Public Class FrmInputPayIn
             End If
 
         ElseIf strMain = "어음" Then
-            ' Index 3 is the extra item added above.
-            CmbCashType2.SelectedIndex = 3
+            ' Index 3 is the extra item added above, when this user has it.
+            If CmbCashType2.Items.Count > 3 Then
+                CmbCashType2.SelectedIndex = 3
+            Else
+                CmbCashType2.SelectedIndex = 0
+            End If
         End If
 
         ' Earned and used points start at zero each time the form opens.

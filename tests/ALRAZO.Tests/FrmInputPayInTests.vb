@@ -58,6 +58,13 @@ Public Class FrmInputPayInTests
                    Assert.True(f.CmbBank.Visible)
                    f.Close()
                End Sub)
+        ' 어음 kept by a login that has it: this login has no 어음, so the first kind is taken
+        SetOptionValue("LastPayMain", "어음")
+        f = Open()
+        Ui.Run(Sub()
+                   Assert.Equal(0, f.CmbCashType2.SelectedIndex)
+                   f.Close()
+               End Sub)
     End Sub
 
     <Fact>
