@@ -343,6 +343,7 @@ Partial Public Class FrmInputPayIn
                 btnBill.Text = temp
             End If
         End If
+        fibi.Dispose()
     End Sub
 
     Private Structure bizStruct
