@@ -67,8 +67,8 @@ Partial Public Class FrmInputPayIn
 
         Dim isNotConnect As Integer
 
-        ' The Catch is empty. Any exception ends the method with no message, including an empty
-        ' server reply or a reply with too few fields. Whatever was already sent stays printed.
+        ' Any exception ends the method with a message, including an empty server reply or a
+        ' reply with too few fields. Whatever was already sent stays printed.
         Try
 
             '===========================================================================
@@ -100,8 +100,8 @@ Partial Public Class FrmInputPayIn
             strResult = SendDataToServer(strSQL)
 
             ' A reply starting with "e" is a failure. Otherwise the first character is dropped
-            ' before splitting on tabs. An empty reply makes Substring throw, which the empty
-            ' Catch swallows.
+            ' before splitting on tabs. An empty reply makes Substring throw, which the Catch
+            ' reports.
             If strResult.Substring(0, 1) <> "e" Then
                 strResult = strResult.Substring(1)
                 straCoInfo = strResult.Split(vbTab)
@@ -375,6 +375,7 @@ Partial Public Class FrmInputPayIn
             ' 프린터 관련 주석종료
             '===========================================================================
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
         End Try
     End Sub
@@ -438,9 +439,9 @@ Partial Public Class FrmInputPayIn
         Dim BoldNum As Long
 
         Dim iPrint As Integer
+        Dim bPrinterOpen As Boolean = False
 
-        ' The Catch is empty. An exception after PrinterOpen ends the method without reaching
-        ' PrinterClose and without a message.
+        ' An exception after PrinterOpen closes the printer in the Catch and shows a message.
         Try
 
             '===========================================================================
@@ -520,6 +521,7 @@ Partial Public Class FrmInputPayIn
             '프린트 시작
             '=========================================================
             PrinterControl.PrinterOpen()
+            bPrinterOpen = True
 
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
@@ -713,7 +715,8 @@ Partial Public Class FrmInputPayIn
 
             '=========================================================
             iPrint = PrinterControl.PrinterWaitComplete()
-            ' Only 999, 1017 and 1018 call PrinterClose. The last two also show a message.
+            bPrinterOpen = False
+            ' Every status calls PrinterClose. 1017 and 1018 also show a message.
             If iPrint = 999 Then 'Success
                 PrinterControl.PrinterClose()
 
@@ -723,12 +726,18 @@ Partial Public Class FrmInputPayIn
             ElseIf iPrint = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
 
             '===========================================================================
             ' 프린터 관련 주석종료
             '===========================================================================
         Catch ex As Exception
+            If bPrinterOpen Then
+                PrinterControl.PrinterClose()
+            End If
+            MyMsgBox(ex.Message, "")
         Finally
         End Try
     End Sub
