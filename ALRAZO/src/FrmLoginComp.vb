@@ -185,7 +185,11 @@ Public Class FrmLoginComp
             Exit Sub
         End If
 
-        Dim svrip As IPAddress = IPAddress.Parse(txtHost.Text)
+        Dim svrip As IPAddress = Nothing
+        Try
+            svrip = IPAddress.Parse(txtHost.Text)
+        Catch ex As FormatException
+        End Try
         If svrip Is Nothing Then
             MsgBox("IP 입력형식이 잘못되었습니다.")
             Exit Sub
@@ -220,9 +224,10 @@ Public Class FrmLoginComp
             Dim svr As New IPEndPoint(SvrIP, iPort)
             client.Connect(svr)
             ConnTest = client.Client.Connected
-            client.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            client.Close()
         End Try
     End Function
 
