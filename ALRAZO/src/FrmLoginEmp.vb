@@ -136,7 +136,11 @@ Public Class FrmLoginEmp
             Dim SIp As String
             If m_bCustomSvr Then
                 SIp = GetOptionValue("CustomSvrIP", "")
-                g_SockIp = Net.IPAddress.Parse(SIp)
+                Try
+                    g_SockIp = Net.IPAddress.Parse(SIp)
+                Catch
+                    g_SockIp = Nothing
+                End Try
                 If g_SockIp Is Nothing Then
                     MsgBox("자체서버 IP형식이 잘못되었습니다." + vbCrLf + SIp)
                     Exit Sub
@@ -260,7 +264,11 @@ Public Class FrmLoginEmp
                 Cursor.Current = Cursors.WaitCursor
                 g_sUserId = Me.txtUserID.Text
                 SetOptionValue("UserLogin", g_sUserId)
-                SetOptionValue("UserPasswd", Me.txtUserPass.Text)
+                If chkSave.Checked = True Then
+                    SetOptionValue("UserPasswd", Me.txtUserPass.Text)
+                Else
+                    SetOptionValue("UserPasswd", "")
+                End If
                 Call PCoptSave()
 
                 'main 뺌. 옵션 읽는 구조로 변경.
@@ -601,6 +609,7 @@ Public Class FrmLoginEmp
             OPT_SLIP_SALE_BASE = retVal
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
