@@ -89,6 +89,10 @@ Public Class FrmMain
         ' Track 2 is expected to hold "=": the part before it becomes the card number, and the
         ' part after it becomes g_sTermAll.
         arrMSR2 = Split(srMSR2, "=")
+        If UBound(arrMSR2) < 1 Then
+            MyMsgBox("신용카드가 정상적으로 읽히지 않았습니다. 다시한번 읽혀주세요", "")
+            Exit Sub
+        End If
 
         FrmCard.g_sCardNum2 = arrMSR2(0).ToString
         FrmCard.g_sCardNum = arrMSR2(0).ToString
@@ -160,10 +164,11 @@ Public Class FrmMain
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 iRtn = 0
             End If
-            sqlReader.Close()
-            sqlConnLocal.Close()
         Catch ex As Exception
             iRtn = 0
+        Finally
+            If sqlReader IsNot Nothing Then sqlReader.Close()
+            If sqlConnLocal IsNot Nothing Then sqlConnLocal.Close()
         End Try
 
         Return iRtn
@@ -349,7 +354,7 @@ Public Class FrmMain
             End If
 
             ' On failure the library's own error text is shown, and the form keeps loading.
-            If (dllPrinter.Init_Printer(hWnd, comPort, baudRate) = False) Then
+            If (dllPrinter.Init_Printer(MsgHwnd, comPort, baudRate) = False) Then
                 MsgBox(dllPrinter.Get_POSError_Printer, , Nothing)
             End If
 

@@ -176,6 +176,11 @@ Public Class FrmMainTests
         Swipe("1234567890=25")
         Assert.True(Ui.MessageShown("신용카드가 정상적으로 읽히지 않았습니다"))
         Assert.Equal("", Ui.Run(Function() card.TxtCardNO.Text))
+        ' nor is a long one without "="
+        Ui.Reset()
+        Swipe("12345678901234567")
+        Assert.True(Ui.MessageShown("신용카드가 정상적으로 읽히지 않았습니다"))
+        Assert.Equal("", Ui.Run(Function() card.TxtCardNO.Text))
         CloseMain(m)
     End Sub
 
