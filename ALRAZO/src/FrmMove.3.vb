@@ -140,6 +140,7 @@ Partial Public Class FrmMove
 
 			If bError = True Then
 				Call MyMsgBox("창고데이터가 로드되지 못했습니다." & vbNewLine & " 종료후 다시 시작해 주십시요.", "")
+				bError = False
 			End If
 
 			sSendStr = ""
