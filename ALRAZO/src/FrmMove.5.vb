@@ -85,10 +85,13 @@ Partial Public Class FrmMove
             ' seq 1 to this count, so seq values must run from 1 without gaps.
             dSetProductPQut = Val(GetSQLCountSvr("prodset", "pcode = '" & SqlStr(pdealcode) & "' "))
 
-            ' A return of 1 means no matching entry exists, so a new one is made. Otherwise the
-            ' entry is updated and g_pBoxQut, g_pPiceQut and g_pQut hold its stored amounts.
-            If Move_Gubun(ioCulOffice, ioCulStore, _
-                    ioIpOffice, ioIpStore, pdealcode, pdealdate, g_sUsercode) = 1 Then
+            ' A return of 1 means no matching entry exists, so a new one is made. A return of 0
+            ' means the check failed, so the save stops. Otherwise the entry is updated and
+            ' g_pBoxQut, g_pPiceQut and g_pQut hold its stored amounts.
+            Dim iMoveGubun As Integer = Move_Gubun(ioCulOffice, ioCulStore, _
+                    ioIpOffice, ioIpStore, pdealcode, pdealdate, g_sUsercode)
+            If iMoveGubun = 0 Then Exit Sub
+            If iMoveGubun = 1 Then
                 pBoxSQ = "1"
             Else
                 pBoxSQ = "2"
@@ -124,6 +127,9 @@ Partial Public Class FrmMove
                         row = res.Split(vbTab)
                         sProductCode = row(0)
                         pPQut = Val(row(1))
+                    Else
+                        MyMsgBox("재고이동 자료 등록 오류", "")
+                        Continue For
                     End If
                     sdanga = IntDanga(sProductCode, 0)
                     ''등록로직
