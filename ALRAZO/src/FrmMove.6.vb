@@ -3,7 +3,7 @@ Partial Public Class FrmMove
 
     ''' <summary>
     ''' Prints the slip on the MC8800p layout, 42 columns wide, sending each line as soon as it is
-    ''' spooled. Any exception ends the slip at that point with no message, and lines already sent
+    ''' spooled. Any exception ends the slip at that point with a message, and lines already sent
     ''' stay on paper.
     ''' </summary>
     Private Sub PrintMove_MC8800p()
@@ -48,24 +48,24 @@ Partial Public Class FrmMove
 
             dllPrinter.SetJustification_Printer(Align.Left)
             ' iRow is still 0 here, so every header field comes from the first grid row. The grid
-            ' must hold at least one row, or this read fails and the empty Catch stops the slip
+            ' must hold at least one row, or this read fails and the Catch stops the slip
             ' after the headings.
-            dllPrinter.Save_Spool_Printer(String.Format("출사업장: " & DGStore.Item(iRow, 6).ToString & vbCrLf, 0), 0, isBoldPrt)
+            dllPrinter.Save_Spool_Printer("출사업장: " & DGStore.Item(iRow, 6).ToString & vbCrLf, 0, isBoldPrt)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(Align.Left)
-            dllPrinter.Save_Spool_Printer(String.Format("출고창고: " & DGStore.Item(iRow, 7).ToString & vbCrLf, 0), 0, isBoldPrt)
+            dllPrinter.Save_Spool_Printer("출고창고: " & DGStore.Item(iRow, 7).ToString & vbCrLf, 0, isBoldPrt)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(Align.Left)
-            dllPrinter.Save_Spool_Printer(String.Format("입사업장: " & DGStore.Item(iRow, 8).ToString & vbCrLf, 0), 0, isBoldPrt)
+            dllPrinter.Save_Spool_Printer("입사업장: " & DGStore.Item(iRow, 8).ToString & vbCrLf, 0, isBoldPrt)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(Align.Left)
-            dllPrinter.Save_Spool_Printer(String.Format("입고창고: " & DGStore.Item(iRow, 9).ToString & vbCrLf, 0), 0, isBoldPrt)
+            dllPrinter.Save_Spool_Printer("입고창고: " & DGStore.Item(iRow, 9).ToString & vbCrLf, 0, isBoldPrt)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(Align.Left)
-            dllPrinter.Save_Spool_Printer(String.Format("처리일자: " & DGStore.Item(iRow, 0).ToString & vbCrLf, 0), 0, isBoldPrt)
+            dllPrinter.Save_Spool_Printer("처리일자: " & DGStore.Item(iRow, 0).ToString & vbCrLf, 0, isBoldPrt)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(Align.Left)
-            dllPrinter.Save_Spool_Printer(String.Format("처 리 자: " & DGStore.Item(iRow, COL_M처리자).ToString & vbCrLf, 0), 0, isBoldPrt)
+            dllPrinter.Save_Spool_Printer("처 리 자: " & DGStore.Item(iRow, COL_M처리자).ToString & vbCrLf, 0, isBoldPrt)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(Align.Left)
@@ -98,7 +98,7 @@ Partial Public Class FrmMove
                 ' The line is 1 + 35 + 1 + 5 = 42 columns, matching the rule lines. PadLeft never
                 ' trims, so 1234.5 formats to "1,234.5" (7 characters) and makes the line two
                 ' columns wider.
-                dllPrinter.Save_Spool_Printer(String.Format(" " & HLeft(strGoods_Name & "/" & strGoods_Format, 35, False) & " " & Format(dQty, "#,##0.###").PadLeft(5) & vbCrLf, 0), 0, isBoldPrt)
+                dllPrinter.Save_Spool_Printer(" " & HLeft(strGoods_Name & "/" & strGoods_Format, 35, False) & " " & Format(dQty, "#,##0.###").PadLeft(5) & vbCrLf, 0, isBoldPrt)
                 dllPrinter.Print_Spool_Printer(True)
             Next
 
@@ -117,6 +117,7 @@ Partial Public Class FrmMove
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
 
         End Try
@@ -261,7 +262,8 @@ Partial Public Class FrmMove
                 MessageBox.Show("출력 데이터 전송" & rtnSpool.ToString & "Byte")
             Else
                 MessageBox.Show("출력에 실패했습니다.")
-                ' Exit Sub here bypasses ClosePrinter below.
+                ' Exit Sub here bypasses ClosePrinter below, so the port is closed first.
+                WoosimPrt.ClosePrinter()
                 Exit Sub
             End If
 
@@ -273,6 +275,11 @@ Partial Public Class FrmMove
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Try
+                WoosimPrt.ClosePrinter()
+            Catch
+            End Try
         Finally
 
         End Try
@@ -377,9 +384,9 @@ Partial Public Class FrmMove
             ' The wait must finish before the language reset and the close, because rtnState
             ' decides which branch runs.
             rtnState = PrinterControl.PrinterWaitComplete
-            ' An exception earlier in the routine skips this line and leaves 2013 set.
+            ' An exception earlier in the routine skips this line; the Catch then sets 2012.
             PrinterControl.PrinterSetFontLang(2012)
-            ' PrinterClose runs only for states 999, 1017 and 1018.
+            ' PrinterClose runs for every state; 1017 and 1018 also show a message.
             If rtnState = 999 Then
                 PrinterControl.PrinterClose()
             ElseIf rtnState = 1017 Then
@@ -388,8 +395,16 @@ Partial Public Class FrmMove
             ElseIf rtnState = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Try
+                PrinterControl.PrinterSetFontLang(2012)
+                PrinterControl.PrinterClose()
+            Catch
+            End Try
         Finally
 
         End Try
@@ -482,7 +497,7 @@ Partial Public Class FrmMove
             PrinterControl.PrinterPrint("품목수량 : " & m_RowCount & " 개" & vbCrLf)
             PrinterControl.PrinterLineFeed(CInt(Val(OPT_PrtBlank)))                       '출력물 후 빈줄 찍기
             rtnState = PrinterControl.PrinterWaitComplete
-            ' PrinterClose runs only for states 999, 1017 and 1018.
+            ' PrinterClose runs for every state; 1017 and 1018 also show a message.
             If rtnState = 999 Then
                 PrinterControl.PrinterClose()
             ElseIf rtnState = 1017 Then
@@ -491,8 +506,15 @@ Partial Public Class FrmMove
             ElseIf rtnState = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Try
+                PrinterControl.PrinterClose()
+            Catch
+            End Try
         Finally
 
         End Try
