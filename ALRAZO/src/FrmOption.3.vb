@@ -83,7 +83,7 @@ Partial Public Class FrmOption
                     ' connection are closed on every path.
                     Return dtbMain.Rows.Count
                 Catch ex As Exception
-
+                    MyMsgBox(ex.Message, "")
                 End Try
             Else
                 modMain.MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
