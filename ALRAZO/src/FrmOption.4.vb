@@ -69,6 +69,7 @@ Partial Public Class FrmOption
             pnlPrint.Visible = False
 
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
             MyMsgBox(ex.Message, "")
         End Try
     End Sub
@@ -161,6 +162,8 @@ Partial Public Class FrmOption
             pnlBuySell.Visible = False
 
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
+            MyMsgBox(ex.Message, "")
         End Try
 
     End Sub
@@ -191,6 +194,7 @@ Partial Public Class FrmOption
 
             pnlEtcOpt.Visible = False
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
             MyMsgBox(ex.Message, "")
         End Try
     End Sub
@@ -214,6 +218,7 @@ Partial Public Class FrmOption
 
             PnlOptionCard.Visible = False
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
             MyMsgBox(ex.Message, "")
         End Try
     End Sub
