@@ -161,6 +161,7 @@ Public Class FrmOrder
             TxtCustom.Text = ""
             TxtCustom.Focus()
         End If
+        wForm.Dispose()
     End Sub
 
     Private Sub BtnCusSelect_Click(ByVal sender As System.Object, _
@@ -414,7 +415,6 @@ Public Class FrmOrder
                         dr(COL_잔량) = "0"
                     End If
                     dr(COL_비고) = IIf(IsDBNull(colData(COL_비고)), "", colData(COL_비고))
-                    dNJanRyang = 0
 
                     dt.Rows.Add(dr)
                 Next
