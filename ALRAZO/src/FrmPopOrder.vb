@@ -44,7 +44,7 @@ Public Class FrmPopOrder
             dt.Columns.Add(New DataColumn("주문일자", GetType(String)))
             dt.Columns.Add(New DataColumn("주문메모", GetType(String)))
             DG1.DataSource = dt
-            ' No empty new row, as on the terminal's grid: RowSelect reads every visible row.
+            ' No empty new row, as on the terminal's grid: RowSelect reads every row of the table.
             dt.DefaultView.AllowNew = False
             Call DG_Degign(DG1)
             Call CreateStyleOrder(DG1)
@@ -135,7 +135,7 @@ Public Class FrmPopOrder
         '선택된것들
         mSelDatas.Clear()
         i = 0
-        For i = 0 To Me.DGOrderBook.VisibleRowCount - 1
+        For i = 0 To CType(Me.DGOrderBook.DataSource, DataTable).Rows.Count - 1
             If Me.DGOrderBook.Item(i, 0) = "√" Then
                 mSelDatas.Add(DGOrderBook.Item(i, 1))
             End If
