@@ -428,6 +428,11 @@ EndProcess:
 
                     FindQue = FindQue & " AND d.pcode = '" & modMain.CnvSQLData(Buf.Trim) & "'"
                     Buf = SendDataToServer(FindQue)
+                    If (Buf = "s" OrElse Buf.Substring(0, 1) = "e") Then
+                        mSerialNo = ""
+                        nRetVal = 0
+                        GoTo EndProcess
+                    End If
 
                     DataTable1.Columns.Add(New DataColumn("코드", GetType(System.String)))
                     If modMain.OPT_CUST_SAFEQNT = True Then   '20100517
