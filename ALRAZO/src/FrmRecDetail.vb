@@ -152,11 +152,13 @@ Public Class FrmRecDetail
             Me.txtCCode.Text = ""
             Me.txtCName.Text = ""
             Me.txtCName.Focus()
+            Frm1.Dispose()
             Exit Sub
         Else
             Me.txtCCode.Text = Frm1.SelData.CustCode
             Me.txtCName.Text = Frm1.SelData.CustName
         End If
+        Frm1.Dispose()
 
     End Sub
 
