@@ -41,6 +41,7 @@ Partial Public Class FrmTrade
         '======================================================================================================================================================
         '출력부 스타일 변수 2012.03.13
         Dim PrinterReturnCode As Integer
+        Dim PortOpened As Boolean = False
         Dim FontSizeBold As Long
         '------------------------------------------------------------------------------------------------------------------------------------------------------
 
@@ -106,8 +107,8 @@ Partial Public Class FrmTrade
             End If
 
             FoundDataString = modTransServer.SendDataToServer(f)
-            ' An empty reply makes Substring throw. The outer Catch then ends the method
-            ' silently.
+            ' An empty reply makes Substring throw. The outer Catch then shows the error and
+            ' ends the method.
             If FoundDataString.Substring(0, 1) <> "e" Then
                 FoundDataString = FoundDataString.Substring(1)
                 TmpStrs = FoundDataString.Split(vbTab)
@@ -209,6 +210,7 @@ Partial Public Class FrmTrade
             ' The port is opened only after all three lookups have succeeded, so a failed
             ' lookup never opens it.
             PrinterControl.PrinterOpen()
+            PortOpened = True
 
             PrinterControl.PrinterSetBarCodeHeight(50)      ' 1D Bar Code의 높이를 지정
             PrinterControl.PrinterSetBarCodeWidth(2211)         ' 1D Bar Code의 가로 넓이를 지정
@@ -613,7 +615,7 @@ Partial Public Class FrmTrade
             ' This restores the setting changed from 2012 to 2013 before printing started.
             PrinterControl.PrinterSetFontLang(2012)
 
-            ' Only these three return codes close the port in this method. Codes 1017 and 1018
+            ' Every return code closes the port in this method. Codes 1017 and 1018
             ' also show the message given below.
             If PrinterReturnCode = 999 Then
                 PrinterControl.PrinterClose()        ' 프린터 포트를 닫습니다.
@@ -623,9 +625,16 @@ Partial Public Class FrmTrade
             ElseIf PrinterReturnCode = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
+            PortOpened = False
 
         Catch ex As Exception
+            If PortOpened Then
+                PrinterControl.PrinterClose()
+            End If
+            MessageBox.Show(ex.Message)
             Exit Sub
         End Try
 
