@@ -29,6 +29,7 @@ Partial Public Class FrmTrade
         Dim iPrtFont As Long
 
         Dim resultcode As Integer
+        Dim bPrtOpen As Boolean = False
         Dim i As Integer
 
         Dim sGAddr1 As String
@@ -221,6 +222,7 @@ Partial Public Class FrmTrade
             End If
 
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)     ' 기본 50
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -384,18 +386,16 @@ Partial Public Class FrmTrade
 
                         sTemp = HLeft(DGTradeSearch.Item(i, COL_바코드), COL_적재위치, False)
 
-                        ' sFreeSale and sTaxSale are only summed inside this option block, so the
-                        ' supply-value lines depend on OPT_PrtSale1 being on.
+                        ' Column 9 goes to the tax-free or taxed supply total whether or not the
+                        ' product lines are printed.
+                        If sYunchatax <= 0 Then sFreeSale += Val(DGTradeSearch.Item(i, 9)) Else sTaxSale += Val(DGTradeSearch.Item(i, 9))
                         If OPT_PrtSale1 = "True" Then
                             ' A row with VAT of zero or less counts as tax-free and is marked with
                             ' "*". Its name is cut to the narrower COL_사업장코드 width to leave room
-                            ' for the mark. Column 9 goes to the tax-free or taxed supply total
-                            ' accordingly.
+                            ' for the mark.
                             If sYunchatax <= 0 Then
-                                sFreeSale += Val(DGTradeSearch.Item(i, 9))
                                 PrinterControl.PrinterPrint("*" & HLeft(sDispPanmae, COL_사업장코드, False) & Format(sprod_qty, "").PadLeft(5) & Format(sProd_Unit_Price, "#,##0.###").PadLeft(COL_할인) & vbCrLf)
                             Else
-                                sTaxSale += Val(DGTradeSearch.Item(i, 9))
                                 PrinterControl.PrinterPrint(sDispPanmae & Format(sprod_qty, "").PadLeft(5) & Format(sProd_Unit_Price, "#,##0.###").PadLeft(COL_할인) & vbCrLf)
                             End If
                         End If
@@ -458,15 +458,14 @@ Partial Public Class FrmTrade
 
                         sTemp = HLeft(DGTradeSearch.Item(i, COL_바코드), COL_적재위치, False)
 
+                        ' Same tax-free rule as for sales; returns feed sFreeReturn and
+                        ' sTaxReturn.
+                        If sRYunchatax <= 0 Then sFreeReturn += Val(DGTradeSearch.Item(i, 9)) Else sTaxReturn += Val(DGTradeSearch.Item(i, 9))
                         If OPT_PrtSale1 = "True" Then
-                            ' Same tax-free rule as for sales; returns feed sFreeReturn and
-                            ' sTaxReturn, also only while OPT_PrtSale1 is on.
                             If sRYunchatax <= 0 Then
-                                sFreeReturn += Val(DGTradeSearch.Item(i, 9))
 
                                 PrinterControl.PrinterPrint("*" & HLeft(sDispPanmae, COL_사업장코드, False) & Format(sprod_qty, "").PadLeft(5) & Format(sProd_Unit_Price, "#,##0.###").PadLeft(COL_할인) & vbCrLf)
                             Else
-                                sTaxReturn += Val(DGTradeSearch.Item(i, 9))
                                 PrinterControl.PrinterPrint(sDispPanmae & Format(sprod_qty, "").PadLeft(5) & Format(sProd_Unit_Price, "#,##0.###").PadLeft(COL_할인) & vbCrLf)
                             End If
                         End If
@@ -582,8 +581,8 @@ Partial Public Class FrmTrade
 
             ' Val gives 0 for empty or non-numeric text, so no extra blank lines are fed then.
             PrinterControl.PrinterLineFeed(Val(OPT_PrtBlank))
-            ' The result is read only after the printer has finished all queued output. Only codes
-            ' 999, 1017 and 1018 lead to PrinterClose in this method.
+            ' The result is read only after the printer has finished all queued output. Codes
+            ' 999, 1017 and 1018 close the port here; Finally closes it for any other code.
             resultcode = PrinterControl.PrinterWaitComplete()
             PrinterControl.PrinterSetFontLang(2012)
 
@@ -603,7 +602,11 @@ Partial Public Class FrmTrade
             Exit Sub
 
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
+            If bPrtOpen AndAlso resultcode <> 999 AndAlso resultcode <> 1017 AndAlso resultcode <> 1018 Then
+                PrinterControl.PrinterClose()
+            End If
 
         End Try
 
