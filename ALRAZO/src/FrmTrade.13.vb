@@ -20,6 +20,7 @@ Partial Public Class FrmTrade
         Dim lFont As Long
 
         Dim rc As Integer
+        Dim bPrtOpen As Boolean = False
         Dim RetBuff() As Byte
 
         Dim msg2 As String = ""
@@ -157,6 +158,7 @@ Partial Public Class FrmTrade
 
             '장비와 통신 포트 연결
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
 
             PrinterControl.PrinterSetBarCodeHeight(50)
 
@@ -465,8 +467,12 @@ Partial Public Class FrmTrade
             End If
 
         Catch ex As Exception
+            Call MyMsgBox(ex.Message, "")
             Exit Sub
         Finally
+            If bPrtOpen AndAlso rc <> 999 AndAlso rc <> 1017 AndAlso rc <> 1018 Then
+                PrinterControl.PrinterClose()
+            End If
 
         End Try
     End Sub
