@@ -47,7 +47,7 @@ Partial Public Class FrmTrade
         rBuf = New Byte(2) {}
 
         ' Any exception, including a reply with fewer fields than read below, ends printing
-        ' without a message. Lines already sent to the printer stay printed.
+        ' and shows its message. Lines already sent to the printer stay printed.
         Try
 
             Dim to_paint1 As PrinterDLL_Net.Printer.TextOptions
@@ -572,6 +572,7 @@ Partial Public Class FrmTrade
             End If
 
         Catch ex As Exception
+            Call MyMsgBox(ex.Message, "")
         Finally
 
         End Try
