@@ -208,13 +208,13 @@ Partial Public Class FrmTrade
             Dim strDate As String = ""
             Dim trBreak As Boolean = True
 
-            ' The trade date is printed only when every ticked row has the same date. Each row is
-            ' compared with the part before the first space of the first ticked row's column 1. If
+            ' The trade date is printed only when every ticked row has the same date part, the text
+            ' before the first space, in column 1 as the first ticked row. If
             ' no row is ticked, strDate stays empty and the date line, when printed, has no value.
             For x As Integer = 0 To m_RowCount - 2
                 ' Only rows ticked with "√" in column 0 count, here and in both printing passes.
                 If DGTradeSearch.Item(x, 0) = "√" Then
-                    If strDate <> "" And Split(strDate, " ")(0) <> DGTradeSearch.Item(x, 1) Then
+                    If strDate <> "" And Split(strDate, " ")(0) <> Split(DGTradeSearch.Item(x, 1), " ")(0) Then
                         trBreak = False
                         Exit For
                     Else
@@ -491,7 +491,7 @@ Partial Public Class FrmTrade
             Next
 
         Catch ex As Exception
-
+            MyMsgBox(ex.Message, "")
         Finally
             objPrinter.WaitUntilPrintEnd()
             objPrinter.Close()
