@@ -142,7 +142,7 @@ Partial Public Class FrmTrade
 
             For i = 0 To m_RowCount - 2
                 If DGTradeSearch.Item(i, 0) = "√" Then
-                    If dateStr <> "" And Split(dateStr, " ")(0) <> DGTradeSearch.Item(i, 1) Then
+                    If dateStr <> "" And Split(dateStr, " ")(0) <> Split(DGTradeSearch.Item(i, 1), " ")(0) Then
                         isSameDate = False
                         Exit For
                     End If
@@ -327,6 +327,7 @@ Partial Public Class FrmTrade
             Next
 
         Catch ex As Exception
+            modMain.MyMsgBox(ex.Message, "")
         Finally
             '//인쇄 대기
             myPrinter.WaitUntilPrintEnd()
