@@ -69,7 +69,7 @@ Partial Public Class FrmTrade
 
             teimet2 = SendDataToServer(SqlstrQuery)
             ' A reply starting with "e" is a failure. Otherwise the first character is dropped and
-            ' the rest is split on tabs. An empty reply throws here and ends in the silent Catch.
+            ' the rest is split on tabs. An empty reply throws here and ends in the Catch.
             If teimet2.Substring(0, 1) <> "e" Then
                 teimet2 = teimet2.Substring(1)
                 teimet = teimet2.Split(vbTab)
@@ -172,11 +172,11 @@ Partial Public Class FrmTrade
             checkZz = ""
             checkem = True
             ' The last grid row is excluded here and in the sale loop. The trade date prints only
-            ' when every checked row has the same column 1 text as the part before the first space
-            ' of the first checked row's column 1 text.
+            ' when every checked row has the same date part (text before the first space) in
+            ' column 1 as the first checked row.
             For i = 0 To m_RowCount - 2
                 If DGTradeSearch.Item(i, 0) = "√" Then
-                    If checkZz <> "" And Split(checkZz, " ")(0) <> DGTradeSearch.Item(i, 1) Then
+                    If checkZz <> "" And Split(checkZz, " ")(0) <> Split(DGTradeSearch.Item(i, 1), " ")(0) Then
                         checkem = False
                         Exit For
                     End If
@@ -338,8 +338,9 @@ Partial Public Class FrmTrade
 
 
         Catch ex As Exception
-            ' Any exception ends the print with no message. The printer is still closed in
+            ' Any exception ends the print and shows its message. The printer is still closed in
             ' Finally.
+            MyMsgBox(ex.Message, "")
             Exit Sub
 
         Finally
