@@ -70,7 +70,7 @@ Partial Public Class FrmTrade
             str = SendDataToServer(nFontType)
             ' A reply starting with "e" means failure, and the first character is a status mark
             ' that is stripped before splitting on TAB. An empty reply makes Substring throw,
-            ' which ends in the empty Catch.
+            ' which ends in the Catch.
             If str.Substring(0, 1) <> "e" Then
                 str = str.Substring(1)
                 aData = str.Split(TAB)
@@ -187,7 +187,7 @@ Partial Public Class FrmTrade
             ' and an empty date line is printed.
             For ncnt = 0 To m_RowCount - 2
                 If DGTradeSearch(ncnt, 0) = "√" Then
-                    If tempDate <> "" And Split(tempDate, " ")(0) <> DGTradeSearch(ncnt, 1) Then
+                    If tempDate <> "" And Split(tempDate, " ")(0) <> Split(DGTradeSearch(ncnt, 1), " ")(0) Then
                         dBool = False
                         Exit For
                     Else
@@ -444,6 +444,7 @@ Partial Public Class FrmTrade
                 myPrinter.PrintText(ChrW(13) & ChrW(10), 0)
             Next i
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
             myPrinter.WaitUntilPrintEnd()
             myPrinter.Close()
@@ -476,6 +477,7 @@ Partial Public Class FrmTrade
             txtCCode.Text = dlg.SelData.CustCode
             txtCName.Text = dlg.SelData.CustName
         End If
+        dlg.Dispose()
     End Sub
 
     Private Sub btnCSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCSearch.Click
