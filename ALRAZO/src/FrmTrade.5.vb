@@ -39,7 +39,7 @@ Partial Public Class FrmTrade
         '================ Print =================
         ReDim brr(2)
         ' All three server queries run before anything is printed, and a failed one returns with a
-        ' message. Any exception after that ends printing at the point reached, and no message is
+        ' message. Any exception after that ends printing at the point reached, and its message is
         ' shown.
         Try
             Dim s7 As String
@@ -151,6 +151,7 @@ Partial Public Class FrmTrade
                 '입금액= 입금액 + 할인금액
                 '2005년 12월 24일 수정
                 ToipTotal = Val(arrData(0)) + Val(arrData(1))
+                DeposValue = Val(arrData(1))
 
             Else
                 '통신상태가 좋지 못합니다.
@@ -170,9 +171,8 @@ Partial Public Class FrmTrade
             '========= GONG INFO PRINT ========
             If OPT_PrtTitleVeiw = "True" Then
                 dllPrinter.SetJustification_Printer(1)
-                ' OPT_PrtTitle is used as a format string, so braces in it must form valid
-                ' placeholders or String.Format throws. The extra argument is never referenced.
-                dllPrinter.Save_Spool_Printer(String.Format(OPT_PrtTitle & vbCrLf, 3), 3, bold)
+                ' OPT_PrtTitle goes into String.Format as an argument, so braces in it print as is.
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtTitle & vbCrLf), 3, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -201,7 +201,7 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("공급받는자: " & GongName & vbCrLf, 0), 0, bold)
+                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & GongName & vbCrLf), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
                     dllPrinter.SetJustification_Printer(1)
@@ -211,20 +211,20 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("공  급  자: " & GongName & vbCrLf, 0), 0, bold)
+                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & GongName & vbCrLf), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
-                dllPrinter.Save_Spool_Printer(String.Format("사업자  NO: " & GongCompsn & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업자  NO: " & GongCompsn & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & GongCeoname & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & GongCeoname & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("담  당  자: " & GongUser & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담  당  자: " & GongUser & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("담당자  HP: " & g_sUserhp & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담당자  HP: " & g_sUserhp & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("주      소: " & GongAddr1 & GongAddr2 & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & GongAddr1 & GongAddr2 & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & GongTelno & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & GongTelno & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -243,7 +243,7 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("공  급  자: " & ccodNm & vbCrLf, 0), 0, bold)
+                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & ccodNm & vbCrLf), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
                     dllPrinter.SetJustification_Printer(1)
@@ -253,16 +253,16 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("공급받는자: " & ccodNm & vbCrLf, 0), 0, bold)
+                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & ccodNm & vbCrLf), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
 
                 End If
 
-                dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & CeoText & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & CeoText & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("주      소: " & AddrText & AddrText2 & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & AddrText & AddrText2 & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & TelnoText & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & TelnoText & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -352,23 +352,22 @@ Partial Public Class FrmTrade
 
                     If OPT_PrtSale1 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        ' The product name goes into String.Format as the format string, so a
-                        ' brace in a name makes Format throw. The Catch then stops the slip at
-                        ' this row. Layout is name + column 6 + unit price, under the first
+                        ' The product name goes into String.Format as an argument, not as the
+                        ' format string. Layout is name + column 6 + unit price, under the first
                         ' heading.
-                        dllPrinter.Save_Spool_Printer(String.Format(ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0), 0, bold)
+                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale2 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format(ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0), 0, bold)
+                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale3 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format(Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0), 0, bold)
+                        dllPrinter.Save_Spool_Printer(String.Format("{0}", Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
                     If PrintDivLine_Opt = "True" Then
@@ -420,19 +419,19 @@ Partial Public Class FrmTrade
 
                     If OPT_PrtSale1 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format(ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0), 0, bold)
+                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale2 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format(ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0), 0, bold)
+                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale3 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format(Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0), 0, bold)
+                        dllPrinter.Save_Spool_Printer(String.Format("{0}", Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
                     If PrintDivLine_Opt = "True" Then
@@ -483,10 +482,6 @@ Partial Public Class FrmTrade
             End If
 
             If OPT_PrtToipVeiw = "True" Then
-                dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("당일입금액: " & Format(ToipTotal, "#,##0.###").PadLeft(30) & vbCrLf, 0), 0, bold)
-                dllPrinter.Print_Spool_Printer(True)
-
                 If CmbGubun.SelectedIndex = 0 Then
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("당일출금액: " & Format(ToipTotal - DeposValue, "#,##0.###").PadLeft(30) & vbCrLf, 0), 0, bold)
@@ -552,7 +547,7 @@ Partial Public Class FrmTrade
                 dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format(OPT_PrtBottMemo & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtBottMemo & vbCrLf), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -584,6 +579,7 @@ Partial Public Class FrmTrade
 
 
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
         End Try
 

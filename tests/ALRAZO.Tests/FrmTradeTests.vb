@@ -146,6 +146,13 @@ Public Class FrmTradeTests
             ' 배: 2 × 2,200 (단가 with its VAT) − 100 = 4,300, the line's 합계 on every kind.
             Assert.True(text.Contains("가나상회") AndAlso text.Contains("배") AndAlso Not text.Contains("사과") AndAlso text.Contains("4,300"), "printer " & p & ":" & vbLf & text)
         Next
+        ' today's receipt of 9,000 with a 1,000 discount: on the MC-8800p one 당일입금액 line, then the discount
+        Behind.Sql("INSERT INTO receive (ccode, dealdate, ocode, amount, dc) VALUES ('C001', '" & Today & "', 1, 9000, 1000)")
+        Dim receipt = Behind.NewPrintFile()
+        SetOptionValue("Printer", 11)
+        Ui.Run(Sub() f.BtnPrint.PerformClick())
+        Dim lines = Behind.Printed(receipt).Split(ControlChars.Lf).Where(Function(l) l.StartsWith("당일")).Select(Function(l) l.Replace(" ", "").TrimEnd(ControlChars.Cr)).ToArray()
+        Assert.Equal({"당일입금액:9,000", "당일할인액:1,000"}, lines)
         Ui.Run(Sub() f.Close())
     End Sub
 
