@@ -10,8 +10,8 @@ Partial Public Class FrmTrade
     ''' <summary>
     ''' Builds and prints one receipt. It runs three server queries in a fixed order: the office,
     ''' then the customer, then today's payments. If any reply starts with "e", it shows a message
-    ''' and returns before the printer port is opened, so nothing is printed. Any exception is
-    ''' swallowed by the empty Catch.
+    ''' and returns before the printer port is opened, so nothing is printed. Any exception
+    ''' shows a failure message, and an opened printer port is closed in Finally.
     ''' </summary>
     Private Sub Prt_Woosim_Out()
         Dim baudrate As Integer
@@ -39,6 +39,7 @@ Partial Public Class FrmTrade
         Dim Ret As Integer
         Dim RetS As String
         Dim pPort As String
+        Dim PortOpened As Boolean = False
         Dim LSplit() As String
 
         Dim SendBuff() As Byte
@@ -91,7 +92,7 @@ Partial Public Class FrmTrade
             RetS = SendDataToServer(SendLine1)
             ' A reply's first character is a status flag. "e" means failure; anything else is
             ' dropped and the rest is split on tabs. An empty reply makes Substring throw, which
-            ' ends the sub silently.
+            ' ends the sub with a failure message.
             If RetS.Substring(0, 1) <> "e" Then
                 RetS = RetS.Substring(1)
                 LSplit = RetS.Split(vbTab)
@@ -215,6 +216,7 @@ Partial Public Class FrmTrade
             End Select
 
             Ret = WoosimPrt.InitPrinter(pPort, baudrate, Parity)
+            PortOpened = True
 
             ' 폰트 설정
             SendBuff(0) = &H1B
@@ -395,7 +397,7 @@ Partial Public Class FrmTrade
                 End If
                 ' The dc amount gets its own line only when it is nonzero.
                 If NowMisu <> 0 Then
-                    Ret = WoosimPrt.SaveSpool("당일입금액: " & Format(NowMisu, "#,##0.###").PadLeft(COL_거래시간) & vbLf, 0, False)
+                    Ret = WoosimPrt.SaveSpool("당일할인액: " & Format(NowMisu, "#,##0.###").PadLeft(COL_거래시간) & vbLf, 0, False)
                 End If
             End If
             If OPT_PrtOldMisuVeiw = "True" Then
@@ -436,8 +438,9 @@ Partial Public Class FrmTrade
             For Index = 1 To Val(OPT_PrtBlank)
                 Ret = WoosimPrt.SaveSpool(vbLf, 0, False)
             Next
-            ' If PrintSpool returns zero or less, the sub returns here, before ClosePrinter runs.
-            If WoosimPrt.PrintSpool(True) > 0 Then
+            ' If PrintSpool returns zero or less, the sub returns here and Finally closes the port.
+            Ret = WoosimPrt.PrintSpool(True)
+            If Ret > 0 Then
 
                 MessageBox.Show("출력 데이터 전송" & Ret.ToString & "Byte")
 
@@ -448,6 +451,7 @@ Partial Public Class FrmTrade
 
 
             TempStr = ""
+            PortOpened = False
             If WoosimPrt.ClosePrinter() Then
                 TempStr = "Close success"
             Else
@@ -455,7 +459,11 @@ Partial Public Class FrmTrade
             End If
 
         Catch ex As Exception
+            MessageBox.Show("출력에 실패했습니다." & vbCrLf & ex.Message)
         Finally
+            If PortOpened Then
+                WoosimPrt.ClosePrinter()
+            End If
         End Try
     End Sub
 
