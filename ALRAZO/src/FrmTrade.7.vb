@@ -9,6 +9,7 @@ Partial Public Class FrmTrade
         Dim PName As String
         Dim pszEscape() As Byte
         Dim MyRes As Integer
+        Dim PortOpened As Boolean = False
         pszEscape = New Byte(2) {}
         PName = ""
         Dim SQL As String
@@ -64,7 +65,7 @@ Partial Public Class FrmTrade
         Dim CurnBaln_Buy As Double
 
         ' Any exception, such as an empty server reply or a grid cell CDbl cannot parse, is caught
-        ' and discarded below, so the slip is silently not printed.
+        ' and reported below, so the user knows the slip was not printed.
         Try
             Ret = ""
             Ret = Ret & g_sLogginID & vbTab & g_sUsercode & vbTab & "002" & vbTab & "7" & vbCr
@@ -228,6 +229,7 @@ Partial Public Class FrmTrade
 
 
             MyRes = WoosimPrt.InitPrinter(PName, Baud, Priter)
+            PortOpened = True
 
             pszEscape(0) = &H1B
             pszEscape(1) = &H20
@@ -504,7 +506,8 @@ Partial Public Class FrmTrade
                 MyRes = WoosimPrt.SaveSpool(vbLf, 0, False)
             Next
 
-            If WoosimPrt.PrintSpool(True) > 0 Then
+            MyRes = WoosimPrt.PrintSpool(True)
+            If MyRes > 0 Then
                 MessageBox.Show("출력 데이터 전송" & MyRes.ToString & "Byte")
             Else
                 MessageBox.Show("출력에 실패했습니다.")
@@ -512,6 +515,7 @@ Partial Public Class FrmTrade
             End If
 
             RetStr = ""
+            PortOpened = False
             If WoosimPrt.ClosePrinter() Then
                 RetStr = "Close success"
             Else
@@ -519,7 +523,11 @@ Partial Public Class FrmTrade
             End If
 
         Catch ex As Exception
+            MessageBox.Show("출력에 실패했습니다." & vbCrLf & ex.Message)
         Finally
+            If PortOpened Then
+                WoosimPrt.ClosePrinter()
+            End If
         End Try
 
 
