@@ -82,6 +82,7 @@ Partial Public Class FrmTrade
         Dim data_str As String
         Dim m_nPrintRowIndex As Integer
         Dim result As Integer
+        Dim bOpened As Boolean = False
 
         pq = New Byte(2) {}
 
@@ -196,6 +197,7 @@ Partial Public Class FrmTrade
 
             ' 열기
             PrinterControl.PrinterOpen()
+            bOpened = True
             'SetBarCodeHeight 설정
             PrinterControl.PrinterSetBarCodeHeight(50)
             'SetBarCodeWidth 설정
@@ -488,8 +490,11 @@ Partial Public Class FrmTrade
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
             End If
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
-
+            If bOpened AndAlso result <> 999 AndAlso result <> 1017 AndAlso result <> 1018 Then
+                PrinterControl.PrinterClose()
+            End If
         End Try
     End Sub
 #End Region
