@@ -6,6 +6,7 @@ Partial Public Class FrmTrade
 
         Dim Str_Title As String = "", ret As Long, Strstr As String
         Dim nPrtRet As Integer
+        Dim bPrtOpened As Boolean = False
 
         Dim count As Integer
         Dim j As Integer
@@ -129,6 +130,7 @@ Partial Public Class FrmTrade
             End If
 
             PrinterControl.PrinterOpen()
+            bPrtOpened = True
 
             '바코드 설정
             PrinterControl.PrinterSetBarCodeHeight(50)      '높이
@@ -424,9 +426,16 @@ Partial Public Class FrmTrade
             ElseIf nPrtRet = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
+            bPrtOpened = False
 
         Catch ex As Exception
+            If bPrtOpened Then
+                PrinterControl.PrinterClose()
+            End If
+            MessageBox.Show(ex.Message)
         Finally
         End Try
 
