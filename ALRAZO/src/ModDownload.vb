@@ -174,6 +174,11 @@ Module ModDownLoad
 
                 Catch ex As Exception
 
+                    If TypeOf ex Is System.Net.WebException AndAlso _
+                       Not (CType(ex, System.Net.WebException).Response Is Nothing) Then
+                        CType(ex, System.Net.WebException).Response.Close()
+                    End If
+
                     currentTick = Environment.TickCount
                     ' The time limit is checked only after a failed request, so only failures can
                     ' end the loop.
