@@ -21,9 +21,9 @@ Module modAccount
         modValue = IIf(Factor = 0.0, 1.0, 10.0 ^ Factor)
 
         If x < 0.0 Then
-            retVal = Fix((Val(x * modValue - 0.9))) / modValue
+            retVal = Math.Floor(Math.Round(Val(x * modValue), 9)) / modValue
         Else
-            retVal = Fix((Val(x * modValue + 0.9))) / modValue
+            retVal = Math.Ceiling(Math.Round(Val(x * modValue), 9)) / modValue
         End If
         RoundRaiseArith = retVal
     End Function
