@@ -30,6 +30,7 @@ Module modDBFunc
         Catch ex As Exception
             CreateDB = False
         Finally
+            If engine IsNot Nothing Then engine.Dispose()
             engine = Nothing
         End Try
 
@@ -116,11 +117,13 @@ Module modDBFunc
                 Else
                     ColumnExists = False
                 End If
-                Exit Function
+                Exit While
             End While
         Else
             ColumnExists = False
         End If
+        If sdr IsNot Nothing Then sdr.Dispose()
+        DBTerminate(sConn)
 
     End Function
     Public Function AddColumn(ByVal tbName As String, ByVal columnName As String, ByVal addSql As String) As Boolean
@@ -129,8 +132,7 @@ Module modDBFunc
         If Not ColumnExists(tbName, columnName) Then
             strQuery = strQuery & " ALTER TABLE " & tbName _
                 & " ADD " & columnName & " " & addSql
-            SQLExcuteLocal(strQuery)
-            AddColumn = True
+            AddColumn = SQLExcuteLocal(strQuery)
         Else
             AddColumn = False
         End If

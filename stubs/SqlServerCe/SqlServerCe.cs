@@ -39,7 +39,7 @@ namespace System.Data.SqlServerCe
         public SqlCeException(string message, Exception inner) : base(message, inner) { }
     }
 
-    public class SqlCeEngine
+    public class SqlCeEngine : IDisposable
     {
         private readonly string file;
 
@@ -51,6 +51,9 @@ namespace System.Data.SqlServerCe
             if (File.Exists(file)) throw new SqlCeException("The database file already exists: " + file, null);
             SqliteConnection.CreateFile(file);
         }
+
+        /// <summary>Holds nothing open between calls.</summary>
+        public void Dispose() { }
     }
 
     public class SqlCeConnection : IDisposable
