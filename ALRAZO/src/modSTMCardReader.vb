@@ -58,7 +58,7 @@ Public Class modSTMCardReader
 
     '	int _stdcall CardRead(int CardType, char *a_pData, int length)
     <DllImport("MSR_DLL.dll")> _
-    Public Shared Function CardRead(ByVal CardType As Integer, ByVal a_pData As String, ByVal length As Integer) As Integer
+    Public Shared Function CardRead(ByVal CardType As Integer, ByVal a_pData As StringBuilder, ByVal length As Integer) As Integer
     End Function
 
     ''' <summary>
@@ -91,8 +91,8 @@ Public Class modSTMCardReader
 
     ' Microwave 추가 함수
     'int MSRMW_GetData(wchar * wchTrack1, wchar * wchTrack2, wchar * wchTrack3)
-    <DllImport("MSR_DLL.dll")> _
-    Public Shared Function MSRMW_GetData(ByVal wchTrack1 As String, ByVal wchTrack2 As String, ByVal wchTrack3 As String) As Integer
+    <DllImport("MSR_DLL.dll", CharSet:=CharSet.Unicode)> _
+    Public Shared Function MSRMW_GetData(ByVal wchTrack1 As StringBuilder, ByVal wchTrack2 As StringBuilder, ByVal wchTrack3 As StringBuilder) As Integer
     End Function
 
     '	int _stdcall CardTrackOnOff(BOOL bTrackOn1,BOOL bTrackOn2,BOOL bTrackOn3)
