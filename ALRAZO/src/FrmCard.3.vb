@@ -245,15 +245,12 @@ Partial Public Class FrmCard
                         PC(1) = "20" & Microsoft.VisualBasic.Left(거래일시, 2) & "-" & Mid(거래일시, 3, 2) & "-" & Mid(거래일시, 5, 2) & " " & Mid(거래일시, 7, 2) & ":" & Mid(거래일시, 9, 2)
                         PC(2) = 승인번호
                         PC(3) = Val(TxtMoney.Text)
-                        ' g_sCardNum is not assigned in this method. If it is Nothing, reading
-                        ' Length throws after the row is already saved, and the Catch shows the
-                        ' message. A 16-digit value such as 1234567812345678 shows as
-                        ' 1234-5678-1234-****. Any other value keeps its first 11 characters
-                        ' followed by ****.
-                        If g_sCardNum.Length = 16 Then
-                            PC(5) = Mid(g_sCardNum, 1, 4) & "-" & Mid(g_sCardNum, 5, 4) & "-" & Mid(g_sCardNum, 9, 4) & "-" & "****"
+                        ' A 16-digit number such as 1234567812345678 shows as 1234-5678-1234-****.
+                        ' Any other value keeps its first 11 characters followed by ****.
+                        If TxtCardNO.Text.Length = 16 Then
+                            PC(5) = Mid(TxtCardNO.Text, 1, 4) & "-" & Mid(TxtCardNO.Text, 5, 4) & "-" & Mid(TxtCardNO.Text, 9, 4) & "-" & "****"
                         Else
-                            PC(5) = Microsoft.VisualBasic.Left(g_sCardNum, COL_코드) & "****"    '카드번호에 승인(업체사용필드번호) 정보가 첨부된경우 승인번호만 표시
+                            PC(5) = Microsoft.VisualBasic.Left(TxtCardNO.Text, COL_코드) & "****"    '카드번호에 승인(업체사용필드번호) 정보가 첨부된경우 승인번호만 표시
                         End If
                         m_calledform.SetCardSucc(True, PC)
                     End If
