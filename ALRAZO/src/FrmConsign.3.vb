@@ -23,7 +23,7 @@ Partial Public Class FrmConsign
             sSendMsg = sSendMsg & " WHERE code = '" & Replace(sCcode, "'", "''") & "' "
             ssvrMsg = SendDataToServer(sSendMsg)
 
-            If ssvrMsg = "e" Then
+            If ssvrMsg.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.")
                 Return Nothing
             End If
@@ -70,7 +70,7 @@ Partial Public Class FrmConsign
 
             ssvrMsg = SendDataToServer(sSendMsg)
 
-            If ssvrMsg = "e" Then
+            If ssvrMsg.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.")
                 Return Nothing
             End If
