@@ -75,6 +75,7 @@ Partial Public Class FrmInput
             txtCName.Text = frmCust.SelData.CustName
             txtPName.Focus()
         End If
+        frmCust.Dispose()
     End Sub
     Private Sub BtnCustom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCustom.Click
         '거래처 선택 팝업

@@ -578,9 +578,13 @@ ForLopEnd:
 		End If
 		f.SetCustomer(txtCName.Text, txtCcode.Text)
 		f.ShowDialog()
-		If f.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
+		If f.DialogResult <> Windows.Forms.DialogResult.OK Then
+			f.Dispose()
+			Exit Sub
+		End If
 		Dim ordnos As Collection
 		ordnos = f.SelData
+		f.Dispose()
 		If ordnos.Count > 0 Then
 			OrderSell_Save(ordnos)
 		End If

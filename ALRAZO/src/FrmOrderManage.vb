@@ -457,6 +457,7 @@ Public Class FrmOrderManage
             TxtCustom.Text = ""
             TxtCustom.Focus()
         End If
+        sCust.Dispose()
     End Sub
 
     Private Sub BtnCusSelect_Click(sender As System.Object, e As System.EventArgs) Handles BtnCusSelect.Click
