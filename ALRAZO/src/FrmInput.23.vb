@@ -306,6 +306,7 @@ Partial Public Class FrmInput
                 bp.PrintText(vbCrLf, 0)
             Next
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
             bp.WaitUntilPrintEnd()
             bp.Close()
@@ -319,7 +320,9 @@ Partial Public Class FrmInput
             frm.txtPreview.Text = ""
             oBody(Sub(sText, nKind) frm.AddLog(IIf(nKind = SL_TITLE OrElse nKind = SL_HEAD, Space(14) & sText, sText)))
             If frm.ShowDialog() = DialogResult.OK Then Print_Start()
+            frm.Dispose()
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         End Try
     End Sub
 
