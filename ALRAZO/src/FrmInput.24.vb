@@ -122,11 +122,13 @@ Partial Public Class FrmInput
         Dim info As SlipPrintInfo
         Dim nBold As Integer = IIf(OPT_PrtBold = "True", 2, 0)
         Dim nRslt As Integer
+        Dim bPrinterOpen As Boolean = False
 
         Try
             If Not LoadSlipPrintInfo(info) Then Exit Sub
 
             PrinterControl.PrinterOpen()
+            bPrinterOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -156,6 +158,7 @@ Partial Public Class FrmInput
 
             PrinterControl.PrinterLineFeed(Val(OPT_PrtBlank))
             nRslt = PrinterControl.PrinterWaitComplete()
+            bPrinterOpen = Not (nRslt = 999 Or nRslt = 1017 Or nRslt = 1018)
             If nRslt = 999 Or nRslt = 1017 Or nRslt = 1018 Then PrinterControl.PrinterClose()
             If nRslt = 1017 Then
                 MessageBox.Show("!!ERROR!! !!용지가 없습니다.!!")
@@ -164,6 +167,8 @@ Partial Public Class FrmInput
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If bPrinterOpen Then PrinterControl.PrinterClose()
         End Try
     End Sub
 

@@ -15,6 +15,7 @@ Partial Public Class FrmTrade
         Dim sSend As String = ""
 
         Dim lRet As Integer
+        Dim bPrtOpen As Boolean = False
         Dim sR As Integer, iQty As Integer
         Dim sName As String, sJang As String, sSeo As String, sGu As String, sGuBar As String
         Dim scsTmp As String()
@@ -28,8 +29,8 @@ Partial Public Class FrmTrade
 
         Dim sData As String = ""
 
-        ' Any exception ends the method through the empty Catch with no message. This includes an
-        ' empty reply hitting Substring or a non-numeric grid cell.
+        ' Any exception ends the method through the Catch, which shows its message. This includes
+        ' an empty reply hitting Substring or a non-numeric grid cell.
         Try
 #Region "공급자정보"
             '----------------------------
@@ -156,6 +157,7 @@ Partial Public Class FrmTrade
             With New PrinterControl
 
                 .PrinterOpen()
+                bPrtOpen = True
 
                 'Bar 코드 설정
                 .PrinterSetBarCodeHeight(50)
@@ -404,7 +406,11 @@ Partial Public Class FrmTrade
                 End If
             End With
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         Finally
+            If bPrtOpen AndAlso lRet <> 999 AndAlso lRet <> 1017 AndAlso lRet <> 1018 Then
+                PrinterControl.PrinterClose()
+            End If
         End Try
 
     End Sub
