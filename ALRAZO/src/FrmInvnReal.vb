@@ -42,9 +42,9 @@ Public Class FrmInvnReal
         CmbQntGubun.Items.Add("0")
         CmbQntGubun.SelectedIndex = 0
 
-        If OPT_MyStore = 0 Then
+        If OPT_MyStore = 0 AndAlso CmbStore.Items.Count > 0 Then
             CmbStore.SelectedIndex = OPT_MyStore
-        ElseIf OPT_MyStore > 0 Then
+        ElseIf OPT_MyStore > 0 AndAlso OPT_MyStore <= CmbStore.Items.Count Then
             CmbStore.SelectedIndex = OPT_MyStore - 1
         End If
 
@@ -509,13 +509,13 @@ Public Class FrmInvnReal
             Call dllPrinter.Print_Spool_Printer(True)
 
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
-            Call dllPrinter.Save_Spool_Printer(String.Format("사업장: " & CmbOffice.Text & Chr(13) & Chr(10), 0), 0, bPrtBold)
+            Call dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업장: " & CmbOffice.Text & Chr(13) & Chr(10)), 0, bPrtBold)
             Call dllPrinter.Print_Spool_Printer(True)
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
-            Call dllPrinter.Save_Spool_Printer(String.Format("창  고: " & CmbStore.Text & Chr(13) & Chr(10), 0), 0, bPrtBold)
+            Call dllPrinter.Save_Spool_Printer(String.Format("{0}", "창  고: " & CmbStore.Text & Chr(13) & Chr(10)), 0, bPrtBold)
             Call dllPrinter.Print_Spool_Printer(True)
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
-            Call dllPrinter.Save_Spool_Printer(String.Format("분  류: " & CmbBunru.Text & Chr(13) & Chr(10), 0), 0, bPrtBold)
+            Call dllPrinter.Save_Spool_Printer(String.Format("{0}", "분  류: " & CmbBunru.Text & Chr(13) & Chr(10)), 0, bPrtBold)
             Call dllPrinter.Print_Spool_Printer(True)
 
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
@@ -539,7 +539,7 @@ Public Class FrmInvnReal
                 fQnt = Val(Me.DGMain.Item(i, 2))
 
                 Call dllPrinter.SetJustification_Printer(0)                '// 정렬은 왼쪽
-                dllPrinter.Save_Spool_Printer(String.Format(" " & ModString.HLeft(sName, 35, False) & " " & Format(CDbl(fQnt), "#,##0.###").PadLeft(5) & Chr(13) & Chr(10), 0), 0, bPrtBold)
+                dllPrinter.Save_Spool_Printer(String.Format("{0}", " " & ModString.HLeft(sName, 35, False) & " " & Format(CDbl(fQnt), "#,##0.###").PadLeft(5) & Chr(13) & Chr(10)), 0, bPrtBold)
                 Call dllPrinter.Print_Spool_Printer(True)      '문서모드로 전송
             Next
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
@@ -574,6 +574,7 @@ Public Class FrmInvnReal
         Dim sResult As String
         Dim barray(2) As Byte
         Dim ld_iPrtRun As Integer
+        Dim PortOpened As Boolean = False
         sPort = ""
 
         Try
@@ -621,6 +622,7 @@ Public Class FrmInvnReal
             End Select
 
             ld_iPrtRun = ModWoosim.WoosimPrt.InitPrinter(sPort, iPort, sProtocol)
+            PortOpened = True
             barray(0) = 27                                  '// 자간조절은 아래 3줄
             barray(1) = 32
             barray(2) = 0
@@ -653,7 +655,8 @@ Public Class FrmInvnReal
                 iLastLength = ModWoosim.WoosimPrt.SaveSpool(Chr(10), 0, False)
             Next
 
-            If ModWoosim.WoosimPrt.PrintSpool(True) > 0 Then
+            iLastLength = ModWoosim.WoosimPrt.PrintSpool(True)
+            If iLastLength > 0 Then
                 MessageBox.Show("출력 데이터 전송" & iLastLength.ToString & "Byte")
             Else
                 MessageBox.Show("출력에 실패했습니다.")
@@ -661,14 +664,16 @@ Public Class FrmInvnReal
             End If
 
             sResult = ""
+            PortOpened = False
             If ModWoosim.WoosimPrt.ClosePrinter = True Then
                 sResult = "Close success"
             Else
                 sResult = "Close failure"
             End If
         Catch ex As Exception
+            MessageBox.Show("출력에 실패했습니다." & vbCrLf & ex.Message)
         Finally
-
+            If PortOpened Then ModWoosim.WoosimPrt.ClosePrinter()
         End Try
     End Sub
 

@@ -33,9 +33,9 @@ Public Class FrmSilsa
         CmbStore.Tag = "SKIP"
         Load_Storage_Store()
 
-        If OPT_MyStore = 0 Then
+        If OPT_MyStore = 0 AndAlso CmbStore.Items.Count > 0 Then
             CmbStore.SelectedIndex = OPT_MyStore
-        ElseIf OPT_MyStore > 0 Then
+        ElseIf OPT_MyStore > 0 AndAlso OPT_MyStore <= CmbStore.Items.Count Then
             CmbStore.SelectedIndex = OPT_MyStore - 1
         End If
 
@@ -124,7 +124,7 @@ Public Class FrmSilsa
                 MyMsgBox("창고데이타가 로드되지 못했습니다." & vbCrLf & " 종료후 다시 시작해 주십시요.", "")
             End If
             '1=창고구분 디폴트 판매처
-            CmbStore.SelectedIndex = 0
+            If CmbStore.Items.Count > 0 Then CmbStore.SelectedIndex = 0
         Catch ex As Exception
             MyMsgBox("창고데이터 로드 실패", "")
         End Try
@@ -381,17 +381,17 @@ Public Class FrmSilsa
 
             sSndData &= " SELECT p.name, p.norm, i.qnt"
             If OPT_SHOW_INVN_REAL Then
-                sSndData &= ", r.qnt as realqnt"
+                sSndData &= ", IFNULL(r.qnt, 0) as realqnt"
             Else
                 sSndData &= ", 0 as realqnt"
             End If
 
             sSndData &= ", i.pcode"
-            sSndData &= " FROM invn_chk as i, product_m as p, invn_real AS r"
-            sSndData &= " WHERE i.pcode = p.code"
-            sSndData &= " AND i.pcode = r.pcode"
+            sSndData &= " FROM invn_chk as i INNER JOIN product_m as p ON i.pcode = p.code"
+            sSndData &= " LEFT JOIN invn_real AS r ON i.pcode = r.pcode"
             sSndData &= " AND i.scode = r.scode"
             sSndData &= " AND i.ocode = r.ocode"
+            sSndData &= " WHERE 1 = 1"
 
             sSndData &= " AND i.dealdate = '" & Microsoft.VisualBasic.Left(DataFormatChange(Me.DTPstore.Value.ToShortDateString()), 10) & "'"
             sSndData &= " AND i.ocode = " & g_nOcode
