@@ -418,7 +418,11 @@ Public Class FrmLogin
 
                     g_sUserId = Me.txtUserID.Text
                     SetOptionValue("UserLogin", g_sUserId)
-                    SetOptionValue("UserPasswd", Me.txtUserPass.Text)
+                    If chkSave.Checked = True Then
+                        SetOptionValue("UserPasswd", Me.txtUserPass.Text)
+                    Else
+                        SetOptionValue("UserPasswd", "")
+                    End If
                     ProgressBarLogin.Value += 1
 
                     '새앱 방식 추가
@@ -540,7 +544,7 @@ Public Class FrmLogin
             ProgressBarLogin.Value += 1
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
