@@ -74,6 +74,7 @@ Partial Public Class FrmMove
                 MyMsgBox("Response TimeOut", "")
             End If
         Catch ex As Exception
+            MyMsgBox(ex.Message, "")
         End Try
     End Sub
 
