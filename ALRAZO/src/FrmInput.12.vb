@@ -173,13 +173,13 @@ Partial Public Class FrmInput
                 If g_eBSG = enmBuySellGubun.BSG_주문 Then
                     dllPrinter.SetJustification_Printer(1)
                     ' String.Format gets text with no placeholders, so the trailing argument is
-                    ' ignored. Text from settings, the server or the grid is passed as the "{0}"
-                    ' argument, so a brace in a title, name or memo cannot stop the print.
+                    ' ignored. Text from settings, the server or the grid is passed as is, so a
+                    ' brace in a title, name or memo cannot stop the print.
                     dllPrinter.Save_Spool_Printer(String.Format("주 문 서" & vbCrLf, 3), 3, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
                     dllPrinter.SetJustification_Printer(1)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", IIf(g_bListPrinting = True, "내 역 서", OPT_PrtTitle) & vbCr & vbLf), 3, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer(IIf(g_bListPrinting = True, "내 역 서", OPT_PrtTitle) & vbCr & vbLf, 3, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
                 dllPrinter.Save_Spool_Printer(String.Format(vbCrLf, 0), 0, bPrint_bold)
@@ -220,29 +220,29 @@ Partial Public Class FrmInput
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & wGngName & vbCrLf), 0, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer("공급받는자: " & wGngName & vbCrLf, 0, bPrint_bold)
                 Else
                     dllPrinter.Save_Spool_Printer(String.Format("공  급  자" & vbCrLf, 2), 2, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & wGngName & vbCrLf), 0, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer("공  급  자: " & wGngName & vbCrLf, 0, bPrint_bold)
                 End If
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업자  NO: " & wGngJnum & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("사업자  NO: " & wGngJnum & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & wGngCeo & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("대  표  자: " & wGngCeo & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
                 ' The contact line shows the logged-in user's name and phone, not the office
                 ' record.
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담  당  자: " & sSubCode & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("담  당  자: " & sSubCode & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담당자  HP: " & g_sUserhp & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("담당자  HP: " & g_sUserhp & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & wGngAddr1 & wGngAddr2 & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("주      소: " & wGngAddr1 & wGngAddr2 & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & sTel1 & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("전화  번호: " & sTel1 & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -259,21 +259,21 @@ Partial Public Class FrmInput
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & w_name & vbCrLf), 0, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer("공  급  자: " & w_name & vbCrLf, 0, bPrint_bold)
                 Else
                     dllPrinter.Save_Spool_Printer(String.Format("공급받는자" & vbCrLf, 2), 2, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & w_name & vbCrLf), 0, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer("공급받는자: " & w_name & vbCrLf, 0, bPrint_bold)
                 End If
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & wceo & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("대  표  자: " & wceo & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & WAddr1 & WAddr2 & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("주      소: " & WAddr1 & WAddr2 & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & Wtel & vbCrLf), 0, bPrint_bold)
+                dllPrinter.Save_Spool_Printer("전화  번호: " & Wtel & vbCrLf, 0, bPrint_bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -347,19 +347,19 @@ Partial Public Class FrmInput
                         ' Layout is the 29-wide text field, then a number padded to at least 3,
                         ' then an amount right-aligned to the width in COL_E거래처코드. Longer values
                         ' push the line wider.
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", sHLeft & Format(wUnitPrice, "").PadLeft(3) & Format(dPrice, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf), 0, bPrint_bold)
+                        dllPrinter.Save_Spool_Printer(sHLeft & Format(wUnitPrice, "").PadLeft(3) & Format(dPrice, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf, 0, bPrint_bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale2 = "True" Then '상세형1(규격, 박스, 할인)
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", sHRight & Format(nDCRate, "").PadLeft(3) & Format(dDCAmount, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf), 0, bPrint_bold)
+                        dllPrinter.Save_Spool_Printer(sHRight & Format(nDCRate, "").PadLeft(3) & Format(dDCAmount, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf, 0, bPrint_bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale3 = "True" Then '상세형2(바코드, 총수량, 합계액)
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", sHBarCode & Format(wQty_own, "").PadLeft(3) & Format(currnsumtoday, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf), 0, bPrint_bold)
+                        dllPrinter.Save_Spool_Printer(sHBarCode & Format(wQty_own, "").PadLeft(3) & Format(currnsumtoday, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf, 0, bPrint_bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
@@ -413,19 +413,19 @@ Partial Public Class FrmInput
 
                     If OPT_PrtSale1 = "True" Then '일반형(상품명, 낱개, 단가)
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", sHLeft & Format(wUnitPrice, "").PadLeft(3) & Format(dPrice, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf), 0, bPrint_bold)
+                        dllPrinter.Save_Spool_Printer(sHLeft & Format(wUnitPrice, "").PadLeft(3) & Format(dPrice, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf, 0, bPrint_bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale2 = "True" Then '상세형1(규격, 박스, 할인)
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", sHRight & Format(nDCRate, "").PadLeft(3) & Format(dDCAmount, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf), 0, bPrint_bold)
+                        dllPrinter.Save_Spool_Printer(sHRight & Format(nDCRate, "").PadLeft(3) & Format(dDCAmount, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf, 0, bPrint_bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale3 = "True" Then '상세형2(바코드, 총수량, 합계액)
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", sHBarCode & Format(wQty_own, "").PadLeft(3) & Format(currnsumtoday, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf), 0, bPrint_bold)
+                        dllPrinter.Save_Spool_Printer(sHBarCode & Format(wQty_own, "").PadLeft(3) & Format(currnsumtoday, "#,##0.###").PadLeft(COL_E거래처코드) & vbCrLf, 0, bPrint_bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
@@ -535,7 +535,7 @@ Partial Public Class FrmInput
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtBottMemo & vbCrLf), 0, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer(OPT_PrtBottMemo & vbCrLf, 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
 
@@ -564,7 +564,7 @@ Partial Public Class FrmInput
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtBottMemo & vbCrLf), 0, bPrint_bold)
+                    dllPrinter.Save_Spool_Printer(OPT_PrtBottMemo & vbCrLf, 0, bPrint_bold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrint_bold)

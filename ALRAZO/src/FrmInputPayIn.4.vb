@@ -112,7 +112,7 @@ Partial Public Class FrmInputPayIn
 
             dllPrinter.SetJustification_Printer(1)
             ' List printing uses a fixed title; otherwise the configured OPT_PrtTitle is used.
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", IIf(g_bListPrinting, "내 역 서", OPT_PrtTitle) & vbCr & vbLf), 3, BoldFlag)
+            dllPrinter.Save_Spool_Printer(IIf(g_bListPrinting, "내 역 서", OPT_PrtTitle) & vbCr & vbLf, 3, BoldFlag)
             ' Every line is spooled with Save_Spool_Printer and then flushed with
             ' Print_Spool_Printer(True). The pair repeats for each line below.
             dllPrinter.Print_Spool_Printer(True)
@@ -136,25 +136,25 @@ Partial Public Class FrmInputPayIn
             dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & sOffceName & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("공  급  자: " & sOffceName & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업자  NO: " & sOfficeCorNO & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("사업자  NO: " & sOfficeCorNO & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & sOfficeCeoName & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("대  표  자: " & sOfficeCeoName & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "담  당  자: " & sCorpHpNo & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("담  당  자: " & sCorpHpNo & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "담당자  HP: " & g_sUserhp & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("담당자  HP: " & g_sUserhp & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & sOfficeAddr1 & sOfficeAddr2 & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("주      소: " & sOfficeAddr1 & sOfficeAddr2 & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & sOffceTelNo & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("전화  번호: " & sOffceTelNo & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -169,16 +169,16 @@ Partial Public Class FrmInputPayIn
             dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & sCorpName & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("공급받는자: " & sCorpName & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & sCorpCeoName & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("대  표  자: " & sCorpCeoName & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & sCorpAddr1 & sCorpAddr2 & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("주      소: " & sCorpAddr1 & sCorpAddr2 & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & sCorpTelNo & vbCrLf), 0, BoldFlag)
+            dllPrinter.Save_Spool_Printer("전화  번호: " & sCorpTelNo & vbCrLf, 0, BoldFlag)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -219,8 +219,8 @@ Partial Public Class FrmInputPayIn
                 lngTotalm = lngTotalm + lngR1 + lngR4
 
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", " " & StrTem & Format(lngR1, "#,##0.###").PadLeft(13) & Format(lngR4, "#,##0.###").PadLeft(13) & _
-                                item.PadLeft(4) & vbCrLf), 0, BoldFlag)
+                dllPrinter.Save_Spool_Printer(" " & StrTem & Format(lngR1, "#,##0.###").PadLeft(13) & Format(lngR4, "#,##0.###").PadLeft(13) & _
+                                item.PadLeft(4) & vbCrLf, 0, BoldFlag)
                 dllPrinter.Print_Spool_Printer(True)
             Next
 
@@ -274,7 +274,7 @@ Partial Public Class FrmInputPayIn
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, BoldFlag)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtBottMemo & vbCrLf), 0, BoldFlag)
+                    dllPrinter.Save_Spool_Printer(OPT_PrtBottMemo & vbCrLf, 0, BoldFlag)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
 

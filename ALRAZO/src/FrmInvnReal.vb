@@ -509,13 +509,13 @@ Public Class FrmInvnReal
             Call dllPrinter.Print_Spool_Printer(True)
 
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
-            Call dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업장: " & CmbOffice.Text & Chr(13) & Chr(10)), 0, bPrtBold)
+            Call dllPrinter.Save_Spool_Printer("사업장: " & CmbOffice.Text & Chr(13) & Chr(10), 0, bPrtBold)
             Call dllPrinter.Print_Spool_Printer(True)
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
-            Call dllPrinter.Save_Spool_Printer(String.Format("{0}", "창  고: " & CmbStore.Text & Chr(13) & Chr(10)), 0, bPrtBold)
+            Call dllPrinter.Save_Spool_Printer("창  고: " & CmbStore.Text & Chr(13) & Chr(10), 0, bPrtBold)
             Call dllPrinter.Print_Spool_Printer(True)
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
-            Call dllPrinter.Save_Spool_Printer(String.Format("{0}", "분  류: " & CmbBunru.Text & Chr(13) & Chr(10)), 0, bPrtBold)
+            Call dllPrinter.Save_Spool_Printer("분  류: " & CmbBunru.Text & Chr(13) & Chr(10), 0, bPrtBold)
             Call dllPrinter.Print_Spool_Printer(True)
 
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬
@@ -539,7 +539,7 @@ Public Class FrmInvnReal
                 fQnt = Val(Me.DGMain.Item(i, 2))
 
                 Call dllPrinter.SetJustification_Printer(0)                '// 정렬은 왼쪽
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", " " & ModString.HLeft(sName, 35, False) & " " & Format(CDbl(fQnt), "#,##0.###").PadLeft(5) & Chr(13) & Chr(10)), 0, bPrtBold)
+                dllPrinter.Save_Spool_Printer(" " & ModString.HLeft(sName, 35, False) & " " & Format(CDbl(fQnt), "#,##0.###").PadLeft(5) & Chr(13) & Chr(10), 0, bPrtBold)
                 Call dllPrinter.Print_Spool_Printer(True)      '문서모드로 전송
             Next
             Call dllPrinter.SetJustification_Printer(0)                    '왼쪽정렬

@@ -195,10 +195,10 @@ Partial Public Class FrmTrade
             If (OPT_PrtTitleVeiw = "True") Then
 
                 dllPrinter.SetJustification_Printer(1)
-                ' Text from settings, the server or the grid is passed as a format argument, not
-                ' as the format string. The size argument that
+                ' Text from settings, the server or the grid is passed as is, not as a format
+                ' string. The size argument that
                 ' counts is the second one passed to Save_Spool_Printer.
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtTitle + vbCrLf), 3,
+                dllPrinter.Save_Spool_Printer(OPT_PrtTitle + vbCrLf, 3,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
             End If
@@ -237,7 +237,7 @@ Partial Public Class FrmTrade
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
 
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & m_Company & vbCrLf), 0,
+                    dllPrinter.Save_Spool_Printer("공급받는자: " & m_Company & vbCrLf, 0,
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
@@ -251,32 +251,32 @@ Partial Public Class FrmTrade
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
 
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & m_Company & vbCrLf), 0,
+                    dllPrinter.Save_Spool_Printer("공  급  자: " & m_Company & vbCrLf, 0,
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업자  NO: " & m_WorkerNo & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("사업자  NO: " & m_WorkerNo & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & m_CEO & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("대  표  자: " & m_CEO & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담  당  자: " & m_Name & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("담  당  자: " & m_Name & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
                 '담당자 핸드폰 번호'
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담당자  HP: " & g_sUserhp & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("담당자  HP: " & g_sUserhp & vbCrLf, 0,
                                                     m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 
                 ' The two address parts are joined with no separator.
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & m_Addr1 & m_Addr2 & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("주      소: " & m_Addr1 & m_Addr2 & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & m_TelNo & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("전화  번호: " & m_TelNo & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
             End If
@@ -299,7 +299,7 @@ Partial Public Class FrmTrade
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0,
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & m_sSangho & vbCrLf), 0,
+                    dllPrinter.Save_Spool_Printer("공  급  자: " & m_sSangho & vbCrLf, 0,
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
@@ -312,19 +312,19 @@ Partial Public Class FrmTrade
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0,
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & m_sSangho & vbCrLf), 0,
+                    dllPrinter.Save_Spool_Printer("공급받는자: " & m_sSangho & vbCrLf, 0,
                                                          m_bProto)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & m_sCeoname & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("대  표  자: " & m_sCeoname & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & m_sAddr1 & m_sAddr2 & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("주      소: " & m_sAddr1 & m_sAddr2 & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & m_sTel & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer("전화  번호: " & m_sTel & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
             End If
@@ -426,21 +426,21 @@ Partial Public Class FrmTrade
 
                     If (OPT_PrtSale1 = "True") Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", m_SProduct & Format(CDbl(m_Quantity2), "").PadLeft(3) & Format(CDbl(m_SumMiscAmt), "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0,
+                        dllPrinter.Save_Spool_Printer(m_SProduct & Format(CDbl(m_Quantity2), "").PadLeft(3) & Format(CDbl(m_SumMiscAmt), "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0,
                                                              m_bProto)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If (OPT_PrtSale2 = "True") Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", m_SSpec & Format(CDbl(m_BoxQuantity), "").PadLeft(3) & Format(CDbl(m_Discount), "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0,
+                        dllPrinter.Save_Spool_Printer(m_SSpec & Format(CDbl(m_BoxQuantity), "").PadLeft(3) & Format(CDbl(m_Discount), "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0,
                                                              m_bProto)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If (OPT_PrtSale3 = "True") Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", m_SBarCode & Format(CDbl(m_Quantity), "").PadLeft(3) & Format(CDbl(m_Amount), "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0,
+                        dllPrinter.Save_Spool_Printer(m_SBarCode & Format(CDbl(m_Quantity), "").PadLeft(3) & Format(CDbl(m_Amount), "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0,
                                                              m_bProto)
                         dllPrinter.Print_Spool_Printer(True)
 
@@ -571,7 +571,7 @@ Partial Public Class FrmTrade
                 dllPrinter.Print_Spool_Printer(True)
 
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtBottMemo & vbCrLf), 0,
+                dllPrinter.Save_Spool_Printer(OPT_PrtBottMemo & vbCrLf, 0,
                                                      m_bProto)
                 dllPrinter.Print_Spool_Printer(True)
 

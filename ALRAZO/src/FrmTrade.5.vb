@@ -171,8 +171,8 @@ Partial Public Class FrmTrade
             '========= GONG INFO PRINT ========
             If OPT_PrtTitleVeiw = "True" Then
                 dllPrinter.SetJustification_Printer(1)
-                ' OPT_PrtTitle goes into String.Format as an argument, so braces in it print as is.
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtTitle & vbCrLf), 3, bold)
+                ' OPT_PrtTitle is passed as is, not as a format string, so braces in it print.
+                dllPrinter.Save_Spool_Printer(OPT_PrtTitle & vbCrLf, 3, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -201,7 +201,7 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & GongName & vbCrLf), 0, bold)
+                    dllPrinter.Save_Spool_Printer("공급받는자: " & GongName & vbCrLf, 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
                     dllPrinter.SetJustification_Printer(1)
@@ -211,20 +211,20 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & GongName & vbCrLf), 0, bold)
+                    dllPrinter.Save_Spool_Printer("공  급  자: " & GongName & vbCrLf, 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "사업자  NO: " & GongCompsn & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("사업자  NO: " & GongCompsn & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & GongCeoname & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("대  표  자: " & GongCeoname & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담  당  자: " & GongUser & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("담  당  자: " & GongUser & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "담당자  HP: " & g_sUserhp & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("담당자  HP: " & g_sUserhp & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & GongAddr1 & GongAddr2 & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("주      소: " & GongAddr1 & GongAddr2 & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & GongTelno & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("전화  번호: " & GongTelno & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -243,7 +243,7 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공  급  자: " & ccodNm & vbCrLf), 0, bold)
+                    dllPrinter.Save_Spool_Printer("공  급  자: " & ccodNm & vbCrLf, 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
                 Else
                     dllPrinter.SetJustification_Printer(1)
@@ -253,16 +253,16 @@ Partial Public Class FrmTrade
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
-                    dllPrinter.Save_Spool_Printer(String.Format("{0}", "공급받는자: " & ccodNm & vbCrLf), 0, bold)
+                    dllPrinter.Save_Spool_Printer("공급받는자: " & ccodNm & vbCrLf, 0, bold)
                     dllPrinter.Print_Spool_Printer(True)
 
                 End If
 
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "대  표  자: " & CeoText & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("대  표  자: " & CeoText & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "주      소: " & AddrText & AddrText2 & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("주      소: " & AddrText & AddrText2 & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", "전화  번호: " & TelnoText & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer("전화  번호: " & TelnoText & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -352,22 +352,22 @@ Partial Public Class FrmTrade
 
                     If OPT_PrtSale1 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        ' The product name goes into String.Format as an argument, not as the
-                        ' format string. Layout is name + column 6 + unit price, under the first
+                        ' The product name is passed as is, not as a format string. Layout is
+                        ' name + column 6 + unit price, under the first
                         ' heading.
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
+                        dllPrinter.Save_Spool_Printer(ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale2 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
+                        dllPrinter.Save_Spool_Printer(ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale3 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
+                        dllPrinter.Save_Spool_Printer(Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
                     If PrintDivLine_Opt = "True" Then
@@ -419,19 +419,19 @@ Partial Public Class FrmTrade
 
                     If OPT_PrtSale1 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
+                        dllPrinter.Save_Spool_Printer(ProductName & Format(SISeAmount_Sum, "").PadLeft(3) & Format(ProductSISeYul, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale2 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
+                        dllPrinter.Save_Spool_Printer(ProductSize & Format(NotSISeAmount_Sum, "").PadLeft(3) & Format(ProductDcValue, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
 
                     If OPT_PrtSale3 = "True" Then
                         dllPrinter.SetJustification_Printer(0)
-                        dllPrinter.Save_Spool_Printer(String.Format("{0}", Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf), 0, bold)
+                        dllPrinter.Save_Spool_Printer(Barcode & Format(ProductQty, "").PadLeft(3) & Format(SISeAmount, "#,##0.###").PadLeft(COL_부가세) & vbCrLf, 0, bold)
                         dllPrinter.Print_Spool_Printer(True)
                     End If
                     If PrintDivLine_Opt = "True" Then
@@ -547,7 +547,7 @@ Partial Public Class FrmTrade
                 dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("{0}", OPT_PrtBottMemo & vbCrLf), 0, bold)
+                dllPrinter.Save_Spool_Printer(OPT_PrtBottMemo & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
