@@ -74,7 +74,7 @@ Partial Public Class FrmCard
 
         Dim sResult As String = SendDataToServer(responsedata)
 
-        If Trim(sResult) = "e" Then
+        If Trim(sResult).StartsWith("e") Then
         Else
             'insert오류 발생
         End If
@@ -110,7 +110,7 @@ Partial Public Class FrmCard
 
         Dim sResult As String = SendDataToServer(responsedata)
 
-        If Trim(sResult) = "e" Then
+        If Trim(sResult).StartsWith("e") Then
         Else
             'insert오류 발생
         End If

@@ -443,7 +443,7 @@ Public Class FrmConSilsa
             sql &= g_pQut & vbCr
 
             gan = SendDataToServer(sql)
-            If Trim(gan) <> "e" Then
+            If Not Trim(gan).StartsWith("e") Then
                 '//저장후 메세지띄우기
                 MesaageSave()
 
@@ -672,7 +672,7 @@ Public Class FrmConSilsa
                         sql = sql & "0" & vbCr
 
                         rtn = SendDataToServer(sql)
-                        If Trim(rtn) <> "e" Then
+                        If Not Trim(rtn).StartsWith("e") Then
                             '//저장후 메세지띄우기
                             MesaageSave()
 
@@ -765,7 +765,7 @@ Public Class FrmConSilsa
             sql &= " WHERE code = '" & sCcode & "' "
 
             rtn = SendDataToServer(sql)
-            If rtn = "e" Then
+            If rtn.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 Exit Function
             End If
@@ -796,7 +796,7 @@ Public Class FrmConSilsa
             sql &= " limit 0,1 "
 
             rtn = SendDataToServer(sql)
-            If rtn = "e" Then
+            If rtn.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 Exit Function
             End If

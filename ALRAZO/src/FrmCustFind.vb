@@ -230,7 +230,7 @@ Public Class FrmCustFind
             sRtn = SendDataToServer(sQuery)
 
             ' "e" shows an error and "s" returns 0 with no message.
-            If sRtn = "e" Then
+            If sRtn.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 Return 0
             ElseIf sRtn = "s" Then

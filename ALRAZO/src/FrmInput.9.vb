@@ -666,7 +666,7 @@ ForLopEnd:
 			sSQL = sSQL & "  AND ordno IN ( " & orderStr & " )"
 			
 			sResult = SendDataToServer(sSQL)
-			If sResult = "e" Then
+			If sResult.StartsWith("e") Then
 				MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
 				Exit Sub
 			End If

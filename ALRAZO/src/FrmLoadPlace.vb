@@ -29,7 +29,7 @@ Public Class FrmLoadPlace
             wk_serverData &= " ORDER BY loadplace"
 
             Dim Result As String = SendDataToServer(wk_serverData)
-            If Result = "e" Then
+            If Result.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 Return 0
             ElseIf Result = "s" Then

@@ -155,7 +155,7 @@ Partial Public Class FrmMove
                     End If
                     strsql = strsql & vbCr
                     rs = SendDataToServer(strsql)
-                    If Not Trim(rs) = "e" Then
+                    If Not Trim(rs).StartsWith("e") Then
                         ' This builds a quoted, comma-separated list of the components saved so
                         ' far, e.g. 'A','B', for Refresh_Move.
                         If pscode = "" Then
@@ -218,7 +218,7 @@ Partial Public Class FrmMove
                 strsql = strsql & vbCr
 
                 rs = SendDataToServer(strsql)
-                If Not Trim(rs) = "e" Then
+                If Not Trim(rs).StartsWith("e") Then
                     Call Refresh_Move("")
                     Call ClearTxt()
                     Call MesaageSave()

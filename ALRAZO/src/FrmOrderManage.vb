@@ -922,7 +922,7 @@ Public Class FrmOrderManage
 
             sResult = SendDataToServer(sTmp)
 
-            If Trim(sResult) <> "e" Then
+            If Not Trim(sResult).StartsWith("e") Then
                 MyMsgBox("전송 완료하였습니다.", "")
                 RefreshGrade()
             Else

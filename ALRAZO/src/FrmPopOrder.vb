@@ -231,7 +231,7 @@ Public Class FrmPopOrder
 
             sRtString = SendDataToServer(sSql)
 
-            If sRtString = "e" Then
+            If sRtString.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 Load_Search_Order = 0
                 Exit Function
@@ -291,7 +291,7 @@ Public Class FrmPopOrder
 
             sRtString = SendDataToServer(sSql)
 
-            If sRtString = "e" Then
+            If sRtString.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 Exit Sub
             ElseIf sRtString <> "s" Then

@@ -386,7 +386,7 @@ EndProcess:
             Buf = SendDataToServer(Sql)
             ' A reply of "e" is a transmission error and "s" an empty result. Any other reply
             ' starts with one status character, which is stripped before parsing.
-            If Buf = "e" Then
+            If Buf.StartsWith("e") Then
                 MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                 nRetVal = 0
                 ' GoTo leaves the Try block, so Finally still restores the cursor.
@@ -402,7 +402,7 @@ EndProcess:
                     ' Takes the pcode of the newest serial row with exactly this serial.
                     Sql = Sql & " SELECT pcode FROM serial WHERE serial = '" & mFindText & "' ORDER BY code DESC LIMIT 0,1 "
                     Buf = SendDataToServer(Sql)
-                    If Buf = "e" Then
+                    If Buf.StartsWith("e") Then
                         MyMsgBox("전송데이타에 문제가 발생했습니다.", "")
                         nRetVal = 0
                         GoTo EndProcess

@@ -588,7 +588,7 @@ Public Class FrmSilsa
                 sSndData &= OPT_isSilsaQtyAdd & vbCr
 
                 Data = SendDataToServer(sSndData)
-                If Trim(Data) <> "e" Then
+                If Not Trim(Data).StartsWith("e") Then
                     MesaageSave()
 
                     Dt = DGStore.DataSource
@@ -733,7 +733,7 @@ Public Class FrmSilsa
             sSndData &= OPT_isSilsaQtyAdd & vbCr
 
             Data = SendDataToServer(sSndData)
-            If Trim(Data) <> "e" Then
+            If Not Trim(Data).StartsWith("e") Then
                 MesaageSave()
 
                 Dt = DGStore.DataSource
@@ -1032,7 +1032,7 @@ Public Class FrmSilsa
                     sSndData &= OPT_isSilsaQtyAdd & vbCr
 
                     Data = SendDataToServer(sSndData)
-                    If Trim(Data) <> "e" Then
+                    If Not Trim(Data).StartsWith("e") Then
                         MesaageSave()
 
                         If OPT_isSilsaQtyAdd Then
