@@ -134,7 +134,10 @@ Module ModDBFuncSVR
         If sWHERE <> "" Then
             ssql += " AND " & sWHERE
         End If
-        sLastSEQNo = GetSQLScalaSvr(ssql)
+        ' A failed query returns an empty code instead of starting the numbers again at 1.
+        sLastSEQNo = GetSQLReaderSvr(ssql)
+        If Not sLastSEQNo.StartsWith("s") Then Exit Function
+        sLastSEQNo = sLastSEQNo.Substring(1).Split(ControlChars.Cr)(0)
 
         If sLastSEQNo = "" Then
 
@@ -145,7 +148,7 @@ Module ModDBFuncSVR
 
             If sLEFTPartValue < "9999" Then
                 iBreakNo = False
-                If Format(Val(sLEFTPartValue), "0000") = sLEFTPartValue Then
+                If Format(Val(sLEFTPartValue), "0".PadLeft(CInt(sRightLen), CChar("0"))) = sLEFTPartValue Then
                     nCODE = (Val(sLEFTPartValue))
                 Else
                     nCODE = (Val("&h" & sLEFTPartValue & "&"))

@@ -96,11 +96,15 @@ Module modTransServer
         ElseIf clientSocket.Client.RemoteEndPoint.ToString() <> serverEP.ToString() Then
             clientSocket.Close()
             clientSocket = New TcpClient()
-            clientSocket.Connect(serverEP)
+            Try
+                clientSocket.Connect(serverEP)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
         End If
 
 
-        ' The first connect attempt only shows its error, so this check is what stops the write on
+        ' Both connect attempts only show their error, so this check is what stops the write on
         ' an unconnected socket.
         If clientSocket.Client.Connected = False Then
             g_bSending = False
@@ -122,7 +126,10 @@ Module modTransServer
             Else
                 clientSocket.Close()
                 clientSocket = New TcpClient()
-                clientSocket.Connect(serverEP)
+                Try
+                    clientSocket.Connect(serverEP)
+                Catch ex2 As Exception
+                End Try
                 If clientSocket.Client.Connected = False Then  ' 연결 실패시
                     g_bSending = False
                     Return "e서버접속 실패!"
@@ -236,7 +243,7 @@ Module modTransServer
 
             tClient.Connect(serverEP)
 
-            tClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
+            tClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, tClient)
             SendData(sendMsg)
 
         Catch ex As Exception
@@ -263,12 +270,13 @@ Module modTransServer
 
     ''' <summary>
     ''' Runs once per received chunk: it appends the chunk to ReturnData, posts the next read into
-    ''' the same readBuffer, then sends "000". A zero-byte read sets ReturnInt to 1 and posts no
-    ''' further read. Any exception ends the application.
+    ''' the same readBuffer, then sends "000". A zero-byte read or an exception sets ReturnInt to 1
+    ''' and posts no further read. A reply on a client that a later call replaced is dropped.
     ''' </summary>
     Private Sub DoRead(ByVal Result As IAsyncResult)
         Try
-            Dim RecvSize As Integer = tClient.GetStream.EndRead(Result)
+            Dim RecvSize As Integer = DirectCast(Result.AsyncState, TcpClient).GetStream.EndRead(Result)
+            If Result.AsyncState IsNot tClient Then Return
 
             If RecvSize < 1 Then
                 ReturnInt = 1
@@ -276,12 +284,12 @@ Module modTransServer
             End If
 
             ReturnData = ReturnData + Encoding.Default.GetString(readBuffer, 0, RecvSize)
-            tClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
+            tClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, tClient)
 
             SendData("000")
 
         Catch ex As Exception
-            Application.Exit()
+            ReturnInt = 1
         End Try
     End Sub
 End Module

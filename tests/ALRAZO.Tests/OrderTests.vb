@@ -308,6 +308,15 @@ Public Class OrderTests
                    f.BtnSend.PerformClick()
                End Sub)
         Assert.Equal({"8801234567890", "가나-01"}, codes(2))
+        ' a code sent before the last one's reply has come back
+        Ui.Run(Sub()
+                   f.TxtBcode.Text = "A1"
+                   f.BtnSend.PerformClick()
+                   f.TxtBcode.Text = "A2"
+                   f.BtnSend.PerformClick()
+               End Sub)
+        Assert.Equal({"8801234567890", "가나-01", "A1", "A2"}, codes(4))
+        Assert.True(f.Visible)
         Ui.Run(Sub() f.Close())
     End Sub
 End Class

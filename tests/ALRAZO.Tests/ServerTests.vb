@@ -27,6 +27,12 @@ Public Class ServerTests
         Assert.StartsWith("e", GetSQLReaderSvr("SELECT nosuchcolumn FROM customer"))
         Assert.Equal("", GetSQLScalaSvr("customer", "nosuchcolumn"))
         Assert.Equal(0L, GetSQLCountSvr("nosuchtable"))
+        ' a server address that nothing answers: the send ends with an error reply
+        g_SockIp = Net.IPAddress.Parse("127.0.0.2")
+        Assert.Equal("e서버접속 실패!", Ui.Run(Function() GetSQLReaderSvr("SELECT 1")))
+        Assert.False(g_bSending)
+        Behind.Login()
+        Assert.Equal("s1", GetSQLReaderSvr("SELECT 1").TrimEnd(ControlChars.Cr))
     End Sub
 
     <Fact>
@@ -71,6 +77,10 @@ Public Class ServerTests
         Assert.Equal("241216999A", GetNextSEQFIXPart2("sale", "deallistno", 10, "241216"))
         Behind.Sql("INSERT INTO sale (deallistno) VALUES ('241216999F01')")
         Assert.Equal("24121699A0", GetNextSEQFIXPart2("sale", "deallistno", 10, "241216"))
+        ' a six-digit part counts on in decimal; a failed query gives no number
+        Behind.Sql("INSERT INTO sale (deallistno) VALUES ('241217000123')")
+        Assert.Equal("241217000124", GetNextSEQFIXPart2("sale", "deallistno", 12, "241217"))
+        Assert.Equal("", GetNextSEQFIXPart2("nosuchtable", "deallistno", 10, "241217"))
     End Sub
 
     <Fact>
