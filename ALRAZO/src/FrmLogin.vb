@@ -445,6 +445,7 @@ Public Class FrmLogin
         Finally
             Cursor.Current = Cursors.Default
             ProgressBarLogin.Visible = False
+            ProgressBarLogin.Value = 0
         End Try
 
     End Sub

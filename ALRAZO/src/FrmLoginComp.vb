@@ -50,7 +50,7 @@ Public Class FrmLoginComp
         Dim bResult As Boolean = False
         Try
             Dim sHttpReq As String
-            sHttpReq = "http://login.example/html/loginProcessCS.php?id=" & Uri.EscapeDataString(sID) & "&pwd=" & Uri.EscapeDataString(sPwd)
+            sHttpReq = "https://login.example/html/loginProcessCS.php?id=" & Uri.EscapeDataString(sID) & "&pwd=" & Uri.EscapeDataString(sPwd)
             Dim req As HttpWebRequest = DirectCast(WebRequest.Create(sHttpReq), HttpWebRequest)
             ServicePointManager.CertificatePolicy = New MyPolicy
             Dim po As ICertificatePolicy

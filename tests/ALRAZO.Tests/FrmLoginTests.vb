@@ -195,6 +195,11 @@ Public Class FrmLoginTests
         Assert.True(Ui.MessageShown("만료기간이 지났습니다."))
         Assert.True(f.Visible)
         Assert.False(f.ProgressBarLogin.Visible)
+        ' each try starts the progress bar again: more tries than its maximum give the same answer
+        For i As Integer = 1 To 80
+            Click(f.Btnlogin)
+        Next
+        Assert.False(Ui.MessageShown("로그인에 실패 하였습니다."))
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(x) TypeOf x Is FrmMain)
     End Sub
 
