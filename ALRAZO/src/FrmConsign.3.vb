@@ -364,7 +364,9 @@ Partial Public Class FrmConsign
                         sRtn = ssvrMsg.Split(vbTab)
                         sMPCodeR = sRtn(0)
                         dIOQntR = Val(sRtn(1))
-
+                    Else
+                        MyMsgBox("통신 상태가 좋지 못합니다.", "")
+                        Exit For
                     End If
 
                     sMPNameR = g_Product.GetData(sMPCodeR, enmProductFields.PName)
@@ -502,7 +504,7 @@ Partial Public Class FrmConsign
     ''' exists. In that case the counts are added to that row instead of creating a new one.
     ''' Customer and direction are not compared.
     ''' </summary>
-    Private Function IntProCheck(ByVal sPcode As String, ByVal iBoxqnt As Integer, ByVal iQnt As Integer, ByVal sCcode As String) As Boolean
+    Private Function IntProCheck(ByVal sPcode As String, ByVal iBoxqnt As Double, ByVal iQnt As Double, ByVal sCcode As String) As Boolean
         IntProCheck = False
 
         Dim sylComCode As String

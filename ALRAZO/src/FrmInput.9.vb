@@ -429,7 +429,7 @@ ForNextDetail:
 	End Function
 	
 	'이미 리스트에 물건이 존재하는 경우
-	Private Function IntProCheck(ByVal sPcode As String, ByVal iBoxqnt As Integer, ByVal iQnt As Integer, ByVal sCcode As String) As Boolean
+	Private Function IntProCheck(ByVal sPcode As String, ByVal iBoxqnt As Double, ByVal iQnt As Double, ByVal sCcode As String) As Boolean
 		
 		Dim nPackQnt As Integer
 		Dim Jcnt As Integer
@@ -448,8 +448,9 @@ ForNextDetail:
 			For Jcnt = 0 To xDataTable.Rows.Count - 1
 				Pcode = DGTrade.Item(Jcnt, COL_E상품코드).ToString
 				If Pcode = sPcode Then
-					' The TxtDC value is added to column 12 as typed, not converted from a rate.
-					If Val(TxtDC.Text) <> 0 Then
+					' The TxtDC value is added to column 12 as typed, not converted from a rate. In
+					' selection 0 the column holds the order or return flag and is left as it is.
+					If Val(TxtDC.Text) <> 0 AndAlso i_cbWhere.SelectedIndex <> 0 Then
 						DGTrade.Item(Jcnt, COL_E할일액_수발주구분) = Val(DGTrade.Item(Jcnt, COL_E할일액_수발주구분)) + Val(TxtDC.Text)
 					End If
 					If iBoxqnt <> 0 Then
@@ -466,8 +467,8 @@ ForNextDetail:
 					DGTrade.Item(Jcnt, COL_E공급가액) = dSupply.ToString
 					DGTrade.Item(Jcnt, COL_E부가세) = dSurtax.ToString
 					' Supply plus VAT is rounded to whole units, then the accumulated discount is
-					' subtracted.
-					DGTrade.Item(Jcnt, COL_E합계액) = RoundArith(dSupply + dSurtax, 0) - Val(DGTrade.Item(Jcnt, COL_E할일액_수발주구분))
+					' subtracted (outside selection 0).
+					DGTrade.Item(Jcnt, COL_E합계액) = RoundArith(dSupply + dSurtax, 0) - IIf(i_cbWhere.SelectedIndex = 0, 0, Val(DGTrade.Item(Jcnt, COL_E할일액_수발주구분)))
 					' Serial codes of merged entries are joined with commas.
 					DGTrade.Item(Jcnt, COL_E시리얼코드) = DGTrade.Item(Jcnt, COL_E시리얼코드).ToString & "," & serialCode
 

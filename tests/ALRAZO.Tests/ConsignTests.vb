@@ -225,6 +225,11 @@ Public Class ConsignTests
                    Line(f, "배", "1", "1")
                    OPT_Accumulation = "False"
                    Assert.Equal({"배|3|-2|28|84000"}, GridRows(f.DGConsign, 1, 3, 4, 5, 15))
+                   ' and half a piece as it is
+                   OPT_Accumulation = "True"
+                   Line(f, "배", "0", "0.5")
+                   OPT_Accumulation = "False"
+                   Assert.Equal({"배|3|-1.5|28.5|85500"}, GridRows(f.DGConsign, 1, 3, 4, 5, 15))
                    f.Close()
                End Sub)
     End Sub

@@ -201,7 +201,11 @@ Public Class FrmInputTests
         Dim seen = History()
         Dim f = Open(0)
         Ui.Run(Sub() f.dtPDate.Value = due)
-        Lines(f, "가나", "사과", "0", "5", "배", "0", "2")
+        ' 수량 누적: the second 사과 goes into its line, which keeps its order mark
+        SetOptionValue("SelectAddQnt", True)
+        Option_Check()
+        Lines(f, "가나", "사과", "0", "3", "배", "0", "2", "사과", "0", "2")
+        Assert.Equal("사과/5/1/5500|배/2/1/4000", Col(f, 2, 6, 12, 17))
         Ui.Run(Sub() f.BtnSend.PerformClick())
         Dim T As String = vbTab
         Assert.Equal({"1" & T & "C1" & T & Format(Now, "yyyy-MM-dd") & T & Format(due, "yyyy-MM-dd") & T & "01"},
@@ -321,6 +325,14 @@ Public Class FrmInputTests
                    Assert.Equal("10,000", f.TxtTotal.Text)
                End Sub)
         Assert.Equal("배", Col(f, 2))
+        ' half a piece goes into the line as it is
+        Ui.Run(Sub()
+                   f.txtPName.Text = "배"
+                   f.BtnProduct.PerformClick()
+                   f.txtQty.Text = "0.5"
+                   f.BtnSave.PerformClick()
+               End Sub)
+        Assert.Equal("0/5.5/5.5", Col(f, 4, 5, 6))
         Ui.Run(Sub() f.Close())
     End Sub
 
