@@ -1016,7 +1016,7 @@ Public Class FrmSilsa
                 g_iNumPadInFocus = 0
                 If str1 = FrmNum.ResultActions.ActionNone Then
                     Exit Sub
-                ElseIf pre_QTY = str Then
+                ElseIf pre_QTY = str AndAlso Not OPT_isSilsaQtyAdd Then
                     Exit Sub
                 Else
                     sSndData = ""

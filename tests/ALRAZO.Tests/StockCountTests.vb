@@ -151,9 +151,12 @@ Public Class StockCountTests
                        ' a count changed in the grid goes the same way
                        f.DGStore.CurrentCell = New DataGridCell(Array.IndexOf(GridRows(f.DGStore, 4), "P2"), 2)
                        Assert.Equal({"P1|" & If(add, 5, 2), "P2|" & If(add, 9, 5)}, GridRows(f.DGStore, 4, 2))
+                       ' the same count as the one shown is added again when counts accumulate
+                       f.DGStore.CurrentCell = New DataGridCell(Array.IndexOf(GridRows(f.DGStore, 4), "P1"), 2)
+                       Assert.Equal({"P1|" & If(add, 10, 5), "P2|" & If(add, 9, 5)}, GridRows(f.DGStore, 4, 2))
                        f.Close()
                    End Sub)
-            Assert.Equal({"P1" & vbTab & If(add, 5, 2), "P2" & vbTab & If(add, 9, 5)}, Behind.Rows("SELECT pcode, qnt FROM invn_chk ORDER BY pcode"))
+            Assert.Equal({"P1" & vbTab & If(add, 10, 5), "P2" & vbTab & If(add, 9, 5)}, Behind.Rows("SELECT pcode, qnt FROM invn_chk ORDER BY pcode"))
         Next
     End Sub
 
