@@ -207,6 +207,7 @@ Partial Public Class FrmTrade
 			Exit Sub
 		Catch ex As Exception
 			System.Diagnostics.Debug.Print(Err.Description)
+			MyMsgBox(ex.Message, "")
 			Exit Sub
 		Finally
 			Cursor.Current = Cursors.Default

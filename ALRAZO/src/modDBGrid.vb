@@ -179,8 +179,8 @@ Module modDBGrid
 
         Try
             sqlstr = ""
-            sqlstr = sqlstr & g_sLogginID & vbTab & g_sUsercode & vbTab & "002" & vbTab & "3" & vbCr
-            sqlstr += "SELECT seq, pname, pnorm FROM ordbook_d "
+            sqlstr = sqlstr & g_sLogginID & vbTab & g_sUsercode & vbTab & "002" & vbTab & "4" & vbCr
+            sqlstr += "SELECT seq, pname, pnorm, ordqnt FROM ordbook_d "
 
 
             sqlstr += " WHERE ordno = '" & Replace(ocode, "'", "''") & "' "
