@@ -137,7 +137,7 @@ Module ModDBFuncSVR
         ' A failed query returns an empty code instead of starting the numbers again at 1.
         sLastSEQNo = GetSQLReaderSvr(ssql)
         If Not sLastSEQNo.StartsWith("s") Then Exit Function
-        sLastSEQNo = sLastSEQNo.Substring(1).Split(ControlChars.Cr)(0)
+        sLastSEQNo = GetReaderLines(sLastSEQNo)(0)
 
         If sLastSEQNo = "" Then
 
