@@ -308,14 +308,18 @@ Public Class OrderTests
                    f.BtnSend.PerformClick()
                End Sub)
         Assert.Equal({"8801234567890", "가나-01"}, codes(2))
-        ' a code sent before the last one's reply has come back
+        ' a code sent before the last one's reply has come back: the relay replies to A1 some 200 ms
+        ' after it, while it still reads A2 on the second connection
         Ui.Run(Sub()
                    f.TxtBcode.Text = "A1"
                    f.BtnSend.PerformClick()
+               End Sub)
+        Threading.Thread.Sleep(100)
+        Ui.Run(Sub()
                    f.TxtBcode.Text = "A2"
                    f.BtnSend.PerformClick()
                End Sub)
-        Assert.Equal({"8801234567890", "가나-01", "A1", "A2"}, codes(4))
+        Assert.Equal({"A1", "A2"}, codes(4).Skip(2).OrderBy(Function(c) c))
         Assert.True(f.Visible)
         Ui.Run(Sub() f.Close())
     End Sub
